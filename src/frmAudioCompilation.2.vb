@@ -205,7 +205,7 @@ Partial Public Class frmAudioCompilation
     ''' reports as ripped.
     ''' </summary>
     Private Function RipAudioTracks(ByVal paths() As String) As String()
-        Using rip As New RipTracksDialog(paths)
+        Using rip As New frmAudioCDCDAGrab(paths)
             rip.ShowDialog(MsgBoxOwner)
             Return rip.RippedPaths
         End Using

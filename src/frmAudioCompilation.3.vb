@@ -65,7 +65,7 @@ Partial Public Class frmAudioCompilation
 
     Private Sub mnuRecorderInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Using dlg As New CDBurnerXP.Forms.DriveInfoDialog(mDevice)
+        Using dlg As New frmRecorderInfo(mDevice)
             dlg.ShowDialog(Me)
         End Using
 
@@ -131,7 +131,6 @@ Partial Public Class frmAudioCompilation
         BeginRecalcCompilationSize(True)
     End Sub
 
-    Private Delegate Sub ErrorRecalcCompilationSizeDelegate(ByVal drive As Drive, ByVal ex As COMException)
 
 
 End Class

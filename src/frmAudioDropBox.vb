@@ -98,7 +98,7 @@ Public Class frmAudioDropBox : Inherits CDBurnerXP.Forms.BaseForm
 #Region "DrawIntoGraphics Method"
     Private Sub DrawIntoGraphics(ByVal graphics As System.Drawing.Graphics, ByVal xStart As Integer)
         graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
-        graphics.DrawImage(picBkg.Image, (Me.Width - picBkg.Image.Width) / 2, (Me.ClientRectangle.Height - picBkg.Image.Height) / 2, picBkg.Image.Width, picBkg.Image.Height)
+        graphics.DrawImage(picBkg.Image, (Me.Width - picBkg.Image.Width) \ 2, (Me.ClientRectangle.Height - picBkg.Image.Height) \ 2, picBkg.Image.Width, picBkg.Image.Height)
 
         Dim FormatLTR As New Drawing.StringFormat
         If CDBurnerXP.Forms.BaseForm.IsRightToLeftCulture Then FormatLTR.FormatFlags = Drawing.StringFormatFlags.DirectionRightToLeft

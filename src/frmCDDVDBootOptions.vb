@@ -147,7 +147,7 @@ Public Class frmCDDVDBootOptions
         Else
             ' cmdOk has DialogResult OK, so the form would close on its own; resetting it to None
             ' lets the user pick another file.
-            Me.DialogResult = Windows.Forms.DialogResult.None
+            Me.DialogResult = System.Windows.Forms.DialogResult.None
         End If
     End Sub
 
@@ -158,7 +158,7 @@ Public Class frmCDDVDBootOptions
             .Multiselect = False
 
             ' On Cancel the current path is kept.
-            If SafeOpenFileDialog.ShowDialog(OpenImageDialog, Me, "OpenBootImage") = Windows.Forms.DialogResult.Cancel Then Exit Sub
+            If SafeOpenFileDialog.ShowDialog(OpenImageDialog, Me, "OpenBootImage") = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
 
             txtBootImagePath.Text = .FileName
             EnableControls(chkBootable.Checked)
@@ -174,8 +174,9 @@ Public Class frmCDDVDBootOptions
             frmNewFloppyImage.ShowDialog(Me)
             ' An empty ImagePath means no floppy image was created.
             If Not frmNewFloppyImage.ImagePath = "" Then
-                If MessageBox.Show(Me, RM.GetString("Do you want to use the image you just created as boot image?"), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                If MessageBox.Show(Me, RM.GetString("Do you want to use the image you just created as boot image?"), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
                     txtBootImagePath.Text = frmNewFloppyImage.ImagePath
+                    EnableControls(chkBootable.Checked)
                 End If
             End If
         End Using

@@ -357,6 +357,7 @@ Public Class frmCDDVDBurn
 
     Protected Overrides Sub OnStartBurnClick(ByVal sender As Object, ByVal e As System.EventArgs)
         MyBase.OnStartBurnClick(sender, e)
+        m_VerificationCancelled = False
 
 
         ' Needs to do some checking first...

@@ -136,7 +136,7 @@ Public Class frmCDDVDDropBox
     Private Sub DrawIntoGraphics(ByVal graphics As Graphics, ByVal xStart As Integer)
         ' picBkg is hidden and disabled; its image is only used here, painted centred behind the
         ' text.
-        graphics.DrawImage(Me.picBkg.Image, ((Me.Width - picBkg.Image.Width) / 2), ((Me.ClientSize.Height - picBkg.Image.Height) / 2), picBkg.Image.Width, picBkg.Image.Height)
+        graphics.DrawImage(Me.picBkg.Image, ((Me.Width - picBkg.Image.Width) \ 2), ((Me.ClientSize.Height - picBkg.Image.Height) \ 2), picBkg.Image.Width, picBkg.Image.Height)
         graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
 
         Dim bkgBrush As New SolidBrush(Color.FromArgb(180, 0, 0, 0))

@@ -302,9 +302,9 @@ Public Class frmCDDVDBurnIso
     End Sub
 
     Private Sub CancelBurningProcess()
-        m_DataBurner.Cancel()
         ' We stopped the writing process as requested
         m_BurningProcessCancelled = True
+        m_DataBurner.Cancel()
     End Sub
 
     Protected Overrides Sub HandleBurnProcessStarted()

@@ -12,7 +12,6 @@ Imports CDBurnerXP.FileSystems
 Partial Public Class frmDataCompilation
     Inherits CDBurnerXP.Forms.BaseForm
 
-    Public Property MsgBoxOwner As System.Windows.Forms.Form
 
     Public Class DragDropperParams
 
@@ -349,7 +348,7 @@ Partial Public Class frmDataCompilation
            m_FileLayoutManager.DataImage.FileSystemType <> GenericDataBurner.FileSystem.CDFS_Iso AndAlso _
            AllFilesAreAudioFiles(m_FileLayoutManager.DataImage) AndAlso _
            TaskDialog.ShowOptionalMessageBox(Me, "AskBurnMp3Disc", Application.ProductName, "", RM.GetString("You only added audio files to the compilation." & vbCrLf & vbCrLf & _
-                                             "Do you want to use the ISO/Joliet file system in order to ensure best compatibility to MP3 disc players and similar devices?"), eTaskDialogButtons.None, eSysIcons.Information, DialogResult.No) = DialogResult.Yes Then
+                                             "Do you want to use the ISO/Joliet file system in order to ensure best compatibility to MP3 disc players and similar devices?"), eTaskDialogButtons.YesNo, eSysIcons.Information, DialogResult.No) = DialogResult.Yes Then
             FileSystemDialog.SwitchFileSystemWithUi(Me, m_FileLayoutManager.DataImage, GenericDataBurner.FileSystem.CDFS_Iso)
         End If
 

@@ -125,7 +125,7 @@ Public Class frmRecorderInfo
         DriveCaps(12).Value = eFeatureX.eFeatureX_ReadBDRE
         DriveCaps(12).Feat = Feature.Read
 
-        DriveCaps(13).Name = sRead & " HD DVD-R)"
+        DriveCaps(13).Name = sRead & " HD DVD-R"
         DriveCaps(13).Value = eFeatureX.eFeatureX_ReadHDDVDR
         DriveCaps(13).Feat = Feature.Read
 
@@ -230,7 +230,7 @@ Public Class frmRecorderInfo
         DriveCaps(27).Value = eFeatureX.eFeatureX_WrtBDRE
         DriveCaps(27).Feat = Feature.Write
 
-        DriveCaps(28).Name = sWrite & " HD DVD-ROM"
+        DriveCaps(28).Name = sWrite & " HD DVD-R"
         DriveCaps(28).Value = eFeatureX.eFeatureX_WrtHDDVDR
         DriveCaps(28).Feat = Feature.Write
 

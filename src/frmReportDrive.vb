@@ -53,6 +53,7 @@ Public Class frmReportDrive
    End Sub
 
    Private Sub bgwSendDrive_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwSendDrive.RunWorkerCompleted
+      If e.Error IsNot Nothing Then m_Exception = e.Error
       If m_SentSuccessful Then
          Windows.Forms.MessageBox.Show(Me, RM.GetString("Drive report successfully sent. Thank you for sending the report to us!"), Application.ProductName, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information)
          MyBase.Close()
@@ -72,7 +73,7 @@ Public Class frmReportDrive
       Dim baRequest() As Byte = System.Text.Encoding.ASCII.GetBytes(sPostData)
 
       ' CreateRequest
-      Dim objRequest As System.Net.HttpWebRequest = CType(System.Net.HttpWebRequest.Create("https://drivereports.example/submit_drive.php"), System.Net.HttpWebRequest)
+      Dim objRequest As System.Net.HttpWebRequest = CType(System.Net.HttpWebRequest.Create(CDBurnerXP.Net.WebAddress.Resolve("https://drivereports.example/submit_drive.php")), System.Net.HttpWebRequest)
 
       objRequest.ContentType = "application/x-www-form-urlencoded"
       ' Must equal the byte count written below, or the request fails.
@@ -92,6 +93,7 @@ Public Class frmReportDrive
          ' Get the HttpWebReponse
          Dim rspData As System.Net.HttpWebResponse
          rspData = CType(objRequest.GetResponse(), System.Net.HttpWebResponse)
+         rspData.Close()
 
          ' If success
          m_SentSuccessful = True

@@ -293,7 +293,9 @@ Public Class mdiMain
         Dim QueueCommand As String = g_sActionFile
         ' A "?" marks a list of files to queue. The globals are cleared so a later StartData does
         ' not queue the same files again. An empty string queues nothing.
-        If QueueCommand.Contains("?") Then
+        ' A single file of "OpenDataFiles" has no "?" and is queued all the same.
+        Dim queueFiles As Boolean = QueueCommand.Contains("?") OrElse g_sAction = "OpenDataFiles"
+        If queueFiles Then
             g_sActionFile = ""
             g_sAction = ""
         End If
@@ -303,7 +305,7 @@ Public Class mdiMain
         New_Compi.MdiParent = Me
         New_Compi.Show()
 
-        If QueueCommand.Contains("?") Then
+        If queueFiles Then
             ' "a.iso?b.txt" becomes two entries. The list was copied to QueueCommand before the
             ' globals were cleared.
             New_Compi.AddToQueue(QueueCommand.Split("?"c), "")
@@ -326,6 +328,9 @@ Public Class mdiMain
         ' this flag the timer would see zero children and open the project menu on top of it.
         m_ProjectSelection = True
         Dim form As Form = New frmCDDVDBurnIso(Nothing, g_sActionFile)
+        ' The file is used once, so that a project opened later does not load it as a compilation.
+        g_sAction = ""
+        g_sActionFile = ""
 
         SwitchToWindow(form, Me)
         m_ProjectSelection = False
@@ -451,6 +456,7 @@ Public Class mdiMain
                 Exit Sub
 
             Case ProjectTypes.[Exit]
+                m_bIgnoreNotify = True
                 Me.Close()
 
         End Select
@@ -477,6 +483,7 @@ Public Class mdiMain
 
         'Work as the icon was double clicked
         If e.Button = MouseButtons.Left AndAlso e.Clicks = 2 Then
+            ntyMain.Visible = False
             ShowFromTray()
             MediaNotifier.Enabled = True
         End If

@@ -719,6 +719,16 @@ Namespace My.Resources
         '''<summary>
         '''  Sucht eine lokalisierte Ressource vom Typ System.Drawing.Bitmap.
         '''</summary>
+        Friend ReadOnly Property RecorderInformation() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("RecorderInformation", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Sucht eine lokalisierte Ressource vom Typ System.Drawing.Bitmap.
+        '''</summary>
         Friend ReadOnly Property RecorderInformationMedium() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("RecorderInformationMedium", resourceCulture)

@@ -1,0 +1,18 @@
+#!/bin/bash
+# Installs what is missing, builds the program, its library, the stand-ins and the tests, and runs the tests.
+set -euo pipefail
+cd "$(dirname "$0")"
+missing=""
+command -v mono >/dev/null && [ -d /usr/lib/mono/4.8-api ] || missing="$missing mono-devel"
+command -v xvfb-run >/dev/null || missing="$missing xvfb"
+command -v xauth >/dev/null || missing="$missing xauth"
+if [ -n "$missing" ]; then
+    apt-get update
+    DEBIAN_FRONTEND=noninteractive apt-get install -y $missing
+fi
+dotnet build stubs/WebServer/WebServer.vbproj -o out/webserver
+dotnet build tests/Tests.vbproj -o out/tests
+export MONO_IOMAP=all
+export XDG_CONFIG_HOME="$(mktemp -d)"
+runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -name xunit.console.exe | head -1)
+xvfb-run -a mono out/tests/Tests.exe "$runner" -noappdomain "$@"
