@@ -15,4 +15,5 @@ dotnet build tests/Tests.vbproj -o out/tests
 export MONO_IOMAP=all
 export XDG_CONFIG_HOME="$(mktemp -d)"
 runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -name xunit.console.exe | head -1)
-xvfb-run -a mono out/tests/Tests.exe "$runner" -noappdomain "$@"
+# A window left open would wait forever; the time limit turns that into a failure.
+timeout 2400 xvfb-run -a mono out/tests/Tests.exe "$runner" -noappdomain -verbose "$@"

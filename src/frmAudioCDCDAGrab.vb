@@ -117,7 +117,6 @@ Public Class frmAudioCDCDAGrab
         MyBase.OnClosed(e)
         ' Remove handlers
         RemoveHandler AudioConverter.ProgressChanged, AddressOf AudioRipper_RippingProgress
-        Me.Dispose()
     End Sub
 
 End Class

@@ -42,8 +42,6 @@ Partial Public Class frmAudioCompilation
         AddHandler mnuInvertSelection.Click, AddressOf mnuInvertSelection_Click
         AddHandler mnuRecorderInfo.Click, AddressOf mnuRecorderInfo_Click
         AddHandler mnuReportDrive.Click, AddressOf mnuReportDrive_Click
-        AddHandler mnuIdentifyAudioTracksOnline.Click, AddressOf mnuIdentifyAudioTracksOnlineClick
-        AddHandler mnuIdentifyOnline.Click, AddressOf mnuIdentifyAudioTracksOnlineClick
         AddHandler mnuRandomizeTracks.Click, AddressOf mnuRandomize_Click
         AddHandler cmnuRandomizeTracks.Click, AddressOf mnuRandomize_Click
         AddHandler mnuTileHorizontal.Click, AddressOf mnuTileHorizontal_Click
@@ -174,9 +172,14 @@ Partial Public Class frmAudioCompilation
         mnuBurnDisc.PerformClick()
     End Sub
 
+    ''' <summary>The tracks of the audio CD in the recorder are ripped and appended.</summary>
+    Private Sub mnuAudioDisc_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAudioDisc.Click
+        If mDevice IsNot Nothing Then AddToCompilation(AudioConverter.GetAudioTracks(mDevice.DriveInfo.Letter), -1)
+    End Sub
+
     ''' <summary>
-    ''' Both online identification entries are hidden in OnLoad, since no online track database is
-    ''' connected; there is nothing to look the tracks up in.
+    ''' No online track database is connected, so OnLoad hides both identification entries and they
+    ''' stay unwired; there is nothing to look the tracks up in.
     ''' </summary>
     Private Sub IdentifyAudioTracksOnline()
     End Sub
@@ -311,8 +314,9 @@ Partial Public Class frmAudioCompilation
 
     Private Sub mnuExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuExit.Click
         m_ExitApplicationAfterClose = True
-        If MdiParent IsNot Nothing Then
-            MdiParent.Close()
+        ' The main window's tray menu Close ends the program even with "Exit to notify panel" on.
+        If TypeOf MdiParent Is mdiMain Then
+            DirectCast(MdiParent, mdiMain).cmnuClose.PerformClick()
         Else
             Close()
         End If

@@ -157,7 +157,7 @@ Partial Public Class frmDataCompilation
                                                            RM.GetString("Your compilation has not been saved. Do you want to save your changes before closing it?"),
                                                            eTaskDialogButtons.YesNo, eSysIcons.Question, DialogResult.No)
                 Case DialogResult.Cancel : e.Cancel = True : Exit Sub
-                Case DialogResult.Yes : mnuSaveAs.PerformClick()
+                Case DialogResult.Yes : mnuSaveAs.PerformClick() : e.Cancel = m_FileLayoutManager.IsUnsaved
             End Select
         End If
     End Sub

@@ -10,6 +10,22 @@ Imports RocketDivision.StarBurnX
 Partial Public Class frmDataCompilation
     Inherits CDBurnerXP.Forms.BaseForm
 
+    ''' <summary>
+    ''' The burn windows of the library list the files that failed verification in this program's window.
+    ''' </summary>
+    Shared Sub New()
+        BurningBaseForm.OnShowVerifyErrors = AddressOf ShowVerifyErrors
+    End Sub
+
+    Private Shared Sub ShowVerifyErrors(ByVal owner As IWin32Window, ByVal files() As String, ByVal details() As String)
+        Using dlg As New frmVerifyFiles
+            For i As Integer = 0 To files.Length - 1
+                dlg.AddBusyFile(files(i), details(i))
+            Next
+            dlg.ShowDialog(owner)
+        End Using
+    End Sub
+
 #Region "Adding files"
 
     ''' <summary>
@@ -278,6 +294,117 @@ Partial Public Class frmDataCompilation
     End Sub
 
     ''' <summary>
+    ''' Writes the disc image the burner would burn into an .iso file.
+    ''' </summary>
+    Private Sub mnuSaveISO_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSaveISO.Click
+        Using dlg As New SaveFileDialog
+            dlg.Filter = RM.GetString("ISO image") & " (*.iso)|*.iso"
+            dlg.DefaultExt = "iso"
+            dlg.FileName = m_FileLayoutManager.LayoutName & ".iso"
+            If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            Cursor = Cursors.WaitCursor
+            Try
+                Using target As New FileStream(dlg.FileName, FileMode.Create)
+                    m_FileLayoutManager.DataImage.WriteImage(target)
+                End Using
+            Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is System.Runtime.InteropServices.COMException
+                CDBurnerXP.Forms.MessageBox.Show(MsgBoxOwner, ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                Cursor = Cursors.Default
+            End Try
+        End Using
+    End Sub
+
+#Region "Printing"
+
+    Private Sub mnuPrintCover_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPrintCover.Click
+        ' The cover is a 12 cm square for a disc case: the disc name, then the entries of the disc root.
+        Dim lines As List(Of String) = m_FileLayoutManager.DataImage.Files.Select(Function(f) If(TypeOf f Is CDBurnerXP.FileSystems.IDataFolder, f.Name & "\", f.Name)).ToList()
+        PrintPages(Sub(pe As Printing.PrintPageEventArgs)
+                       Dim box As New Rectangle(pe.MarginBounds.Left, pe.MarginBounds.Top, 472, 472)
+                       pe.Graphics.DrawRectangle(Pens.Black, box)
+                       Using title As New Font(Me.Font.FontFamily, 14, FontStyle.Bold), text As New Font(Me.Font.FontFamily, 8)
+                           pe.Graphics.DrawString(m_FileLayoutManager.LayoutName, title, Brushes.Black, box.Left + 10, box.Top + 10)
+                           Dim y As Single = box.Top + 45
+                           For Each line As String In lines
+                               If y + text.GetHeight(pe.Graphics) > box.Bottom - 10 Then Exit For
+                               pe.Graphics.DrawString(line, text, Brushes.Black, box.Left + 10, y)
+                               y += text.GetHeight(pe.Graphics)
+                           Next
+                       End Using
+                       pe.HasMorePages = False
+                   End Sub)
+    End Sub
+
+    Private Sub mnuPrintThumbs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPrintThumbs.Click
+        ' Every picture of the compilation, four in a row, with its name below.
+        Dim pictures As New List(Of String)
+        CollectPictures(m_FileLayoutManager.DataImage, pictures)
+        Dim index As Integer = 0
+        PrintPages(Sub(pe As Printing.PrintPageEventArgs)
+                       Const Cell As Integer = 180
+                       Dim area As Rectangle = pe.MarginBounds
+                       Dim perRow As Integer = Math.Max(1, area.Width \ Cell)
+                       Dim y As Integer = area.Top
+                       Do While index < pictures.Count AndAlso y + Cell <= area.Bottom
+                           For column As Integer = 0 To perRow - 1
+                               If index >= pictures.Count Then Exit For
+                               Dim x As Integer = area.Left + column * Cell
+                               Try
+                                   Using picture As Image = Image.FromFile(pictures(index))
+                                       Dim scale As Single = Math.Min((Cell - 20) / picture.Width, (Cell - 40) / picture.Height)
+                                       pe.Graphics.DrawImage(picture, x + 10, y + 5, picture.Width * scale, picture.Height * scale)
+                                   End Using
+                               Catch ex As Exception When TypeOf ex Is OutOfMemoryException OrElse TypeOf ex Is IOException
+                                   ' A file that is no picture after all leaves its cell empty.
+                               End Try
+                               pe.Graphics.DrawString(Path.GetFileName(pictures(index)), Me.Font, Brushes.Black, New RectangleF(x, y + Cell - 30, Cell, 30))
+                               index += 1
+                           Next
+                           y += Cell
+                       Loop
+                       pe.HasMorePages = index < pictures.Count
+                   End Sub, Sub() index = 0)
+    End Sub
+
+    Private Shared Sub CollectPictures(ByVal folder As CDBurnerXP.FileSystems.IDataFolder, ByVal pictures As List(Of String))
+        For Each item As CDBurnerXP.FileSystems.IDataFile In folder.Files
+            If TypeOf item Is CDBurnerXP.FileSystems.IDataFolder Then
+                CollectPictures(DirectCast(item, CDBurnerXP.FileSystems.IDataFolder), pictures)
+            ElseIf item.Path <> "" AndAlso {".jpg", ".jpeg", ".png", ".bmp", ".gif"}.Contains(Path.GetExtension(item.Path).ToLowerInvariant()) Then
+                pictures.Add(item.Path)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Shows the pages in a print preview, from which they can be printed. Without a printer nothing can
+    ''' be laid out, which the user is told.
+    ''' </summary>
+    Private Sub PrintPages(ByVal printPage As Action(Of Printing.PrintPageEventArgs), Optional ByVal restart As Action = Nothing)
+        If Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
+            CDBurnerXP.Forms.MessageBox.Show(MsgBoxOwner, RM.GetString("No printer is installed."), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        Using doc As New Printing.PrintDocument, preview As New PrintPreviewDialog
+            doc.DocumentName = m_FileLayoutManager.LayoutName
+            AddHandler doc.PrintPage, Sub(s, pe) printPage(pe)
+            ' The preview lays the pages out again before printing them, so paging starts over each time.
+            If restart IsNot Nothing Then AddHandler doc.BeginPrint, Sub(s, pe) restart()
+            preview.Document = doc
+            preview.ShowDialog(Me)
+        End Using
+    End Sub
+
+#End Region
+
+    Private Sub mnuConverISO_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuConverISO.Click
+        Using dlg As New frmCDDVDConvertISO
+            dlg.ShowDialog(Me)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' The folder of the last compilation opened or saved, else the documents folder.
     ''' </summary>
     Private Shared Function LayoutFolder() As String
@@ -320,9 +447,10 @@ Partial Public Class frmDataCompilation
 
     Private Sub mnuExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuExit.Click
         m_ExitApplicationAfterClose = True
-        ' The program ends with its main window, which closes this one first.
-        If MdiParent IsNot Nothing Then
-            MdiParent.Close()
+        ' The program ends with its main window, which closes this one first. The tray menu's Close
+        ' is the main window's way to end even with "Exit to notify panel" on.
+        If TypeOf MdiParent Is mdiMain Then
+            DirectCast(MdiParent, mdiMain).cmnuClose.PerformClick()
         Else
             Close()
         End If

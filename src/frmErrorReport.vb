@@ -9,6 +9,8 @@ Public Class frmErrorReport
 
     Public Sub New(ByVal er As Exception)
         InitializeComponent()
+        ' Ignore sets the result itself after asking about a send in progress; a button result would close the dialog first.
+        cmdIgnore.DialogResult = Windows.Forms.DialogResult.None
         m_ErrorReport = New ErrorReport(er)
         AddHandler m_ErrorReport.SubmitCompleted, AddressOf OnSubmitCompleted
     End Sub
@@ -31,8 +33,6 @@ Public Class frmErrorReport
             If MessageBox.Show(Me, RM.GetString("Sending error report is still in progress. Do you want to abort sending the error report?"), Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
                 m_ErrorReport.Cancel()
             Else
-                ' The button's own DialogResult has already set the form's; clearing it keeps the dialog open.
-                DialogResult = Windows.Forms.DialogResult.None
                 Return
             End If
         End If

@@ -71,6 +71,7 @@ Partial Class frmSelectProject
         Me.cmdData.Image = My.Resources.Resources.BurnDataDiscMedium
         Me.cmdData.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdData.Name = "cmdData"
+        Me.cmdData.Tag = ProjectTypes.Data
         Me.cmdData.Size = New System.Drawing.Size(340, 44)
         Me.cmdData.TabIndex = 0
         Me.cmdData.Text = "Data Disc"
@@ -80,6 +81,7 @@ Partial Class frmSelectProject
         Me.cmdAudio.Image = My.Resources.Resources.BurnAudioDiscMedium
         Me.cmdAudio.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdAudio.Name = "cmdAudio"
+        Me.cmdAudio.Tag = ProjectTypes.Audio
         Me.cmdAudio.Size = New System.Drawing.Size(340, 44)
         Me.cmdAudio.TabIndex = 1
         Me.cmdAudio.Text = "Audio Disc"
@@ -89,6 +91,7 @@ Partial Class frmSelectProject
         Me.cmdBurnIso.Image = My.Resources.Resources.BurnIsoMedium
         Me.cmdBurnIso.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdBurnIso.Name = "cmdBurnIso"
+        Me.cmdBurnIso.Tag = ProjectTypes.BurnIso
         Me.cmdBurnIso.Size = New System.Drawing.Size(340, 44)
         Me.cmdBurnIso.TabIndex = 2
         Me.cmdBurnIso.Text = "Burn ISO Image"
@@ -98,6 +101,7 @@ Partial Class frmSelectProject
         Me.cmdCopyDisc.Image = My.Resources.Resources.CopyDiscMedium
         Me.cmdCopyDisc.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdCopyDisc.Name = "cmdCopyDisc"
+        Me.cmdCopyDisc.Tag = ProjectTypes.CopyDisc
         Me.cmdCopyDisc.Size = New System.Drawing.Size(340, 44)
         Me.cmdCopyDisc.TabIndex = 3
         Me.cmdCopyDisc.Text = "Copy Disc"
@@ -107,6 +111,7 @@ Partial Class frmSelectProject
         Me.cmdCopyAudioDisc.Image = My.Resources.Resources.CopyAudioDisc
         Me.cmdCopyAudioDisc.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdCopyAudioDisc.Name = "cmdCopyAudioDisc"
+        Me.cmdCopyAudioDisc.Tag = ProjectTypes.CopyAudioDisc
         Me.cmdCopyAudioDisc.Size = New System.Drawing.Size(340, 44)
         Me.cmdCopyAudioDisc.TabIndex = 4
         Me.cmdCopyAudioDisc.Text = "Copy Audio Disc"
@@ -116,6 +121,7 @@ Partial Class frmSelectProject
         Me.cmdConvertIso.Image = My.Resources.Resources.SaveIso
         Me.cmdConvertIso.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdConvertIso.Name = "cmdConvertIso"
+        Me.cmdConvertIso.Tag = ProjectTypes.ConvertIso
         Me.cmdConvertIso.Size = New System.Drawing.Size(340, 44)
         Me.cmdConvertIso.TabIndex = 5
         Me.cmdConvertIso.Text = "Convert Image to ISO"
@@ -125,6 +131,7 @@ Partial Class frmSelectProject
         Me.cmdEraseDisc.Image = My.Resources.Resources.EraseDisc32
         Me.cmdEraseDisc.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.cmdEraseDisc.Name = "cmdEraseDisc"
+        Me.cmdEraseDisc.Tag = ProjectTypes.EraseDisc
         Me.cmdEraseDisc.Size = New System.Drawing.Size(340, 44)
         Me.cmdEraseDisc.TabIndex = 6
         Me.cmdEraseDisc.Text = "Erase Disc"
@@ -133,6 +140,7 @@ Partial Class frmSelectProject
         '
         Me.cmdExit.Location = New System.Drawing.Point(12, 430)
         Me.cmdExit.Name = "cmdExit"
+        Me.cmdExit.Tag = ProjectTypes.[Exit]
         Me.cmdExit.Size = New System.Drawing.Size(100, 25)
         Me.cmdExit.TabIndex = 2
         Me.cmdExit.Text = "Exit"
@@ -142,6 +150,7 @@ Partial Class frmSelectProject
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.cmdCancel.Location = New System.Drawing.Point(262, 430)
         Me.cmdCancel.Name = "cmdCancel"
+        Me.cmdCancel.Tag = ProjectTypes.None
         Me.cmdCancel.Size = New System.Drawing.Size(100, 25)
         Me.cmdCancel.TabIndex = 1
         Me.cmdCancel.Text = "Cancel"

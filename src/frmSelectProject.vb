@@ -36,46 +36,11 @@ Public Class frmSelectProject
         MyBase.OnClosed(e)
     End Sub
 
-    Private Sub Choose(ByVal type As ProjectTypes)
-        m_ProjectType = type
+    ''' <summary>Each choice button carries its project type in Tag.</summary>
+    Private Sub cmdChoice_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdData.Click, cmdAudio.Click, cmdBurnIso.Click, cmdCopyDisc.Click, cmdCopyAudioDisc.Click, cmdConvertIso.Click, cmdEraseDisc.Click, cmdExit.Click, cmdCancel.Click
+        m_ProjectType = CType(CType(sender, Button).Tag, ProjectTypes)
         DialogResult = DialogResult.OK
         Close()
-    End Sub
-
-    Private Sub cmdData_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdData.Click
-        Choose(ProjectTypes.Data)
-    End Sub
-
-    Private Sub cmdAudio_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAudio.Click
-        Choose(ProjectTypes.Audio)
-    End Sub
-
-    Private Sub cmdBurnIso_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdBurnIso.Click
-        Choose(ProjectTypes.BurnIso)
-    End Sub
-
-    Private Sub cmdCopyDisc_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCopyDisc.Click
-        Choose(ProjectTypes.CopyDisc)
-    End Sub
-
-    Private Sub cmdCopyAudioDisc_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCopyAudioDisc.Click
-        Choose(ProjectTypes.CopyAudioDisc)
-    End Sub
-
-    Private Sub cmdConvertIso_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdConvertIso.Click
-        Choose(ProjectTypes.ConvertIso)
-    End Sub
-
-    Private Sub cmdEraseDisc_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdEraseDisc.Click
-        Choose(ProjectTypes.EraseDisc)
-    End Sub
-
-    Private Sub cmdExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdExit.Click
-        Choose(ProjectTypes.Exit)
-    End Sub
-
-    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdCancel.Click
-        Choose(ProjectTypes.None)
     End Sub
 
 End Class

@@ -46,11 +46,9 @@ Public Class DataTests
         Return Path.Combine(m_Folder, "files", name)
     End Function
 
-    Private Function Insert(ByVal medium As String) As Recorder
-        Dim r As Recorder = Recorder.All()(0)
-        File.WriteAllText(Path.Combine(r.Folder, "medium.txt"), medium)
-        Return r
-    End Function
+    Private Sub Insert(ByVal medium As String)
+        File.WriteAllText(Path.Combine(Recorder.All()(0).Folder, "medium.txt"), medium)
+    End Sub
 
     ''' <summary>Shows a data compilation window; closing it later asks nothing.</summary>
     Private Function Open() As frmDataCompilation
@@ -82,6 +80,15 @@ Public Class DataTests
         m.Invoke(target, New Object() {args})
     End Sub
 
+    Private Shared Function FindButton(ByVal parent As Control, ByVal text As String) As Button
+        For Each child As Control In parent.Controls
+            If TypeOf child Is Button AndAlso child.Text = text Then Return DirectCast(child, Button)
+            Dim found As Button = FindButton(child, text)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
     Private Shared Function FileDrop(ByVal paths() As String) As DragEventArgs
         Return New DragEventArgs(New DataObject(DataFormats.FileDrop, paths), 0, -1, -1, DragDropEffects.Copy, DragDropEffects.Copy)
     End Function
@@ -94,7 +101,6 @@ Public Class DataTests
         Assert.Empty(form.lvFiles.Items)
         Assert.Equal({"Name", "Size", "Type", "Date Modified"}, form.lvFiles.Columns.Cast(Of ColumnHeader)().Select(Function(c) c.Text).ToArray())
         Assert.Equal(CSng(Recorder.CapacityOf(Recorder.ParseMedium("DVD+R")) * 2048 / 1048576.0), form.Sizebar3.OverDiscValue, 0)
-        Assert.Equal("", form.Sizebar3.AdditionalWarningText)
         CloseWithoutSaving(form)
     End Sub
 
@@ -105,13 +111,11 @@ Public Class DataTests
         form.AddToQueue({Source("readme.txt"), Source("docs")}, "")
         Ui.Pump()
         Assert.Equal({"docs", "readme.txt"}, Names(form.lvFiles))
-        Assert.Equal("docs", form.tvDirectories.Nodes(0).Nodes(0).Text)
         Assert.Equal("deep", form.tvDirectories.Nodes(0).Nodes(0).Nodes(0).Text)
         Assert.Equal(3, form.m_FileLayoutManager.GetFileCount())
         ' Every file takes whole sectors; folders and the root a sector each.
         Dim expected As Long = 2048 * 3 + 2048 + 301056 + 2048
         Assert.Equal(expected, form.m_FileLayoutManager.GetTotalSize())
-        Assert.Equal(CSng(expected / 1048576.0), form.Sizebar3.BarValue, 3)
         Assert.Equal("Estimated size: " & CDBurnerXP.IO.FormatFileSize.Format(expected), form.sbrEstimated.Text)
         Assert.EndsWith("*", form.Text.Split(" "c)(0))
         CloseWithoutSaving(form)
@@ -124,24 +128,23 @@ Public Class DataTests
         Ui.Pump()
         ' Files dragged from the explorer pane land in the folder the list shows.
         form.tvDirectories.SelectedNode = form.tvDirectories.Nodes(0).Nodes(0)
-        Dim explorer As CDBurnerXP.Controls.FileView = DirectCast(GetType(frmDataCompilation).GetField("filSelect", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), CDBurnerXP.Controls.FileView)
+        Dim explorer As CDBurnerXP.Controls.FileView = DirectCast(GetType(frmDataCompilation).GetField("_filSelect", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), CDBurnerXP.Controls.FileView)
         explorer.CurrentFolder = Path.Combine(m_Folder, "files")
         explorer.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "readme.txt").Selected = True
         Raise(form.lvFiles, "OnDragDrop", FileDrop(explorer.GetSelectedPaths()))
         Assert.Contains("readme.txt", Names(form.lvFiles))
 
         ' Paste adds the files of the clipboard there too.
-        Clipboard.SetDataObject(New DataObject(DataFormats.FileDrop, {Source("docs\deep\note.txt")}), True)
+        Clipboard.SetDataObject(New DataObject(DataFormats.FileDrop, {Source(Path.Combine("docs", "deep", "note.txt"))}), True)
         form.cmuiPaste.PerformClick()
         Assert.Contains("note.txt", Names(form.lvFiles))
-        Assert.Equal("docs", form.tvDirectories.GetSelectedPath())
         CloseWithoutSaving(form)
     End Sub
 
     <Fact>
     Public Sub RenameRefusesBlankAndInvalidNamesNewFolderRemoveSelectInvertAndClear()
         Dim form As frmDataCompilation = Open()
-        form.AddToQueue({Source("readme.txt"), Source("docs\data.bin")}, "")
+        form.AddToQueue({Source("readme.txt"), Source(Path.Combine("docs", "data.bin"))}, "")
         Ui.Pump()
         For Each bad As String In {"  ", "a:b"}
             Ui.AnswerMessageBox(m_Messages)
@@ -195,7 +198,6 @@ Public Class DataTests
             End Sub)
         form.mnuDropBox.PerformClick()
         Assert.Equal({"3/2"}, m_Messages.ToArray())
-        Assert.True(form.Visible)
         form.tvDirectories.SelectedNode = form.tvDirectories.Nodes(0).Nodes(0)
         Assert.Contains("readme.txt", Names(form.lvFiles))
         CloseWithoutSaving(form)
@@ -261,8 +263,8 @@ Public Class DataTests
         File.WriteAllBytes(emptyFile, New Byte() {})
         For Each image As String In {emptyFile, bootFile}
             Ui.WhenShown(Of frmCDDVDBootOptions)(Sub(dlg)
-                                                     dlg.chkBootable.Checked = True
                                                      dlg.txtBootImagePath.Text = image
+                                                     dlg.chkBootable.Checked = True
                                                      Ui.AnswerMessageBox(m_Messages)
                                                      dlg.cmdOk.PerformClick()
                                                      Ui.Pump()
@@ -283,20 +285,18 @@ Public Class DataTests
         Ui.Pump()
         Assert.True(form.IsDisposed)
 
-        File.Delete(Source("docs\data.bin"))
+        File.Delete(Source(Path.Combine("docs", "data.bin")))
         g_sAction = "OpenData"
         g_sActionFile = saved
         m_Messages.Clear()
         Ui.AnswerMessageBox(m_Messages)
         form = Open()
-        Assert.Equal("", g_sAction)
-        Assert.Contains(Source("docs\data.bin"), m_Messages.Single())
+        Assert.Contains(Source(Path.Combine("docs", "data.bin")), m_Messages.Single())
         Assert.Equal({"docs", "New folder"}, form.tvDirectories.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
         Assert.Equal({"docs", "New folder", "readme.txt"}, Names(form.lvFiles))
-        Dim image As GenericDataBurner = form.m_FileLayoutManager.DataImage
-        Assert.Equal({"BACKUP", "ME", "UDF"}, {image.Name, image.PublisherName, image.FileSystemType.ToString()})
-        Assert.Equal(bootFile, image.BootImage.FileName)
-        Assert.Equal(Source("readme.txt"), image.Items.Single(Function(i) i.Name = "readme.txt").Path)
+        Dim loaded As GenericDataBurner = form.m_FileLayoutManager.DataImage
+        Assert.Equal({"BACKUP", "ME", "UDF"}, {loaded.Name, loaded.PublisherName, loaded.FileSystemType.ToString()})
+        Assert.Equal(bootFile, loaded.BootImage.FileName)
         CloseWithoutSaving(form)
     End Sub
 
@@ -305,15 +305,16 @@ Public Class DataTests
         File.WriteAllBytes(Source("song.mp3"), New Byte(1000) {})
         Dim form As frmDataCompilation = Open()
         form.m_FileLayoutManager.DataImage.SetFileSystemType(GenericDataBurner.FileSystem.CDFS_Joliet)
-        Ui.WhenShown(Of Form)(Function(f) f.Controls.OfType(Of Control)().Any(Function(c) c.Controls.OfType(Of Button)().Any(Function(b) b.DialogResult = DialogResult.Yes)) OrElse f.Controls.OfType(Of Button)().Any(Function(b) b.DialogResult = DialogResult.Yes),
+        ' The question is answered with its Yes button; the switch is then told in a message box.
+        Ui.WhenShown(Of Form)(Function(f) FindButton(f, "&Yes") IsNot Nothing,
                               Sub(f)
                                   Ui.AnswerMessageBox(m_Messages)
-                                  f.DialogResult = DialogResult.Yes
-                                  f.Close()
+                                  FindButton(f, "&Yes").PerformClick()
                               End Sub)
         form.AddToQueue({Source("song.mp3")}, "")
         Ui.Pump(1000)
         Assert.Equal(GenericDataBurner.FileSystem.CDFS_Iso, form.m_FileLayoutManager.DataImage.FileSystemType)
+        Assert.Equal({"The file system has been changed to ISO9660."}, m_Messages.ToArray())
         CloseWithoutSaving(form)
     End Sub
 

@@ -72,28 +72,33 @@ Public Class DeviceTests
                                                                End SyncLock
                                                            End Sub
         AddHandler DeviceX.EraseStatus, onStatus
-        ' As mdiMain.StartErase opens it: no device given, so the window takes the selected recorder.
-        Using dlg As New frmEraseDisc(Nothing, Nothing, False, False, False)
-            dlg.Show()
-            dlg.cboEraseMethod.SelectedIndex = 0
-            dlg.cmdEraseDisc.PerformClick()
-            WaitFor(Function() dlg.IsDisposed OrElse Not dlg.Visible)
-        End Using
+        Dim main As New mdiMain
+        Ui.WhenShown(Of frmSelectProject)(Sub(menu) menu.cmdCancel.PerformClick())
+        main.Show()
+        Ui.WhenShown(Of frmEraseDisc)(Sub(dlg)
+                                          dlg.cboEraseMethod.SelectedIndex = 0
+                                          dlg.cmdEraseDisc.PerformClick()
+                                      End Sub)
+        main.StartErase()
         RemoveHandler DeviceX.EraseStatus, onStatus
+        main.Dispose()
         Assert.True(r.IsBlank)
         Assert.Contains(100S, progress)
     End Sub
 
     <Fact>
-    Public Sub FullEraseOfCompilationDeviceEmptiesIt()
+    Public Sub FullEraseFromAudioCompilationEmptiesWrittenCdRw()
         Dim r As Recorder = Insert("CD-RW")
         r.WriteSession({New WriteTrack(Pcm(2), True)}, True, False)
         Dim track As String = r.Tracks(0).FilePath
-        Using dlg As New frmEraseDisc(New Drive(r), Nothing)
-            dlg.Show()
-            dlg.cboEraseMethod.SelectedIndex = 1
-            dlg.cmdEraseDisc.PerformClick()
-            WaitFor(Function() dlg.IsDisposed OrElse Not dlg.Visible)
+        Using w As New frmAudioCompilation
+            w.Show()
+            Pump(300)
+            Ui.WhenShown(Of frmEraseDisc)(Sub(dlg)
+                                              dlg.cboEraseMethod.SelectedIndex = 1
+                                              dlg.cmdEraseDisc.PerformClick()
+                                          End Sub)
+            w.mnuEraseDisc.PerformClick()
         End Using
         Assert.True(r.IsBlank)
         Assert.False(r.IsClosed)
@@ -168,6 +173,23 @@ Public Class DeviceTests
             Assert.Contains("Media Type: BD-RE(Blu-Ray)", Lines(dlg.tvwDiscInfo.Nodes))
         End Using
         Assert.False(r.TrayOpen)
+    End Sub
+
+    <Fact>
+    Public Sub EjectAndCloseTrayFromDataCompilationReachItsWindow()
+        Dim r As Recorder = Insert("CD-RW")
+        Using compilation As New frmDataCompilation
+            compilation.Show()
+            WaitFor(Function() compilation.sbrInDrive.Text.Contains("CD-RW"))
+            compilation.mnuEjectDisc.PerformClick()
+            Assert.True(r.TrayOpen)
+            WaitFor(Function() Not compilation.sbrInDrive.Text.Contains("CD-RW"))
+            Assert.Contains("No Disc", compilation.sbrInDrive.Text)
+            compilation.mnuCloseTray.PerformClick()
+            Assert.False(r.TrayOpen)
+            WaitFor(Function() compilation.sbrInDrive.Text.Contains("CD-RW"))
+            Assert.Contains("CD-RW", compilation.sbrInDrive.Text)
+        End Using
     End Sub
 
     <Fact>

@@ -95,20 +95,25 @@ Public Class NetTests
         Dim silent As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         silent.Start()
         Environment.SetEnvironmentVariable("CDBXP_WEB_URL", "http://127.0.0.1:" & CType(silent.LocalEndpoint, Net.IPEndPoint).Port & "/")
+        Dim keptOpen As Boolean
+        Ui.WhenShown(Of frmErrorReport)(
+            Sub(f)
+                f.cmdSendReport.PerformClick()
+                Ui.AnswerMessageBox(m_Boxes, DialogResult.No)
+                f.cmdIgnore.PerformClick()
+                ' Only a dialog still open after "No" is found by this second look.
+                Ui.WhenShown(Of frmErrorReport)(Sub(f2)
+                                                    keptOpen = True
+                                                    Ui.AnswerMessageBox(m_Boxes, DialogResult.Yes)
+                                                    f2.cmdAbort.PerformClick()
+                                                End Sub, 2000)
+            End Sub)
         Try
-            Dim form As New frmErrorReport(New InvalidOperationException("tray stuck"))
-            form.Show()
-            form.cmdSendReport.PerformClick()
-            Ui.AnswerMessageBox(m_Boxes, DialogResult.No)
-            form.cmdIgnore.PerformClick()
-            Ui.Pump()
-            Assert.Contains("still in progress", m_Boxes.Single())
-            Assert.True(form.Visible)
-
-            Ui.AnswerMessageBox(m_Boxes, DialogResult.Yes)
-            form.cmdAbort.PerformClick()
-            Assert.Equal(DialogResult.Abort, form.DialogResult)
-            Assert.False(form.Visible)
+            Using form As New frmErrorReport(New InvalidOperationException("tray stuck"))
+                Assert.Equal(DialogResult.Abort, form.ShowDialog())
+            End Using
+            Assert.True(keptOpen)
+            Assert.Contains("still in progress", m_Boxes(0))
         Finally
             silent.Stop()
         End Try

@@ -14,7 +14,7 @@ Public Class OptionsTests
 
     Private Shared Sub WithOptions(ByVal main As mdiMain, ByVal change As Action(Of frmOptions))
         Ui.WhenShown(Of frmOptions)(change)
-        main.tbOptions1.PerformClick()
+        Ui.Click(main.tbOptions1)
     End Sub
 
     <Fact>

@@ -16,9 +16,7 @@ Namespace Un4seen.Bass
     End Enum
 
     Public Enum BASSAttribute
-        BASS_ATTRIB_FREQ = 1
         BASS_ATTRIB_VOL = 2
-        BASS_ATTRIB_PAN = 3
     End Enum
 
     Public Enum BASSActive
@@ -31,8 +29,6 @@ Namespace Un4seen.Bass
     Public Class BASS_CHANNELINFO
         Public freq As Integer
         Public chans As Integer
-        Public flags As BASSFlag
-        Public filename As String
     End Class
 
     Public NotInheritable Class Bass
@@ -50,17 +46,6 @@ Namespace Un4seen.Bass
             Return True
         End Function
 
-        Public Shared Function BASS_Free() As Boolean
-            SyncLock m_Lock
-                For Each c As Channel In m_Channels.Values
-                    c.Source.Dispose()
-                Next
-                m_Channels.Clear()
-            End SyncLock
-            m_Initialised = False
-            Return True
-        End Function
-
         ''' <summary>
         ''' Opens a WAV or MP3 file. Returns 0 when the file cannot be read as audio. Like the real
         ''' library, a stream that is meant to be played needs BASS_Init first; a decoding stream does not.
@@ -71,7 +56,7 @@ Namespace Un4seen.Bass
             If source Is Nothing Then Return 0
             SyncLock m_Lock
                 m_NextHandle += 1
-                m_Channels(m_NextHandle) = New Channel(source, flags, file)
+                m_Channels(m_NextHandle) = New Channel(source, flags)
                 Return m_NextHandle
             End SyncLock
         End Function
@@ -89,7 +74,7 @@ Namespace Un4seen.Bass
         Public Shared Function BASS_ChannelGetInfo(ByVal handle As Integer) As BASS_CHANNELINFO
             Dim c As Channel = GetChannel(handle)
             If c Is Nothing Then Return Nothing
-            Return New BASS_CHANNELINFO With {.freq = c.Source.Frequency, .chans = c.Source.Channels, .flags = c.Flags, .filename = c.FileName}
+            Return New BASS_CHANNELINFO With {.freq = c.Source.Frequency, .chans = c.Source.Channels}
         End Function
 
         ''' <summary>Length in bytes of the 16-bit output.</summary>
@@ -103,12 +88,6 @@ Namespace Un4seen.Bass
             Dim c As Channel = GetChannel(handle)
             If c Is Nothing OrElse pos < 0 Then Return -1
             Return pos / CDbl(c.Source.BytesPerSecond)
-        End Function
-
-        Public Shared Function BASS_ChannelSeconds2Bytes(ByVal handle As Integer, ByVal pos As Double) As Long
-            Dim c As Channel = GetChannel(handle)
-            If c Is Nothing Then Return -1
-            Return c.Align(CLng(pos * c.Source.BytesPerSecond))
         End Function
 
         Public Shared Function BASS_ChannelGetPosition(ByVal handle As Integer) As Long
@@ -155,16 +134,9 @@ Namespace Un4seen.Bass
         Public Shared Function BASS_ChannelGetAttribute(ByVal handle As Integer, ByVal attrib As BASSAttribute, ByRef value As Single) As Boolean
             Dim c As Channel = GetChannel(handle)
             If c Is Nothing Then Return False
-            Select Case attrib
-                Case BASSAttribute.BASS_ATTRIB_VOL : value = c.Volume
-                Case BASSAttribute.BASS_ATTRIB_FREQ : value = c.Source.Frequency
-                Case Else : Return False
-            End Select
+            If attrib <> BASSAttribute.BASS_ATTRIB_VOL Then Return False
+            value = c.Volume
             Return True
-        End Function
-
-        Public Shared Function BASS_ChannelSetAttribute(ByVal handle As Integer, ByVal attrib As BASSAttribute, ByVal value As Single) As Boolean
-            Return BASS_ChannelSlideAttribute(handle, attrib, value, 0)
         End Function
 
         Public Shared Function BASS_ChannelSlideAttribute(ByVal handle As Integer, ByVal attrib As BASSAttribute, ByVal value As Single, ByVal time As Integer) As Boolean
@@ -217,7 +189,6 @@ Namespace Un4seen.Bass
         Private Class Channel
             Public ReadOnly Source As PcmSource
             Public ReadOnly Flags As BASSFlag
-            Public ReadOnly FileName As String
 
             Private m_State As BASSActive = BASSActive.BASS_ACTIVE_STOPPED
             Private m_StartPosition As Long
@@ -228,10 +199,9 @@ Namespace Un4seen.Bass
             Private m_SlideTime As Integer
             Private m_SlideClock As New Stopwatch
 
-            Public Sub New(ByVal source As PcmSource, ByVal flags As BASSFlag, ByVal fileName As String)
+            Public Sub New(ByVal source As PcmSource, ByVal flags As BASSFlag)
                 Me.Source = source
                 Me.Flags = flags
-                Me.FileName = fileName
             End Sub
 
             Public ReadOnly Property IsDecoding As Boolean

@@ -52,6 +52,8 @@ Namespace Un4seen.Bass.AddOn.Tags
                     Dim t As TagLib.Tag = tf.Tag
                     info.title = If(t.Title, "")
                     info.artist = If(t.JoinedPerformers, "")
+                    ' The artist of a WAV file (RIFF INFO "IART") is an album artist to TagLib.
+                    If info.artist = "" Then info.artist = If(t.JoinedAlbumArtists, "")
                     info.album = If(t.Album, "")
                     info.genre = If(t.JoinedGenres, "")
                     info.comment = If(t.Comment, "")

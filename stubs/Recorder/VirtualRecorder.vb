@@ -2,9 +2,8 @@
 ' (RocketDivision.StarBurnX and NMSDVDXLib in this folder) look through, so both see the same disc.
 '
 ' API summary (namespace VirtualRecorder):
-'   Recorder.RootFolder                  folder of all recorders: %CDBXP_RECORDERS%, else
-'                                        <application data>\CDBurnerXP\Recorders.
-'   Recorder.All() / ByLetter("E:") / ByIndex(0)
+'   Recorder.All() / ByLetter("E:")      recorders in the folder %CDBXP_RECORDERS%, else
+'                                        <application data>\CDBurnerXP\Recorders:
 '                                        the recorders: one numbered subfolder each (0, 1, ...); 0 and 1 are
 '                                        made when the root folder does not exist yet. Drive letters E:, F:, ...
 '                                        by number.
@@ -15,7 +14,7 @@
 '                                        DVD+RW, DVD+R DL, DVD-RAM, BD-R, BD-RE, or none). A disc only counts
 '                                        as inserted while the tray is closed.
 '   r.CapacitySectors, r.UsedSectors, r.FreeSectors, r.IsBlank, r.IsClosed, r.SessionCount, r.Tracks,
-'   r.DiscTitle, r.DiscPerformer, r.VolumeLabel, r.WriteSpeedsKB
+'   r.DiscTitle, r.VolumeLabel, r.WriteSpeedsKB
 '                                        the table of contents; Tracks gives TrackEntry (Number, Session,
 '                                        StartLba, Sectors, IsAudio, SectorSize, Title, Performer, FilePath).
 '   r.WriteSession(tracks, closeDisc, simulate, progress, isCancelled, discTitle, discPerformer)
@@ -29,7 +28,8 @@
 '   Recorder.MediaChanged                shared event (sender = the Recorder) raised after an eject, close,
 '                                        write or erase here, and when medium.txt / tray.txt / the disc are
 '                                        changed from outside (checked once a second while anyone listens).
-'                                        It is raised on a worker thread.
+'                                        It is raised on the thread that made the change (a worker thread for
+'                                        changes from outside).
 ' Errors are thrown as RecorderException with a RecorderError code.
 '
 ' Layout of one recorder folder: medium.txt, tray.txt, disc\toc.txt and disc\track01.iso / disc\track02.pcm ...
@@ -133,7 +133,7 @@ Namespace VirtualRecorder
 
 #Region "Recorders"
 
-        Public Shared ReadOnly Property RootFolder As String
+        Private Shared ReadOnly Property RootFolder As String
             Get
                 Dim sFolder As String = Environment.GetEnvironmentVariable("CDBXP_RECORDERS")
                 If String.IsNullOrEmpty(sFolder) Then
@@ -166,10 +166,6 @@ Namespace VirtualRecorder
             End If
             numbers.Sort()
             Return numbers.Select(Function(n) New Recorder(n, Path.Combine(sRoot, n.ToString()))).ToList()
-        End Function
-
-        Public Shared Function ByIndex(index As Integer) As Recorder
-            Return All().FirstOrDefault(Function(r) r.Index = index)
         End Function
 
         ''' <summary>The recorder with this drive letter ("E", "E:" or "E:\"), or Nothing.</summary>
@@ -256,7 +252,7 @@ Namespace VirtualRecorder
             End Select
         End Function
 
-        Public Shared Function MediumName(kind As MediumKind) As String
+        Private Shared Function MediumName(kind As MediumKind) As String
             Select Case kind
                 Case MediumKind.CDR : Return "CD-R"
                 Case MediumKind.CDRW : Return "CD-RW"
@@ -276,12 +272,8 @@ Namespace VirtualRecorder
             Return kind = MediumKind.CDR OrElse kind = MediumKind.CDRW
         End Function
 
-        Public Shared Function IsBD(kind As MediumKind) As Boolean
+        Private Shared Function IsBD(kind As MediumKind) As Boolean
             Return kind = MediumKind.BDR OrElse kind = MediumKind.BDRE
-        End Function
-
-        Public Shared Function IsDVD(kind As MediumKind) As Boolean
-            Return kind <> MediumKind.None AndAlso Not IsCD(kind) AndAlso Not IsBD(kind)
         End Function
 
         Public Shared Function IsRewritable(kind As MediumKind) As Boolean
@@ -423,12 +415,6 @@ Namespace VirtualRecorder
         Public ReadOnly Property DiscTitle As String
             Get
                 Return ReadToc().Title
-            End Get
-        End Property
-
-        Public ReadOnly Property DiscPerformer As String
-            Get
-                Return ReadToc().Performer
             End Get
         End Property
 

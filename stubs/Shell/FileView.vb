@@ -5,11 +5,14 @@ Imports System.ComponentModel
 
 Namespace LogicNP.FileViewControl
 
+    ''' <summary>
+    ''' Details is 0, so a view style never saved shows the detailed list.
+    ''' </summary>
     Public Enum ViewStyles
-        LargeIcons = 0
-        SmallItems = 1
-        List = 2
-        Details = 3
+        Details = 0
+        LargeIcons = 1
+        SmallItems = 2
+        List = 3
         Thumbnails = 4
         Tiles = 5
     End Enum

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Runtime.InteropServices
-Imports System.Text
 Imports DiscUtils.Iso9660
 Imports RocketDivision.StarBurnX
 Imports CDBurnerXP.FileSystems
@@ -360,9 +359,10 @@ Namespace Burning
                 End If
             Catch ex As VirtualRecorder.RecorderException
                 Throw ToComException(ex)
-            Catch ex As IOException
-                ' A source file that is gone or cannot be read.
-                m_LastErrorCode = STARBURN_RESULT_CODES.STARBURN_ERROR_BAD_SECTOR
+            Catch ex As Exception When Not TypeOf ex Is COMException
+                ' A source file that is gone or cannot be read, or a layout the image builder refuses. The
+                ' burn windows expect every failure as a COMException.
+                m_LastErrorCode = STARBURN_RESULT_CODES.STARBURN_ERROR_INVALID_FILE
                 Throw New COMException(ex.Message, ErrorHResult(m_LastErrorCode))
             Finally
                 m_Verifying = False
@@ -453,32 +453,33 @@ Namespace Burning
         End Function
 
         ''' <summary>
-        ''' Reads the written track back and compares every file with its source. Files that differ or are
-        ''' missing end the burn with a VerifyException that lists them.
+        ''' Reads the written track back and compares every file with the same file of the image built
+        ''' again from the sources, so both sides carry the same names whatever the file system made of
+        ''' them. Files that differ or are missing end the burn with a VerifyException that lists them.
         ''' </summary>
         Private Sub VerifyTrack(ByVal recorder As VirtualRecorder.Recorder, ByVal number As Integer)
             m_Verifying = True
             Dim failedFiles As New List(Of String)
             Dim failedDetails As New List(Of String)
-            Dim files As New List(Of KeyValuePair(Of String, IDataFile))
-            ListFiles("\", Me, files)
-            Dim total As Long = Math.Max(1L, files.Sum(Function(f) SizeOf(f.Value)))
-            Dim done As Long = 0
-            Dim started As Date = Now
-            Dim lastPercent As Integer = -1
-            ReportProgress(True, 0, total, started, lastPercent)
-
+            Dim joliet As Boolean = (m_FileSystem <> FileSystem.CDFS_Iso)
             Try
-                Using track As Stream = recorder.OpenTrack(number)
-                    Dim reader As New CDReader(track, m_FileSystem <> FileSystem.CDFS_Iso)
-                    For Each file As KeyValuePair(Of String, IDataFile) In files
+                Using image As Stream = BuildImage(), track As Stream = recorder.OpenTrack(number)
+                    Dim expected As New CDReader(image, joliet)
+                    Dim written As New CDReader(track, joliet)
+                    Dim files As String() = expected.GetFiles("\", "*.*", SearchOption.AllDirectories)
+                    Dim total As Long = Math.Max(1L, files.Sum(Function(f) expected.GetFileLength(f)))
+                    Dim done As Long = 0
+                    Dim started As Date = Now
+                    Dim lastPercent As Integer = -1
+                    ReportProgress(True, 0, total, started, lastPercent)
+                    For Each file As String In files
                         If m_VerifyCancelled Then Exit For
-                        Dim detail As String = CompareFile(reader, file.Key, file.Value)
+                        Dim detail As String = CompareFile(expected, written, file)
                         If detail IsNot Nothing Then
-                            failedFiles.Add(file.Key)
+                            failedFiles.Add(StripVersion(file))
                             failedDetails.Add(detail)
                         End If
-                        done += SizeOf(file.Value)
+                        done += expected.GetFileLength(file)
                         ReportProgress(True, done, total, started, lastPercent)
                     Next
                 End Using
@@ -492,41 +493,22 @@ Namespace Burning
             End If
         End Sub
 
-        Private Sub ListFiles(ByVal prefix As String, ByVal folder As IDataFolder, ByVal files As List(Of KeyValuePair(Of String, IDataFile)))
-            For Each item As IDataFile In folder.Files
-                Dim discPath As String = prefix & DiscName(item.Name)
-                If TypeOf item Is IDataFolder Then
-                    ListFiles(discPath & "\", DirectCast(item, IDataFolder), files)
-                Else
-                    files.Add(New KeyValuePair(Of String, IDataFile)(discPath, item))
-                End If
-            Next
-        End Sub
-
-        ''' <summary>Nothing when the file on the disc equals its source, else what is wrong.</summary>
-        Private Function CompareFile(ByVal reader As CDReader, ByVal discPath As String, ByVal item As IDataFile) As String
-            If Not reader.FileExists(discPath) Then Return "The file is missing on the disc."
-            Dim imported As ImportedEntry = Nothing
-            Using onDisc As Stream = reader.OpenFile(discPath, FileMode.Open, FileAccess.Read)
-                Dim source As Stream
-                If m_Imported.TryGetValue(item, imported) Then
-                    source = OpenImported(imported)
-                Else
-                    source = New FileStream(item.Path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-                End If
-                Using source
-                    If source.Length <> onDisc.Length Then Return "The size on the disc differs from the source."
-                    Dim a(65535) As Byte
-                    Dim b(65535) As Byte
-                    Do
-                        Dim n As Integer = ReadFull(source, a)
-                        If ReadFull(onDisc, b) <> n Then Return "The contents on the disc differ from the source."
-                        If n = 0 Then Exit Do
-                        For i As Integer = 0 To n - 1
-                            If a(i) <> b(i) Then Return "The contents on the disc differ from the source."
-                        Next
-                    Loop
-                End Using
+        ''' <summary>Nothing when the file on the disc equals the one of the image, else what is wrong.</summary>
+        Private Shared Function CompareFile(ByVal expected As CDReader, ByVal written As CDReader, ByVal path As String) As String
+            If Not written.FileExists(path) Then Return "The file is missing on the disc."
+            Using source As Stream = expected.OpenFile(path, FileMode.Open, FileAccess.Read),
+                  onDisc As Stream = written.OpenFile(path, FileMode.Open, FileAccess.Read)
+                If source.Length <> onDisc.Length Then Return "The size on the disc differs from the source."
+                Dim a(65535) As Byte
+                Dim b(65535) As Byte
+                Do
+                    Dim n As Integer = ReadFull(source, a)
+                    If ReadFull(onDisc, b) <> n Then Return "The contents on the disc differ from the source."
+                    If n = 0 Then Exit Do
+                    For i As Integer = 0 To n - 1
+                        If a(i) <> b(i) Then Return "The contents on the disc differ from the source."
+                    Next
+                Loop
             End Using
             Return Nothing
         End Function

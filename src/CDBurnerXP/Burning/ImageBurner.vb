@@ -96,7 +96,8 @@ Namespace Burning
             Catch ex As VirtualRecorder.RecorderException
                 m_LastErrorCode = GenericDataBurner.ResultCodeOf(ex)
                 Throw New COMException(ex.Message, GenericDataBurner.ErrorHResult(m_LastErrorCode))
-            Catch ex As IOException
+            Catch ex As Exception When Not TypeOf ex Is COMException
+                ' The image cannot be read; the burn windows expect every failure as a COMException.
                 m_LastErrorCode = STARBURN_RESULT_CODES.STARBURN_ERROR_INVALID_FILE
                 Throw New COMException(ex.Message, GenericDataBurner.ErrorHResult(m_LastErrorCode))
             End Try
@@ -132,6 +133,9 @@ Namespace Burning
                 End Using
             Catch ex As VirtualRecorder.RecorderException
                 m_LastErrorCode = GenericDataBurner.ResultCodeOf(ex)
+                Throw New COMException(ex.Message, GenericDataBurner.ErrorHResult(m_LastErrorCode))
+            Catch ex As IOException
+                m_LastErrorCode = STARBURN_RESULT_CODES.STARBURN_ERROR_INVALID_FILE
                 Throw New COMException(ex.Message, GenericDataBurner.ErrorHResult(m_LastErrorCode))
             Finally
                 m_Verifying = False

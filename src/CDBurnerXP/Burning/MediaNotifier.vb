@@ -50,11 +50,16 @@ Namespace Burning
             Catch ex As System.IO.IOException
                 ' A disc being written or taken out right now has no label yet.
             End Try
-            ' The recorder reports from its own thread; each window passes the notice on to its own thread.
+            ' The recorder may report from its own thread; each window passes the notice on to its own thread.
+            ' A window that opens or closes meanwhile makes the list or the window refuse: an exception here
+            ' would end the program, and the window is not there to be told anyway.
             If Not m_Enabled Then Return
-            For Each form As BaseForm In Application.OpenForms.OfType(Of BaseForm)().ToList()
-                form.NotifyMediaChange(inserted, label)
-            Next
+            Try
+                For Each form As BaseForm In Application.OpenForms.OfType(Of BaseForm)().ToList()
+                    form.NotifyMediaChange(inserted, label)
+                Next
+            Catch ex As InvalidOperationException
+            End Try
         End Sub
 
     End Class

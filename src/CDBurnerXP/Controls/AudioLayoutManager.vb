@@ -56,20 +56,8 @@ Namespace Controls
             End Set
         End Property
 
-        ''' <summary>
-        ''' The columns of the list, in their order, each with the text it shows for a track. The
-        ''' first column is the one the list edits in place: the track's CD-Text title.
-        ''' </summary>
-        Private Shared ReadOnly Columns As KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String))() = {
-            New KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String))(UIText.ColTitle, Function(t, i) t.Title),
-            New KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String))(UIText.ColTrackNr, Function(t, i) (i + 1).ToString()),
-            New KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String))(UIText.ColArtist, Function(t, i) t.Artist),
-            New KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String))(UIText.ColDuration, Function(t, i) Utility.TimeSpanSeconds(t.Duration).ToString()),
-            New KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String))(UIText.ColBitrate, Function(t, i) t.Bitrate & " " & Translation(UIText.KBitPerSecond)),
-            New KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String))(UIText.ColType, Function(t, i) t.TypeName),
-            New KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String))(UIText.Album, Function(t, i) t.Album),
-            New KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String))(UIText.TagTrackNr, Function(t, i) t.TagTrackNumber),
-            New KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String))(UIText.FullPath, Function(t, i) t.FileName)}
+        ''' <summary>The columns of the list; the first, edited in place, is the track's CD-Text title.</summary>
+        Private Shared ReadOnly Columns As UIText() = {UIText.ColTitle, UIText.ColTrackNr, UIText.ColArtist, UIText.ColDuration, UIText.ColBitrate, UIText.ColType, UIText.Album, UIText.TagTrackNr, UIText.FullPath}
 
         Private ReadOnly m_Tracks As New List(Of AudioTrack)
         Private WithEvents m_ListView As ManagedAudioListView
@@ -94,8 +82,8 @@ Namespace Controls
                 If value Is Nothing Then Return
                 value.Manager = Me
                 value.Columns.Clear()
-                For Each col As KeyValuePair(Of UIText, Func(Of AudioTrack, Integer, String)) In Columns
-                    value.Columns.Add(Translation(col.Key), If(col.Key = UIText.FullPath, 300, 100))
+                For Each col As UIText In Columns
+                    value.Columns.Add(Translation(col), If(col = UIText.FullPath, 300, 100))
                 Next
                 RefreshList()
             End Set
@@ -210,7 +198,7 @@ Namespace Controls
 
         ''' <summary>
         ''' Moves the selected tracks one place up (-1) or down (1). A selected track at the edge stays,
-        ''' and so do the selected tracks next to it.
+        ''' and so do the selected tracks held up by it. moved holds where the selected tracks now are.
         ''' </summary>
         Public Sub MoveSelected(ByVal offset As Integer)
             Dim selected As List(Of Integer) = SelectedIndices().ToList()
@@ -219,7 +207,7 @@ Namespace Controls
             Dim moved As New List(Of Integer)
             For Each i As Integer In order
                 Dim target As Integer = i + offset
-                If target < 0 OrElse target >= m_Tracks.Count OrElse (selected.Contains(target) AndAlso Not moved.Contains(target)) Then
+                If target < 0 OrElse target >= m_Tracks.Count OrElse moved.Contains(target) Then
                     moved.Add(i)
                     Continue For
                 End If
@@ -250,18 +238,17 @@ Namespace Controls
             If column < 0 OrElse column >= Columns.Length Then Return
             m_SortAscending = Not (column = m_SortColumn AndAlso m_SortAscending)
             m_SortColumn = column
-            Dim indexed As List(Of AudioTrack) = m_Tracks.ToList()
             Dim keyOf As Func(Of AudioTrack, IComparable) =
                 Function(t)
-                    Select Case Columns(column).Key
-                        Case UIText.ColTrackNr : Return indexed.IndexOf(t)
+                    Select Case Columns(column)
+                        Case UIText.ColTrackNr : Return m_Tracks.IndexOf(t)
                         Case UIText.ColDuration : Return t.Duration
                         Case UIText.ColBitrate : Return t.Bitrate
                         Case UIText.TagTrackNr
                             Dim n As Integer
                             Integer.TryParse(t.TagTrackNumber, n)
                             Return n
-                        Case Else : Return Columns(column).Value(t, 0)
+                        Case Else : Return CellText(t, Columns(column))
                     End Select
                 End Function
             Dim sorted As List(Of AudioTrack) = If(m_SortAscending, m_Tracks.OrderBy(keyOf), m_Tracks.OrderByDescending(keyOf)).ToList()
@@ -364,13 +351,23 @@ Namespace Controls
         End Sub
 
         Friend Function CreateItem(ByVal track As AudioTrack) As ListViewItem
-            Dim index As Integer = m_Tracks.IndexOf(track)
-            Dim item As New ListViewItem(Columns(0).Value(track, index))
-            For c As Integer = 1 To Columns.Length - 1
-                item.SubItems.Add(Columns(c).Value(track, index))
-            Next
+            Dim item As New ListViewItem(Columns.Select(Function(c) CellText(track, c)).ToArray())
             item.ToolTipText = track.FileName
             Return item
+        End Function
+
+        Private Function CellText(ByVal t As AudioTrack, ByVal column As UIText) As String
+            Select Case column
+                Case UIText.ColTrackNr : Return (m_Tracks.IndexOf(t) + 1).ToString()
+                Case UIText.ColArtist : Return t.Artist
+                Case UIText.ColDuration : Return Utility.TimeSpanSeconds(t.Duration).ToString()
+                Case UIText.ColBitrate : Return t.Bitrate & " " & Translation(UIText.KBitPerSecond)
+                Case UIText.ColType : Return t.TypeName
+                Case UIText.Album : Return t.Album
+                Case UIText.TagTrackNr : Return t.TagTrackNumber
+                Case UIText.FullPath : Return t.FileName
+                Case Else : Return t.Title
+            End Select
         End Function
 
         Private Sub m_ListView_AfterLabelEdit(ByVal sender As Object, ByVal e As LabelEditEventArgs) Handles m_ListView.AfterLabelEdit

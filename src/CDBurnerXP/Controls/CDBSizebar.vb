@@ -147,7 +147,8 @@ Namespace Controls
 
             ' The scale below the bar.
             Using b As New SolidBrush(Color.Silver), pen As New Pen(Color.Gray)
-                Dim steps As Integer = 8
+                ' A narrow bar, as in the dropbox, gets fewer marks so that their labels do not overlap.
+                Dim steps As Integer = Math.Max(1, Math.Min(8, area.Width \ 70))
                 For i As Integer = 0 To steps
                     Dim value As Single = MinValue + (MaxValue - MinValue) * i / steps
                     Dim x As Integer = XOf(value, area)

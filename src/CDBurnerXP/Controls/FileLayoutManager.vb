@@ -324,6 +324,8 @@ Namespace Controls
                 ' Hidden entries found inside an added folder follow the system's setting; what the user
                 ' picked by name is always added.
                 If Not chosen AndAlso IsHidden(info) Then Exit Sub
+                ' Links to folders inside an added folder are not followed, since they may lead back up.
+                If Not chosen AndAlso (info.Attributes And FileAttributes.ReparsePoint) <> 0 Then Exit Sub
                 Dim folder As DataFolder = TryCast(FindByName(target, name), DataFolder)
                 If folder Is Nothing Then
                     RemoveByName(target, name)
@@ -540,23 +542,28 @@ Namespace Controls
         Public Sub UpdateDataLayout()
             Dim tooBig As New List(Of String)
             m_FilterPatterns = FileFilter.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(p) p.Trim()).Where(Function(p) p <> "").ToArray()
-            UpdateFolder(m_DataImage, tooBig)
+            Dim changed As Boolean = UpdateFolder(m_DataImage, tooBig)
             RefreshViews()
-            OnCompilationChanged(True, True)
+            ' A layout that matched the disk keeps its saved state.
+            OnCompilationChanged(IsUnsaved OrElse changed, True)
         End Sub
 
-        Private Sub UpdateFolder(ByVal folder As IDataFolder, ByVal tooBig As List(Of String))
+        Private Function UpdateFolder(ByVal folder As IDataFolder, ByVal tooBig As List(Of String)) As Boolean
+            Dim changed As Boolean = False
             Dim items As List(Of IDataFile) = ItemsOf(folder)
             For Each item As IDataFile In items.ToList()
                 If TypeOf item Is DataFolder Then
-                    UpdateFolder(DirectCast(item, IDataFolder), tooBig)
+                    changed = UpdateFolder(DirectCast(item, IDataFolder), tooBig) OrElse changed
                 ElseIf TypeOf item Is DataFile AndAlso item.Path <> "" Then
+                    Dim file As DataFile = DirectCast(item, DataFile)
                     Dim info As New FileInfo(item.Path)
-                    If info.Exists Then
-                        DirectCast(item, DataFile).Size = info.Length
-                        DirectCast(item, DataFile).Modified = info.LastWriteTime
-                    Else
+                    If Not info.Exists Then
                         items.Remove(item)
+                        changed = True
+                    ElseIf file.Size <> info.Length OrElse file.Modified <> info.LastWriteTime Then
+                        file.Size = info.Length
+                        file.Modified = info.LastWriteTime
+                        changed = True
                     End If
                 End If
             Next
@@ -565,13 +572,18 @@ Namespace Controls
             If dataFolder IsNot Nothing AndAlso dataFolder.Path <> "" AndAlso Directory.Exists(dataFolder.Path) Then
                 Try
                     For Each entry As FileSystemInfo In New DirectoryInfo(dataFolder.Path).GetFileSystemInfos()
-                        If FindByName(folder, entry.Name) Is Nothing Then AddEntry(folder, entry.FullName, tooBig, False)
+                        If FindByName(folder, entry.Name) Is Nothing Then
+                            Dim count As Integer = items.Count
+                            AddEntry(folder, entry.FullName, tooBig, False)
+                            changed = changed OrElse items.Count <> count
+                        End If
                     Next
                 Catch ex As UnauthorizedAccessException
                 Catch ex As IOException
                 End Try
             End If
-        End Sub
+            Return changed
+        End Function
 
         Public Sub UpdateRootIcon()
             If m_TreeView Is Nothing OrElse m_TreeView.Nodes.Count = 0 Then Exit Sub

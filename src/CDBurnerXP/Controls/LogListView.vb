@@ -31,6 +31,12 @@ Namespace Controls
             Columns(1).Text = EventColHeader
         End Sub
 
+        Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
+            MyBase.OnSizeChanged(e)
+            ' The event column takes the rest of the width, leaving room for the scroll bar.
+            If Columns.Count > 1 Then Columns(1).Width = Math.Max(100, ClientSize.Width - Columns(0).Width - SystemInformation.VerticalScrollBarWidth)
+        End Sub
+
         Public Sub AddItem(ByVal type As LogType, ByVal text As String)
             Dim item As New ListViewItem(DateTime.Now.ToLongTimeString())
             item.SubItems.Add(text)

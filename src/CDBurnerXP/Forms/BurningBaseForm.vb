@@ -45,6 +45,8 @@ Namespace Forms
         ' The drive of the running burn, so that only the progress of this window's burner is shown.
         Private m_BurnDrive As Drive
         Private m_WorkTitle As String
+        ' The media notifier is paused while this window changes the disc, and resumed afterwards.
+        Private m_NotifierPaused As Boolean
 
         Public Sub New()
             tabBurnTabs = New TabControl
@@ -229,7 +231,7 @@ Namespace Forms
             Animation.FirstFrame = 0
             Animation.ShowFrame(0)
             lblStatus.Text = RM.GetString("Status: Error")
-            lvwStatus.AddItem(LogListView.LogType.Warning, message)
+            lvwStatus.AddItem(LogListView.LogType.Warning, If(errorCode = STARBURN_RESULT_CODES.STARBURN_RESULT_SUCCEED, message, String.Format("{0} ({1})", message, errorCode)))
             If logging AndAlso exception IsNot Nothing Then CDBurnerXP.IO.Debug.LogError(exception)
 
             If shutdown Then
@@ -266,6 +268,10 @@ Namespace Forms
             prgProgress.ShowMarquee = False
             prgProgress.Value = 0
             lblRemaining.Text = String.Format(RM.GetString("Time Remaining (hh:mm:ss): {0}"), "")
+            If m_NotifierPaused Then
+                m_NotifierPaused = False
+                MediaNotifier.Enabled = True
+            End If
             ActivateControls(True)
         End Sub
 
@@ -275,6 +281,11 @@ Namespace Forms
 
         ''' <summary>Locks the options and shows the progress tab while the work runs.</summary>
         Protected Sub PrepareUiForWork()
+            ' The window's own writing and ejecting must not reach the windows as a changed disc.
+            If Not m_NotifierPaused AndAlso MediaNotifier.Enabled Then
+                m_NotifierPaused = True
+                MediaNotifier.Enabled = False
+            End If
             ActivateControls(False)
             cmdCancel.Enabled = True
             tabBurnTabs.SelectedTab = tabBurnProgress

@@ -83,13 +83,13 @@ Namespace IO
 
         ''' <summary>
         ''' A 16-bit 44.1 kHz stereo WAV header, with a LIST/INFO chunk for title (INAM), artist (IART) and
-        ''' album (IPRD) in front of the samples.
+        ''' album (DIRC, where the tag reader looks for it) in front of the samples.
         ''' </summary>
         Private Shared Sub WriteWavHeader(ByVal output As Stream, ByVal dataLength As Long, ByVal title As String, ByVal artist As String, ByVal album As String)
             Dim info As New MemoryStream()
             Dim w As New BinaryWriter(info)
             w.Write(Encoding.ASCII.GetBytes("INFO"))
-            For Each pair As KeyValuePair(Of String, String) In {New KeyValuePair(Of String, String)("INAM", title), New KeyValuePair(Of String, String)("IART", artist), New KeyValuePair(Of String, String)("IPRD", album)}
+            For Each pair As KeyValuePair(Of String, String) In {New KeyValuePair(Of String, String)("INAM", title), New KeyValuePair(Of String, String)("IART", artist), New KeyValuePair(Of String, String)("DIRC", album)}
                 If String.IsNullOrEmpty(pair.Value) Then Continue For
                 Dim text As Byte() = Encoding.UTF8.GetBytes(pair.Value & ChrW(0))
                 w.Write(Encoding.ASCII.GetBytes(pair.Key))
