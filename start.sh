@@ -3,6 +3,7 @@
 # Arguments are passed on to the program (a compilation, a disc image or files to add).
 set -euo pipefail
 cd "$(dirname "$0")"
+./printer.sh
 dotnet build src/CDBurnerXPPro.vbproj -o out/app
 dotnet build stubs/WebServer/WebServer.vbproj -o out/webserver
 mkdir -p out/webserver-data/update

@@ -10,10 +10,16 @@ if [ -n "$missing" ]; then
     apt-get update
     DEBIAN_FRONTEND=noninteractive apt-get install -y $missing
 fi
+./printer.sh
 dotnet build stubs/WebServer/WebServer.vbproj -o out/webserver
 dotnet build tests/Tests.vbproj -o out/tests
 export MONO_IOMAP=all
 export XDG_CONFIG_HOME="$(mktemp -d)"
 runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -name xunit.console.exe | head -1)
-# A window left open would wait forever; the time limit turns that into a failure.
-timeout 2400 xvfb-run -a mono out/tests/Tests.exe "$runner" -noappdomain -verbose "$@"
+# Each test class runs in a runner of its own: the virtual recorders, the media watcher and the settings are
+# shared state of the process. A window left open would wait forever; the time limit turns that into a failure.
+failed=0
+for class in $(grep -ho "^Public Class [A-Za-z]*Tests" tests/*.vb | awk '{print $3}'); do
+    timeout 600 xvfb-run -a mono out/tests/Tests.exe "$runner" -noappdomain -class "Tests.$class" "$@" || failed=1
+done
+exit $failed

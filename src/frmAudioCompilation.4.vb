@@ -354,4 +354,78 @@ Partial Public Class frmAudioCompilation
 
 #End Region
 
+#Region "Printing"
+
+    Private Sub mnuPrintTrackList_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPrintTrackList.Click
+        PrintTrackList(False)
+    End Sub
+
+    Private Sub mnuPrintTrackListPreview_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPrintTrackListPreview.Click
+        PrintTrackList(True)
+    End Sub
+
+    ''' <summary>The label, then the numbered tracks and the total play time, as many lines to a page as fit.</summary>
+    Private Sub PrintTrackList(ByVal preview As Boolean)
+        Dim lines As List(Of String) = TrackListLines()
+        Dim index As Integer = 0
+        PagePrinter.Print(Me, CompilationLabel(), Sub(pe As Printing.PrintPageEventArgs)
+            Using title As New Font(Me.Font.FontFamily, 14, FontStyle.Bold), text As New Font(Me.Font.FontFamily, 10)
+                pe.Graphics.DrawString(CompilationLabel(), title, Brushes.Black, pe.MarginBounds.Left, pe.MarginBounds.Top)
+                index = DrawLines(pe.Graphics, text, lines, index, pe.MarginBounds.Left, pe.MarginBounds.Top + 40, pe.MarginBounds.Bottom)
+            End Using
+            pe.HasMorePages = index < lines.Count
+        End Sub, Sub() index = 0, preview)
+    End Sub
+
+    Private Sub mnuPrintCover_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPrintCover.Click
+        ' The cover is a 12 cm square for a disc case: the label, the CD-Text title and artist, then the tracks.
+        Dim lines As List(Of String) = TrackListLines()
+        PagePrinter.Print(Me, CompilationLabel(), Sub(pe As Printing.PrintPageEventArgs)
+            Dim box As New Rectangle(pe.MarginBounds.Left, pe.MarginBounds.Top, 472, 472)
+            pe.Graphics.DrawRectangle(Pens.Black, box)
+            Using title As New Font(Me.Font.FontFamily, 14, FontStyle.Bold), text As New Font(Me.Font.FontFamily, 8)
+                pe.Graphics.DrawString(CompilationLabel(), title, Brushes.Black, box.Left + 10, box.Top + 10)
+                Dim cdText As String = String.Join(" - ", New String() {m_AudioLayoutManager.CDTextTitle, m_AudioLayoutManager.CDTextArtist}.Where(Function(t) t <> ""))
+                pe.Graphics.DrawString(cdText, Me.Font, Brushes.Black, box.Left + 10, box.Top + 40)
+                DrawLines(pe.Graphics, text, lines, 0, box.Left + 10, box.Top + 65, box.Bottom - 10)
+            End Using
+            pe.HasMorePages = False
+        End Sub)
+    End Sub
+
+    ''' <summary>The compilation file's name, or the window's name for a compilation not saved yet.</summary>
+    Private Function CompilationLabel() As String
+        If m_CompilationFile <> "" Then Return Path.GetFileNameWithoutExtension(m_CompilationFile)
+        Return RM.GetString("Audio Compilation")
+    End Function
+
+    ''' <summary>"1. Title - Artist   3:25" for each track, then the total play time.</summary>
+    Friend Function TrackListLines() As List(Of String)
+        Dim lines As New List(Of String)
+        Dim tracks As AudioTrack() = m_AudioLayoutManager.Tracks
+        For i As Integer = 0 To tracks.Length - 1
+            Dim name As String = If(String.IsNullOrEmpty(tracks(i).Artist), tracks(i).Title, tracks(i).Title & " - " & tracks(i).Artist)
+            lines.Add(String.Format("{0}. {1}   {2}", i + 1, name, PlayTime(tracks(i).Duration)))
+        Next
+        lines.Add(FormatTranslation("Total play time: {0}", PlayTime(m_AudioLayoutManager.GetTotalLength(False))))
+        Return lines
+    End Function
+
+    Private Shared Function PlayTime(ByVal t As TimeSpan) As String
+        Return String.Format("{0}:{1:00}", CInt(Math.Floor(t.TotalMinutes)), t.Seconds)
+    End Function
+
+    ''' <summary>Draws lines from index on while they fit above bottom; returns the index of the first line left.</summary>
+    Private Shared Function DrawLines(ByVal g As Graphics, ByVal font As Font, ByVal lines As List(Of String), ByVal index As Integer,
+                                      ByVal x As Single, ByVal y As Single, ByVal bottom As Single) As Integer
+        Do While index < lines.Count AndAlso y + font.GetHeight(g) <= bottom
+            g.DrawString(lines(index), font, Brushes.Black, x, y)
+            y += font.GetHeight(g)
+            index += 1
+        Loop
+        Return index
+    End Function
+
+#End Region
+
 End Class

@@ -320,7 +320,7 @@ Partial Public Class frmDataCompilation
     Private Sub mnuPrintCover_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPrintCover.Click
         ' The cover is a 12 cm square for a disc case: the disc name, then the entries of the disc root.
         Dim lines As List(Of String) = m_FileLayoutManager.DataImage.Files.Select(Function(f) If(TypeOf f Is CDBurnerXP.FileSystems.IDataFolder, f.Name & "\", f.Name)).ToList()
-        PrintPages(Sub(pe As Printing.PrintPageEventArgs)
+        PagePrinter.Print(Me, m_FileLayoutManager.LayoutName, Sub(pe As Printing.PrintPageEventArgs)
                        Dim box As New Rectangle(pe.MarginBounds.Left, pe.MarginBounds.Top, 472, 472)
                        pe.Graphics.DrawRectangle(Pens.Black, box)
                        Using title As New Font(Me.Font.FontFamily, 14, FontStyle.Bold), text As New Font(Me.Font.FontFamily, 8)
@@ -341,7 +341,7 @@ Partial Public Class frmDataCompilation
         Dim pictures As New List(Of String)
         CollectPictures(m_FileLayoutManager.DataImage, pictures)
         Dim index As Integer = 0
-        PrintPages(Sub(pe As Printing.PrintPageEventArgs)
+        PagePrinter.Print(Me, m_FileLayoutManager.LayoutName, Sub(pe As Printing.PrintPageEventArgs)
                        Const Cell As Integer = 180
                        Dim area As Rectangle = pe.MarginBounds
                        Dim perRow As Integer = Math.Max(1, area.Width \ Cell)
@@ -375,25 +375,6 @@ Partial Public Class frmDataCompilation
                 pictures.Add(item.Path)
             End If
         Next
-    End Sub
-
-    ''' <summary>
-    ''' Shows the pages in a print preview, from which they can be printed. Without a printer nothing can
-    ''' be laid out, which the user is told.
-    ''' </summary>
-    Private Sub PrintPages(ByVal printPage As Action(Of Printing.PrintPageEventArgs), Optional ByVal restart As Action = Nothing)
-        If Printing.PrinterSettings.InstalledPrinters.Count = 0 Then
-            CDBurnerXP.Forms.MessageBox.Show(MsgBoxOwner, RM.GetString("No printer is installed."), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Exit Sub
-        End If
-        Using doc As New Printing.PrintDocument, preview As New PrintPreviewDialog
-            doc.DocumentName = m_FileLayoutManager.LayoutName
-            AddHandler doc.PrintPage, Sub(s, pe) printPage(pe)
-            ' The preview lays the pages out again before printing them, so paging starts over each time.
-            If restart IsNot Nothing Then AddHandler doc.BeginPrint, Sub(s, pe) restart()
-            preview.Document = doc
-            preview.ShowDialog(Me)
-        End Using
     End Sub
 
 #End Region

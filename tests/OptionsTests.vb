@@ -59,6 +59,8 @@ Public Class OptionsTests
             Assert.True(main.ntyMain.Visible)
             main.cmnuClose.PerformClick()
         Finally
+            ApplicationSettings.AppLanguage = "en-US"
+            ApplicationSettings.ExitToNotify = False
             Directory.Delete(german)
         End Try
     End Sub

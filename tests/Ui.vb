@@ -17,6 +17,12 @@ Public Module Ui
         Next
         m_Watchers.Clear()
         m_Failure = Nothing
+        ' The main window sets the thread's language from the settings; each test starts in the same one.
+        Threading.Thread.CurrentThread.CurrentUICulture = Globalization.CultureInfo.InvariantCulture
+        ' Windows an earlier test left open (with their timers) must not act during this one.
+        For Each leftOver As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            leftOver.Dispose()
+        Next
     End Sub
 
     ''' <summary>Reports a check that failed inside a window's action.</summary>

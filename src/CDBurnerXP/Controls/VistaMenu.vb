@@ -46,7 +46,9 @@ Namespace Controls
             Dim item As MenuItem = CType(sender, MenuItem)
             Dim selected As Boolean = (e.State And DrawItemState.Selected) = DrawItemState.Selected
             e.Graphics.FillRectangle(If(selected, SystemBrushes.Highlight, SystemBrushes.Menu), e.Bounds)
-            Dim image As Image = m_Images(item)
+            ' A window's menu merged into the main window's menu is a copy of the items, without an entry here.
+            Dim image As Image = Nothing
+            m_Images.TryGetValue(item, image)
             If image IsNot Nothing Then e.Graphics.DrawImage(image, e.Bounds.Left + 3, e.Bounds.Top + (e.Bounds.Height - 16) \ 2, 16, 16)
             Dim color As Color = If(Not item.Enabled, SystemColors.GrayText, If(selected, SystemColors.HighlightText, SystemColors.MenuText))
             Dim textBounds As New Rectangle(e.Bounds.Left + 24, e.Bounds.Top, e.Bounds.Width - 24, e.Bounds.Height)
