@@ -246,14 +246,7 @@ Public Class frmCDDVDCopy
     End Sub
 
     Private Sub OnVerifyStarted()
-        m_Status = Status.Verifying
-        Animation.FirstFrame = 124
-        Animation.LastFrame = 143
-        Animation.Delay = 90
-        Animation.Pause = 180
-        Animation.StartAnimation()
-        lblStatus.Text = RM.GetString("Status: Verifying data")
-        lvwStatus.AddItem(LogListView.LogType.Info, RM.GetString("Verification started"))
+        ShowVerifyStarted()
     End Sub
 
     Private Sub ShowVerifyProgress(ByVal percent As Integer, ByVal secondsRemaining As Integer)

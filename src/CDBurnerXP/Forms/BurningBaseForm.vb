@@ -405,16 +405,9 @@ Namespace Forms
             m_ElapsedTime = Now
             If verifying Then
                 If m_Status <> Status.Verifying Then
-                    m_Status = Status.Verifying
                     ' From now on Cancel stops the verification only; a cancel already asked for stays.
                     If cmdCancel.Tag IsNot Nothing Then cmdCancel.Tag = "Verify"
-                    Animation.FirstFrame = 124
-                    Animation.LastFrame = 143
-                    Animation.Delay = 90
-                    Animation.Pause = 180
-                    Animation.StartAnimation()
-                    lblStatus.Text = RM.GetString("Status: Verifying data")
-                    lvwStatus.AddItem(LogListView.LogType.Info, RM.GetString("Verification started"))
+                    ShowVerifyStarted()
                 End If
                 SetTitle(String.Format(RM.GetString("{0}% Verifying The Media - [{1}]"), percent, m_WorkTitle))
             Else
@@ -431,6 +424,18 @@ Namespace Forms
             prgProgress.ShowMarquee = False
             prgProgress.Value = Math.Max(0, Math.Min(100, percent))
             SetTimeRemaining(TimeSpan.FromSeconds(secondsRemaining))
+        End Sub
+
+        ''' <summary>Switches status, animation, label and log to the verification.</summary>
+        Protected Sub ShowVerifyStarted()
+            m_Status = Status.Verifying
+            Animation.FirstFrame = 124
+            Animation.LastFrame = 143
+            Animation.Delay = 90
+            Animation.Pause = 180
+            Animation.StartAnimation()
+            lblStatus.Text = RM.GetString("Status: Verifying data")
+            lvwStatus.AddItem(LogListView.LogType.Info, RM.GetString("Verification started"))
         End Sub
 
         ''' <summary>A window stays open while it works; the copy count is kept for the next time.</summary>
