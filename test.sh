@@ -10,6 +10,7 @@ if [ -n "$missing" ]; then
     apt-get update
     DEBIAN_FRONTEND=noninteractive apt-get install -y $missing
 fi
+./printer.sh
 dotnet build stubs/WebServer/WebServer.vbproj -o out/webserver
 dotnet build tests/Tests.vbproj -o out/tests
 export MONO_IOMAP=all

@@ -55,7 +55,7 @@ Public Class frmCDDVDImageFromFloppy
         Me.cmdCancel.Text = BaseForm.RM.GetString("Cancel")
 
         Dim s As String
-        For Each s In Environment.GetLogicalDrives
+        For Each s In ImageTool.LogicalDrives
             If ImageTool.isFloppy(s) Then
                 Me.cboFloppy.Items.Add(New TaggedComboBoxItem(s, s))
             End If

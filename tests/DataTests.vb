@@ -301,6 +301,36 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub FloppyImageIsReadFromTheDriveAndBecomesTheBootImage()
+        Dim drive As String = Path.Combine(m_Folder, "floppy")
+        Directory.CreateDirectory(drive)
+        Dim disk As Byte() = Enumerable.Range(0, 1474560).Select(Function(i) CByte(i Mod 251)).ToArray()
+        File.WriteAllBytes(Path.Combine(drive, "floppy.img"), disk)
+        Dim target As String = Path.Combine(m_Folder, "boot.img")
+        Environment.SetEnvironmentVariable("CDBXP_FLOPPY", drive)
+        Dim form As frmDataCompilation = Open()
+        Ui.WhenShown(Of frmCDDVDBootOptions)(Sub(dlg)
+                                                 Ui.WhenShown(Of frmCDDVDImageFromFloppy)(Sub(floppy)
+                                                                                               Assert.Equal(drive & Path.DirectorySeparatorChar, CType(floppy.cboFloppy.SelectedItem, TaggedComboBoxItem).Name)
+                                                                                               floppy.txtImagePath.Text = target
+                                                                                               Ui.AnswerMessageBox(m_Messages)
+                                                                                               floppy.cmdCreateImage.PerformClick()
+                                                                                               Ui.AnswerMessageBox(m_Messages, DialogResult.Yes)
+                                                                                               floppy.cmdCancel.PerformClick()
+                                                                                           End Sub)
+                                                 dlg.cmdCreateFloppyImage.PerformClick()
+                                                 dlg.chkBootable.Checked = True
+                                                 dlg.cmdOk.PerformClick()
+                                             End Sub)
+        form.mnuBootOptions.PerformClick()
+        Environment.SetEnvironmentVariable("CDBXP_FLOPPY", Nothing)
+        Assert.Equal({"Extracting floppy image was successfully completed.", "Do you want to use the image you just created as boot image?"}, m_Messages)
+        Assert.Equal(target, form.m_FileLayoutManager.DataImage.BootImage.FileName)
+        Assert.Equal(disk, File.ReadAllBytes(target))
+        CloseWithoutSaving(form)
+    End Sub
+
+    <Fact>
     Public Sub OnlyAudioFilesOfferTheIsoFileSystem()
         File.WriteAllBytes(Source("song.mp3"), New Byte(1000) {})
         Dim form As frmDataCompilation = Open()

@@ -120,8 +120,14 @@ Namespace Forms
 
 #Region "Floppy images"
 
+        ''' <summary>The roots of all drives: the machine's own and the floppy drive stand-in's.</summary>
+        Public Function LogicalDrives() As String()
+            Return Environment.GetLogicalDrives().Concat({Floppy.FloppyDrive.Root()}).ToArray()
+        End Function
+
         ''' <summary>True when root is the root of a removable drive (a floppy, a memory card, a stick).</summary>
         Public Function isFloppy(ByVal root As String) As Boolean
+            If Floppy.FloppyDrive.ImageOf(root) IsNot Nothing Then Return True
             Try
                 Return New DriveInfo(root).DriveType = DriveType.Removable
             Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is IOException
@@ -134,16 +140,18 @@ Namespace Forms
         ''' ExtractDone at the end, or ExtractCancelled (with the file closed) when CancelExtract was set.
         ''' </summary>
         Public Sub ReadImageFromFloppyDevice(ByVal root As String, ByVal targetFile As String)
+            Dim device As String = DeviceOf(root)
             Dim total As Long = FloppySize
             Try
-                total = Math.Max(FloppySize, New DriveInfo(root).TotalSize)
-            Catch ex As IOException
+                ' An image file has the disk's size; a device file has no length of its own.
+                total = If(File.Exists(device) AndAlso New FileInfo(device).Length > 0, New FileInfo(device).Length, Math.Max(FloppySize, New DriveInfo(root).TotalSize))
+            Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is IOException
             End Try
 
             Dim cancelled As Boolean = False
             ' One floppy track (18 sectors of 512 bytes) per read.
             Dim buffer(9215) As Byte
-            Using source As New FileStream(DeviceOf(root), FileMode.Open, FileAccess.Read, FileShare.ReadWrite),
+            Using source As New FileStream(device, FileMode.Open, FileAccess.Read, FileShare.ReadWrite),
                   target As New FileStream(targetFile, FileMode.Create, FileAccess.Write)
                 Dim done As Long = 0
                 Do
@@ -168,10 +176,11 @@ Namespace Forms
         End Sub
 
         ''' <summary>
-        ''' The device behind a drive root: "\\.\A:" on Windows, else the device that /proc/mounts names for
-        ''' the mount point.
+        ''' The device behind a drive root: the image file of the floppy drive stand-in, "\\.\A:" on Windows,
+        ''' else the device that /proc/mounts names for the mount point.
         ''' </summary>
         Private Shared Function DeviceOf(ByVal root As String) As String
+            If Floppy.FloppyDrive.ImageOf(root) IsNot Nothing Then Return Floppy.FloppyDrive.ImageOf(root)
             If Path.DirectorySeparatorChar = "\"c Then Return "\\.\" & root.Substring(0, 2)
             Dim mountPoint As String = If(root.Length > 1, root.TrimEnd("/"c), root)
             For Each line As String In File.ReadAllLines("/proc/mounts")
