@@ -152,6 +152,7 @@ Public Class frmCDDVDImageFromFloppy
     Private Sub ImageTool_ExtractDone() Handles ImageTool.ExtractDone
         CDBurnerXP.Forms.MessageBox.Show(Me, BaseForm.RM.GetString("Extracting floppy image was successfully completed."), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
         m_bUseImageCreated = True
+        _ImagePath = Me.txtImagePath.Text
         Application.DoEvents()
     End Sub
 
@@ -163,6 +164,7 @@ Public Class frmCDDVDImageFromFloppy
         ImageTool.CancelExtract = False
         If System.IO.File.Exists(Me.txtImagePath.Text) Then System.IO.File.Delete(Me.txtImagePath.Text)
         m_bExtractCancelled = True
+        _ImagePath = ""
     End Sub
 
 #End Region

@@ -316,11 +316,12 @@ Public Class DataTests
                                                                                                Ui.AnswerMessageBox(m_Messages)
                                                                                                floppy.cmdCreateImage.PerformClick()
                                                                                                Ui.AnswerMessageBox(m_Messages, DialogResult.Yes)
-                                                                                               floppy.cmdCancel.PerformClick()
+                                                                                               floppy.Close()
                                                                                            End Sub)
                                                  dlg.cmdCreateFloppyImage.PerformClick()
                                                  dlg.chkBootable.Checked = True
                                                  dlg.cmdOk.PerformClick()
+                                                 If dlg.Visible Then dlg.cmdCancel.PerformClick()
                                              End Sub)
         form.mnuBootOptions.PerformClick()
         Environment.SetEnvironmentVariable("CDBXP_FLOPPY", Nothing)
