@@ -343,7 +343,7 @@ Partial Public Class frmAudioCompilation
     Private Sub mnuHelpOnLine_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuHelpOnLine.Click
         ' Without a browser the click does nothing, as on the main toolbar.
         Try
-            Process.Start(Net.WebAddress.Resolve("http://www.help-portal.example/help/"))
+            Process.Start("http://www.help-portal.example/help/")
         Catch
         End Try
     End Sub
