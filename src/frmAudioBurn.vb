@@ -158,14 +158,7 @@ Public Class frmAudioBurn
 
     Private Sub ShowProgress(ByVal percent As Integer)
         If m_Status = Status.Idle Then Return
-        If Animation.FirstFrame <> 1 Then
-            Animation.FirstFrame = 1
-            Animation.LastFrame = 18
-            Animation.Delay = 80
-            Animation.Pause = 50
-            Animation.StartAnimation()
-            lblStatus.Text = BaseForm.RM.GetString("Writing disc...")
-        End If
+        If Animation.FirstFrame <> 1 Then ShowWriteStarted()
         SetTitle(String.Format(BaseForm.RM.GetString("{0}% Writing to disc"), percent))
         prgProgress.ShowMarquee = False
         prgProgress.Value = Math.Max(0, Math.Min(100, percent))

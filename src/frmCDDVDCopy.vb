@@ -207,7 +207,7 @@ Public Class frmCDDVDCopy
         Try
             m_DataBurner.BurnEx(False, False, False)
             If IsChecked(chkVerify) AndAlso Not m_BurningProcessCancelled Then
-                BeginInvoke(New MethodInvoker(AddressOf OnVerifyStarted))
+                BeginInvoke(New MethodInvoker(AddressOf ShowVerifyStarted))
                 m_DataBurner.Verify()
             End If
         Catch ex As COMException
@@ -231,22 +231,13 @@ Public Class frmCDDVDCopy
     Private Sub ShowWriteProgress(ByVal percent As Integer, ByVal secondsRemaining As Integer)
         m_ElapsedTime = Now
         If Animation.FirstFrame <> 1 Then
-            Animation.FirstFrame = 1
-            Animation.LastFrame = 18
-            Animation.Delay = 80
-            Animation.Pause = 50
-            Animation.StartAnimation()
-            lblStatus.Text = RM.GetString("Writing disc...")
+            ShowWriteStarted()
             lvwStatus.AddItem(LogListView.LogType.Info, FormatTranslation("Writing process started at {0}", cdbBS.WriteSpeedDescription))
         End If
         prgProgress.ShowMarquee = False
         prgProgress.Value = percent
         SetTimeRemaining(TimeSpan.FromSeconds(secondsRemaining))
         SetTitle(String.Format(RM.GetString("{0}% Writing to disc"), percent))
-    End Sub
-
-    Private Sub OnVerifyStarted()
-        ShowVerifyStarted()
     End Sub
 
     Private Sub ShowVerifyProgress(ByVal percent As Integer, ByVal secondsRemaining As Integer)

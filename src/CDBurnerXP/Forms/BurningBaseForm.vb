@@ -411,19 +411,22 @@ Namespace Forms
                 End If
                 SetTitle(String.Format(RM.GetString("{0}% Verifying The Media - [{1}]"), percent, m_WorkTitle))
             Else
-                If Animation.FirstFrame <> 1 Then
-                    Animation.FirstFrame = 1
-                    Animation.LastFrame = 18
-                    Animation.Delay = 80
-                    Animation.Pause = 50
-                    Animation.StartAnimation()
-                    lblStatus.Text = RM.GetString("Writing disc...")
-                End If
+                If Animation.FirstFrame <> 1 Then ShowWriteStarted()
                 SetTitle(String.Format(RM.GetString("{0}% Writing to disc"), percent))
             End If
             prgProgress.ShowMarquee = False
             prgProgress.Value = Math.Max(0, Math.Min(100, percent))
             SetTimeRemaining(TimeSpan.FromSeconds(secondsRemaining))
+        End Sub
+
+        ''' <summary>Switches animation and label to the writing.</summary>
+        Protected Sub ShowWriteStarted()
+            Animation.FirstFrame = 1
+            Animation.LastFrame = 18
+            Animation.Delay = 80
+            Animation.Pause = 50
+            Animation.StartAnimation()
+            lblStatus.Text = RM.GetString("Writing disc...")
         End Sub
 
         ''' <summary>Switches status, animation, label and log to the verification.</summary>
