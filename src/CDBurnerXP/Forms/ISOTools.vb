@@ -144,7 +144,8 @@ Namespace Forms
             Dim total As Long = FloppySize
             Try
                 ' An image file has the disk's size; a device file has no length of its own.
-                total = If(File.Exists(device) AndAlso New FileInfo(device).Length > 0, New FileInfo(device).Length, Math.Max(FloppySize, New DriveInfo(root).TotalSize))
+                Dim length As Long = If(File.Exists(device), New FileInfo(device).Length, 0)
+                total = If(length > 0, length, Math.Max(FloppySize, New DriveInfo(root).TotalSize))
             Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is IOException
             End Try
 
@@ -180,7 +181,8 @@ Namespace Forms
         ''' else the device that /proc/mounts names for the mount point.
         ''' </summary>
         Private Shared Function DeviceOf(ByVal root As String) As String
-            If Floppy.FloppyDrive.ImageOf(root) IsNot Nothing Then Return Floppy.FloppyDrive.ImageOf(root)
+            Dim image As String = Floppy.FloppyDrive.ImageOf(root)
+            If image IsNot Nothing Then Return image
             If Path.DirectorySeparatorChar = "\"c Then Return "\\.\" & root.Substring(0, 2)
             Dim mountPoint As String = If(root.Length > 1, root.TrimEnd("/"c), root)
             For Each line As String In File.ReadAllLines("/proc/mounts")
