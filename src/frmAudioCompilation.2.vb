@@ -337,7 +337,7 @@ Partial Public Class frmAudioCompilation
                     Sizebar3.AdditionalWarningText = assuming
                 Else
                     Sizebar3.AdditionalWarningText = String.Empty
-                    Sizebar3.OverDiscValue = device.DiscInfo.AvailableSize / 75
+                    Sizebar3.OverDiscValue = (device.DiscInfo.UsedSize + device.DiscInfo.AvailableSize) / 75
                 End If
 
                 Dim timeUsed As TimeSpan = DiscInfoExtensions.GetAudioDuration(device.DiscInfo, device.DiscInfo.UsedSize)

@@ -390,7 +390,7 @@ Partial Public Class frmAudioCompilation
                 DrawLines(pe.Graphics, text, lines, 0, box.Left + 10, box.Top + 65, box.Bottom - 10)
             End Using
             pe.HasMorePages = False
-        End Sub)
+        End Sub, , False)
     End Sub
 
     ''' <summary>The compilation file's name, or the window's name for a compilation not saved yet.</summary>

@@ -95,8 +95,7 @@ Public Class frmCDDVDConvertISO
         ' Set before the conversion starts so that Cancel and Closing see it.
         isConverting = True
 
-        ' If the conversion fails without being cancelled, no message is shown; the state is still
-        ' reset below.
+        ' A conversion that fails without being cancelled read no image it knows; the user is told.
         If ConvertIso.ConvertImages = True Then
 
             Application.DoEvents()
@@ -110,6 +109,10 @@ Public Class frmCDDVDConvertISO
             Application.DoEvents()
             MessageBox.Show(Me, RM.GetString("ISO file creation was cancelled."), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Application.DoEvents()
+        Else
+            lblStatus.Text = RM.GetString("Status: Idle")
+            Application.DoEvents()
+            MessageBox.Show(Me, String.Format(RM.GetString("The file '{0}' is no disc image that can be converted to ISO."), txtImageFile.Text), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End If
 
         isConverting = False

@@ -333,7 +333,7 @@ Partial Public Class frmDataCompilation
                            Next
                        End Using
                        pe.HasMorePages = False
-                   End Sub)
+                   End Sub, , False)
     End Sub
 
     Private Sub mnuPrintThumbs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPrintThumbs.Click
@@ -364,7 +364,7 @@ Partial Public Class frmDataCompilation
                            y += Cell
                        Loop
                        pe.HasMorePages = index < pictures.Count
-                   End Sub, Sub() index = 0)
+                   End Sub, Sub() index = 0, False)
     End Sub
 
     Private Shared Sub CollectPictures(ByVal folder As CDBurnerXP.FileSystems.IDataFolder, ByVal pictures As List(Of String))

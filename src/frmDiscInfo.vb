@@ -234,9 +234,11 @@ Public Class frmDiscInfo
 
             ' With no media, the tree is rebuilt with only the drive and disc nodes, dropping the
             ' status and type rows added above. The cursor and button are restored here because
-            ' this exit skips the code at the end. The pie values keep whatever the last refresh
-            ' set.
+            ' this exit skips the code at the end. The pie is emptied, so that it shows no figures
+            ' of the disc before.
             Case NMSDVDXLib.eMediaTypeX.eMediaTypeNoMedia
+                FreeSpace.PieValue = 0
+                UsedSpace.PieValue = 0
                 tnRoot.Nodes.Clear()
                 tnDiscNode.Nodes.Clear()
                 tnRoot.Nodes.Add(tnDiscNode)

@@ -166,6 +166,31 @@ Public Class AudioTests
     End Sub
 
     <Fact>
+    Public Sub AClickThatSelectsATrackOpensNoTitleEditorAndARightPressEndsOne()
+        Dim w As frmAudioCompilation = NewWindow()
+        w.AddToCompilation({Wav("1.wav", 0.2, title:="Alpha"), Wav("2.wav", 0.2, title:="Bravo")}, -1)
+        w.olvTracks.SelectedIndices.Clear()
+        ' Mono's list takes the mouse in a row control of its own, which selects the row and raises the list's events.
+        Dim rows As Control = DirectCast(GetType(ListView).GetField("item_control", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(w.olvTracks), Control)
+        Dim at As Point = w.olvTracks.Items(1).Bounds.Location - CType(rows.Location, Size) + New Size(4, 4)
+        ' The list reads the pointer's position, the row control the message's.
+        Cursor.Position = rows.PointToScreen(at)
+        Dim send = Sub(msg As Integer, button As Integer) GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(rows, {Message.Create(rows.Handle, msg, New IntPtr(button), New IntPtr(at.Y << 16 Or at.X))})
+        Dim click = Sub()
+                        send(&H201, 1)
+                        send(&H202, 0)
+                    End Sub
+        click()
+        Assert.Equal({1}, w.olvTracks.SelectedIndices.Cast(Of Integer)().ToArray())
+        Assert.False(w.olvTracks.LabelEdit)
+        click()
+        Assert.True(w.olvTracks.LabelEdit)
+        ' The right button's release opens the track menu, which must find no edit open.
+        send(&H204, 2)
+        Assert.False(w.olvTracks.LabelEdit)
+    End Sub
+
+    <Fact>
     Public Sub PlayingATrackRunsTheClockAndPausesAndSeeks()
         Dim w As frmAudioCompilation = NewWindow()
         w.AddToCompilation({Wav("song.wav", 4, title:="Alpha", artist:="Ann")}, -1)
@@ -245,8 +270,9 @@ Public Class AudioTests
     Public Sub CopyingAnAudioDiscRipsItsTracksAndBurnsThemToABlankDisc()
         Dim r As Recorder = InsertCD()
         Dim w As frmAudioCompilation = NewWindow()
-        w.AddToCompilation({Wav("a.wav", 1.5, title:="Alpha"), Wav("b.wav", 1, title:="Bravo")}, -1)
+        w.AddToCompilation({Wav("a.wav", 1.5, title:="Alpha", artist:="Singer 1"), Wav("b.wav", 1, title:="Bravo")}, -1)
         w.m_AudioLayoutManager.CDTextTitle = "Original"
+        w.m_AudioLayoutManager.CDTextArtist = "Source Artist"
         BurnWhenShown()
         w.mnuBurnDisc.PerformClick()
         Dim first As Byte()() = r.Tracks.Select(Function(t) File.ReadAllBytes(t.FilePath)).ToArray()
@@ -259,6 +285,7 @@ Public Class AudioTests
         Assert.Equal({"Alpha", "Bravo"}, r.Tracks.Select(Function(t) t.Title).ToArray())
         Assert.Equal(first, r.Tracks.Select(Function(t) File.ReadAllBytes(t.FilePath)).ToArray())
         Assert.Equal("Original", r.DiscTitle)
+        Assert.Equal("Source Artist", r.DiscPerformer)
     End Sub
 
     <Fact>

@@ -290,6 +290,9 @@ Public Class BurnTests
         Convert(MakeNrg(iso, 7, "audio.nrg"), Path.Combine(m_Folder, "from-audio.iso"))
         Assert.Contains("audio disc image", m_Messages(2))
         Assert.False(File.Exists(Path.Combine(m_Folder, "from-audio.iso")))
+        File.WriteAllBytes(Path.Combine(m_Folder, "noise.bin"), New Byte(999) {})
+        Convert(Path.Combine(m_Folder, "noise.bin"), Path.Combine(m_Folder, "from-noise.iso"))
+        Assert.Contains("is no disc image", m_Messages(3))
     End Sub
 
     <Fact>

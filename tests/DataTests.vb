@@ -134,8 +134,13 @@ Public Class DataTests
         Raise(form.lvFiles, "OnDragDrop", FileDrop(explorer.GetSelectedPaths()))
         Assert.Contains("readme.txt", Names(form.lvFiles))
 
-        ' Paste adds the files of the clipboard there too.
-        Clipboard.SetDataObject(New DataObject(DataFormats.FileDrop, {Source(Path.Combine("docs", "deep", "note.txt"))}), True)
+        ' Paste adds the files that a file manager copied there too; they reach Mono as file:// text.
+        Dim xclip As New Diagnostics.ProcessStartInfo("xclip", "-selection clipboard -t text/uri-list") With {.UseShellExecute = False, .RedirectStandardInput = True}
+        Using copier As Diagnostics.Process = Diagnostics.Process.Start(xclip)
+            copier.StandardInput.Write(New Uri(Source(Path.Combine("docs", "deep", "note.txt"))).AbsoluteUri & vbLf)
+            copier.StandardInput.Close()
+        End Using
+        Ui.Pump(1000)
         form.cmuiPaste.PerformClick()
         Assert.Contains("note.txt", Names(form.lvFiles))
         CloseWithoutSaving(form)

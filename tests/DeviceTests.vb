@@ -167,6 +167,7 @@ Public Class DeviceTests
             drive.Eject()
             WaitFor(Function() Lines(dlg.tvwDiscInfo.Nodes).Contains("No Media In Drive") AndAlso Not dlg.bgwRefresh.IsBusy)
             Assert.Contains("No Media In Drive", Lines(dlg.tvwDiscInfo.Nodes))
+            Assert.Equal(0.0, dlg.FreeSpace.PieValue + dlg.UsedSpace.PieValue)
             File.WriteAllText(Path.Combine(r.Folder, "medium.txt"), "BD-RE")
             drive.CloseTray()
             WaitFor(Function() Lines(dlg.tvwDiscInfo.Nodes).Contains("Media Type: BD-RE(Blu-Ray)"))

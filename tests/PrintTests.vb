@@ -2,7 +2,7 @@ Imports System.Drawing.Printing
 Imports CDBurnerXP
 Imports CDBurnerXP_Pro
 
-''' <summary>Issue 11: covers, thumbnails and track list in the print preview (under Mono it needs the printer test.sh installs).</summary>
+''' <summary>Issues 11 and 16: covers, thumbnails and track list, printed or in the print preview (under Mono it needs the printer test.sh installs).</summary>
 Public Class PrintTests
     Implements IDisposable
 
@@ -42,18 +42,28 @@ Public Class PrintTests
         Return target
     End Function
 
-    ''' <summary>Clicks a print menu item and lays the pages of its preview out again into bitmaps.</summary>
-    Private Shared Function PreviewPages(item As MenuItem) As Bitmap()
-        Dim pages As Bitmap() = Nothing
-        Ui.WhenShown(Of PrintPreviewDialog)(Sub(dlg)
-            Dim c As New PreviewPrintController
-            dlg.Document.PrintController = c : dlg.Document.Print()
-            pages = c.GetPreviewPageInfo().Select(Function(p) CType(p.Image, Bitmap)).ToArray()
-            dlg.Close()
+    ''' <summary>
+    ''' Clicks a print menu item and lays its pages out again into bitmaps, from the print preview or, for the
+    ''' commands that print, from the print dialog answered with OK.
+    ''' </summary>
+    Private Shared Function PrintedPages(item As MenuItem, Optional preview As Boolean = False) As Bitmap()
+        Dim c As New PreviewPrintController
+        Ui.WhenShown(Of Form)(Function(f) TypeOf f Is PrintPreviewDialog OrElse f.GetType().Name = "DialogForm", Sub(dlg)
+            Assert.Equal(preview, TypeOf dlg Is PrintPreviewDialog)
+            If preview Then
+                DirectCast(dlg, PrintPreviewDialog).Document.PrintController = c
+                DirectCast(dlg, PrintPreviewDialog).Document.Print()
+                dlg.Close()
+            Else
+                ' Mono's print dialog is a form of its own; the document prints through the controller set here.
+                Dim owner As Object = dlg.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg)
+                DirectCast(owner, PrintDialog).Document.PrintController = c
+                dlg.DialogResult = DialogResult.OK
+            End If
         End Sub)
         item.PerformClick()
         Ui.ThrowFailure()
-        Return pages
+        Return c.GetPreviewPageInfo().Select(Function(p) CType(p.Image, Bitmap)).ToArray()
     End Function
 
     ''' <summary>Counts runs of pixel rows with dark pixels in the area.</summary>
@@ -75,10 +85,10 @@ Public Class PrintTests
         w.m_AudioLayoutManager.CDTextTitle = "Summer"
 
         Assert.Equal({"1. Alpha   0:01", "2. Bravo - Ann   0:02", "3. Charlie   0:03", "Total play time: 0:06"}, w.TrackListLines())
-        Dim page As Bitmap = PreviewPages(w.mnuPrintTrackListPreview).Single()
+        Dim page As Bitmap = PrintedPages(w.mnuPrintTrackListPreview, True).Single()
         ' The label, three tracks and the total; on the cover, inside the case's frame, the CD-Text as well.
         Assert.Equal(5, TextLines(page, New Rectangle(0, 0, page.Width, page.Height)))
-        Assert.Equal(6, TextLines(PreviewPages(w.mnuPrintCover).Single(), New Rectangle(105, 105, 400, 460)))
+        Assert.Equal(6, TextLines(PrintedPages(w.mnuPrintCover).Single(), New Rectangle(105, 105, 400, 460)))
     End Sub
 
     <Fact>
@@ -93,8 +103,8 @@ Public Class PrintTests
         Ui.Pump(1000)
 
         ' Inside the case's frame: the label and the two entries.
-        Assert.Equal(3, TextLines(PreviewPages(w.mnuPrintCover).Single(), New Rectangle(105, 105, 400, 460)))
-        Dim thumbs As Bitmap = PreviewPages(w.mnuPrintThumbs).Single()
+        Assert.Equal(3, TextLines(PrintedPages(w.mnuPrintCover).Single(), New Rectangle(105, 105, 400, 460)))
+        Dim thumbs As Bitmap = PrintedPages(w.mnuPrintThumbs).Single()
         Assert.Equal(Color.Red.ToArgb(), thumbs.GetPixel(150, 150).ToArgb())
         ' The picture's name below it.
         Assert.Equal(1, TextLines(thumbs, New Rectangle(100, 100, 627, 180)))

@@ -8,6 +8,7 @@ Namespace Un4seen.Bass.AddOn.Tags
         Public title As String = String.Empty
         Public artist As String = String.Empty
         Public album As String = String.Empty
+        Public albumartist As String = String.Empty
         Public year As String = String.Empty
         Public genre As String = String.Empty
         Public comment As String = String.Empty
@@ -55,6 +56,7 @@ Namespace Un4seen.Bass.AddOn.Tags
                     ' The artist of a WAV file (RIFF INFO "IART") is an album artist to TagLib.
                     If info.artist = "" Then info.artist = If(t.JoinedAlbumArtists, "")
                     info.album = If(t.Album, "")
+                    info.albumartist = If(t.JoinedAlbumArtists, "")
                     info.genre = If(t.JoinedGenres, "")
                     info.comment = If(t.Comment, "")
                     If t.Year > 0 Then info.year = t.Year.ToString()

@@ -14,7 +14,7 @@
 '                                        DVD+RW, DVD+R DL, DVD-RAM, BD-R, BD-RE, or none). A disc only counts
 '                                        as inserted while the tray is closed.
 '   r.CapacitySectors, r.UsedSectors, r.FreeSectors, r.IsBlank, r.IsClosed, r.SessionCount, r.Tracks,
-'   r.DiscTitle, r.VolumeLabel, r.WriteSpeedsKB
+'   r.DiscTitle, r.DiscPerformer, r.VolumeLabel, r.WriteSpeedsKB
 '                                        the table of contents; Tracks gives TrackEntry (Number, Session,
 '                                        StartLba, Sectors, IsAudio, SectorSize, Title, Performer, FilePath).
 '   r.WriteSession(tracks, closeDisc, simulate, progress, isCancelled, discTitle, discPerformer)
@@ -415,6 +415,12 @@ Namespace VirtualRecorder
         Public ReadOnly Property DiscTitle As String
             Get
                 Return ReadToc().Title
+            End Get
+        End Property
+
+        Public ReadOnly Property DiscPerformer As String
+            Get
+                Return ReadToc().Performer
             End Get
         End Property
 

@@ -169,11 +169,11 @@ Namespace Controls
 
             If added > 0 Then
                 ' With automatic CD-Text (an option), the disc's CD-Text starts out as the album and
-                ' artist of the first tagged track.
+                ' album artist (else artist) of the first tagged track.
                 Dim tagged As AudioTrack = m_Tracks.FirstOrDefault(Function(t) t.Album <> "")
                 If ApplicationSettings.AudioAutoCDText AndAlso tagged IsNot Nothing Then
                     If CDTextTitle = "" Then CDTextTitle = tagged.Album
-                    If CDTextArtist = "" Then CDTextArtist = tagged.Artist
+                    If CDTextArtist = "" Then CDTextArtist = If(tagged.AlbumArtist <> "", tagged.AlbumArtist, tagged.Artist)
                 End If
                 Changed(Enumerable.Range(insertIndex, added))
             End If

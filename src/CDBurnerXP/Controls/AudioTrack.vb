@@ -48,6 +48,7 @@ Namespace Controls
             m_Duration = TimeSpan.FromSeconds(info.duration)
             m_Bitrate = info.bitrate
             m_Album = info.album
+            AlbumArtist = info.albumartist
             m_TagTrackNumber = info.track
             Artist = info.artist
             Title = info.title
@@ -88,6 +89,8 @@ Namespace Controls
                 Return m_Album
             End Get
         End Property
+
+        Public ReadOnly Property AlbumArtist() As String
 
         Public ReadOnly Property TagTrackNumber() As String
             Get

@@ -8,6 +8,9 @@ Namespace Controls
 
         Public Sub New()
             MyBase.New(New NumericUpDown())
+            ' Mono docks the number box before the arrows, so it runs on under them and a right-aligned
+            ' number is hidden; the arrows take their place first.
+            NumericUpDown.Controls.OfType(Of Control)().First(Function(c) Not TypeOf c Is TextBox).SendToBack()
         End Sub
 
         Public ReadOnly Property NumericUpDown As NumericUpDown
@@ -15,6 +18,12 @@ Namespace Controls
                 Return DirectCast(Me.Control, NumericUpDown)
             End Get
         End Property
+
+        ''' <summary>Mono's tool strip lays a hosted control out at its preferred size even when AutoSize is off.</summary>
+        Public Overrides Function GetPreferredSize(ByVal constrainingSize As Size) As Size
+            If AutoSize Then Return MyBase.GetPreferredSize(constrainingSize)
+            Return Size
+        End Function
     End Class
 
 End Namespace

@@ -21,6 +21,8 @@ Namespace Controls
         Private m_Objects As New ArrayList
         Private m_AlternateRowBackColor As Color = Color.Empty
         Private m_UseAlternatingBackColors As Boolean
+        ' Whether the last press came on the row that was already the only selected one.
+        Private m_PressOnSelectedRow As Boolean
 
         Public Sub New()
             MyBase.New()
@@ -157,11 +159,23 @@ Namespace Controls
             End If
         End Sub
 
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            ' Raised before the press selects the row. A press of another button opens no editor and ends
+            ' the edit still open, before the list looks at its rows.
+            Dim item As ListViewItem = Me.GetItemAt(e.X, e.Y)
+            m_PressOnSelectedRow = item IsNot Nothing AndAlso item.Selected AndAlso Me.SelectedIndices.Count = 1
+            If e.Button <> MouseButtons.Left AndAlso Me.LabelEdit Then
+                Me.LabelEdit = False
+                Me.Focus()
+            End If
+            MyBase.OnMouseDown(e)
+        End Sub
+
         Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
             MyBase.OnMouseClick(e)
-            If CellEditActivation = CellEditActivateMode.SingleClick AndAlso e.Button = MouseButtons.Left Then
-                Dim item As ListViewItem = Me.GetItemAt(e.X, e.Y)
-                If item IsNot Nothing AndAlso item.Selected AndAlso Me.SelectedIndices.Count = 1 Then EditSubItem(item, 0)
+            ' The click that selects a row opens no editor; a click on the row already selected does.
+            If CellEditActivation = CellEditActivateMode.SingleClick AndAlso e.Button = MouseButtons.Left AndAlso m_PressOnSelectedRow Then
+                EditSubItem(Me.GetItemAt(e.X, e.Y), 0)
             End If
         End Sub
 

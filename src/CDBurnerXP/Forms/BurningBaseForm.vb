@@ -268,6 +268,7 @@ Namespace Forms
             prgProgress.ShowMarquee = False
             prgProgress.Value = 0
             lblRemaining.Text = String.Format(RM.GetString("Time Remaining (hh:mm:ss): {0}"), "")
+            If m_WorkTitle IsNot Nothing Then Text = m_WorkTitle
             If m_NotifierPaused Then
                 m_NotifierPaused = False
                 MediaNotifier.Enabled = True
@@ -304,7 +305,8 @@ Namespace Forms
 
         Private Sub BurnNextDisc()
             ' The disc just burned must come out, or a disc left open would get the next copy as a new
-            ' session.
+            ' session. The title is the window's own again until the next disc starts.
+            Text = m_WorkTitle
             TryEject(StarBurnDevice)
             lvwStatus.AddItem(LogListView.LogType.Info, RM.GetString("Waiting for the next disc"))
             If MessageBox.Show(Me, RM.GetString("Please insert the next blank disc and click OK."), Application.ProductName, MessageBoxButtons.OKCancel, MessageBoxIcon.Information) <> DialogResult.OK Then

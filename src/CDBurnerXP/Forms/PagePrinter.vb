@@ -5,7 +5,8 @@ Namespace Forms
     ''' <summary>
     ''' Shows the pages a window draws in a print preview, or sends them to a printer chosen in the print
     ''' dialog. Under Mono even the preview lays pages out on the paper of an installed printer, so without
-    ''' one the user is told and nothing is shown; Mono's preview cannot print, its print button does nothing.
+    ''' one the user is told and nothing is shown. Mono's preview cannot print, its print button does nothing,
+    ''' so the commands that print go through the print dialog.
     ''' </summary>
     Public NotInheritable Class PagePrinter
 

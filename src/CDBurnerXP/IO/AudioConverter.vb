@@ -61,7 +61,7 @@ Namespace IO
 
             Using source As Stream = r.OpenTrack(track.Number), output As New FileStream(target, FileMode.Create, FileAccess.Write)
                 Dim length As Long = source.Length
-                WriteWavHeader(output, length, track.Title, track.Performer, r.DiscTitle)
+                WriteWavHeader(output, length, track.Title, track.Performer, r.DiscPerformer, r.DiscTitle)
                 Dim buffer(Recorder.AudioSectorSize * 75 - 1) As Byte
                 Dim done As Long = 0
                 Do
@@ -82,14 +82,14 @@ Namespace IO
         End Function
 
         ''' <summary>
-        ''' A 16-bit 44.1 kHz stereo WAV header, with a LIST/INFO chunk for title (INAM), artist (IART) and
-        ''' album (DIRC, where the tag reader looks for it) in front of the samples.
+        ''' A 16-bit 44.1 kHz stereo WAV header, with a LIST/INFO chunk for title (INAM), artist (ISTR),
+        ''' album artist (IART) and album (DIRC), where the tag reader looks for them, in front of the samples.
         ''' </summary>
-        Private Shared Sub WriteWavHeader(ByVal output As Stream, ByVal dataLength As Long, ByVal title As String, ByVal artist As String, ByVal album As String)
+        Private Shared Sub WriteWavHeader(ByVal output As Stream, ByVal dataLength As Long, ByVal title As String, ByVal artist As String, ByVal albumArtist As String, ByVal album As String)
             Dim info As New MemoryStream()
             Dim w As New BinaryWriter(info)
             w.Write(Encoding.ASCII.GetBytes("INFO"))
-            For Each pair As KeyValuePair(Of String, String) In {New KeyValuePair(Of String, String)("INAM", title), New KeyValuePair(Of String, String)("IART", artist), New KeyValuePair(Of String, String)("DIRC", album)}
+            For Each pair As KeyValuePair(Of String, String) In {New KeyValuePair(Of String, String)("INAM", title), New KeyValuePair(Of String, String)("ISTR", artist), New KeyValuePair(Of String, String)("IART", albumArtist), New KeyValuePair(Of String, String)("DIRC", album)}
                 If String.IsNullOrEmpty(pair.Value) Then Continue For
                 Dim text As Byte() = Encoding.UTF8.GetBytes(pair.Value & ChrW(0))
                 w.Write(Encoding.ASCII.GetBytes(pair.Key))

@@ -14,9 +14,17 @@ Namespace IO
             End Try
         End Function
 
+        ''' <summary>
+        ''' Files copied in a file manager reach Mono as file:// addresses, one a line, and its FileDrop
+        ''' data is then Nothing; the local paths are taken from the text instead.
+        ''' </summary>
         Public Shared Function GetData(ByVal format As String) As Object
             Try
-                Return Clipboard.GetData(format)
+                Dim data As Object = Clipboard.GetData(format)
+                If data Is Nothing AndAlso format = DataFormats.FileDrop AndAlso Clipboard.ContainsText() Then
+                    Return Clipboard.GetText().Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(line) New Uri(line).LocalPath).ToArray()
+                End If
+                Return data
             Catch ex As Exception
                 Return Nothing
             End Try
