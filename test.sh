@@ -7,6 +7,7 @@ command -v mono >/dev/null && [ -d /usr/lib/mono/4.8-api ] || missing="$missing 
 command -v xvfb-run >/dev/null || missing="$missing xvfb"
 command -v xauth >/dev/null || missing="$missing xauth"
 command -v xclip >/dev/null || missing="$missing xclip"
+command -v xdotool >/dev/null || missing="$missing xdotool"
 if [ -n "$missing" ]; then
     apt-get update
     DEBIAN_FRONTEND=noninteractive apt-get install -y $missing

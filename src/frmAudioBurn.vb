@@ -25,6 +25,7 @@ Public Class frmAudioBurn
 
         Me.AcceptButton = Me.cmdStartBurn
         Me.CancelButton = Me.cmdCancel
+        CDBurnerXP.Controls.NumericUpDownToolstrip.DockArrowsFirst(numCopies)
 
         m_LayoutManager = layoutManager
         m_Device = device

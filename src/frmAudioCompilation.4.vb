@@ -104,6 +104,8 @@ Partial Public Class frmAudioCompilation
         ApplicationSettings.AudioPlayerSize = m_AudioPlayer.Size
         ApplicationSettings.AudioPlayerPos = m_AudioPlayer.Location
         m_AudioPlayer.StopAudio()
+        ' The player belongs to this window; Mono closes no owned window with its owner.
+        m_AudioPlayer.Dispose()
     End Sub
 
 #Region "Adding, loading and saving"

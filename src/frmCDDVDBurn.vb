@@ -85,6 +85,7 @@ Public Class frmCDDVDBurn
 
         Me.AcceptButton = Me.cmdStartBurn
         Me.CancelButton = Me.cmdCancel
+        CDBurnerXP.Controls.NumericUpDownToolstrip.DockArrowsFirst(numCopies)
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         m_LayoutManager = layoutManager

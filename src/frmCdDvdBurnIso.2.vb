@@ -12,6 +12,7 @@ Partial Public Class frmCDDVDBurnIso
 
         Me.AcceptButton = Me.cmdStartBurn
         Me.CancelButton = Me.cmdCancel
+        CDBurnerXP.Controls.NumericUpDownToolstrip.DockArrowsFirst(numCopies)
 
         m_strISOFilename = isoFile
         m_DataBurner = New ImageBurner()

@@ -166,13 +166,13 @@ Public Class AudioTests
     End Sub
 
     <Fact>
-    Public Sub AClickThatSelectsATrackOpensNoTitleEditorAndARightPressEndsOne()
+    Public Sub AClickThatSelectsATrackOpensNoTitleEditorAndTheMenuOfARightClickActsOnTheTrackBeingEdited()
         Dim w As frmAudioCompilation = NewWindow()
-        w.AddToCompilation({Wav("1.wav", 0.2, title:="Alpha"), Wav("2.wav", 0.2, title:="Bravo")}, -1)
+        w.AddToCompilation({Wav("1.wav", 0.2, title:="Alpha"), Wav("2.wav", 0.2, title:="Bravo"), Wav("3.wav", 0.2, title:="Charlie")}, -1)
         w.olvTracks.SelectedIndices.Clear()
         ' Mono's list takes the mouse in a row control of its own, which selects the row and raises the list's events.
         Dim rows As Control = DirectCast(GetType(ListView).GetField("item_control", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(w.olvTracks), Control)
-        Dim at As Point = w.olvTracks.Items(1).Bounds.Location - CType(rows.Location, Size) + New Size(4, 4)
+        Dim at As Point = w.olvTracks.Items(2).Bounds.Location - CType(rows.Location, Size) + New Size(4, 4)
         ' The list reads the pointer's position, the row control the message's.
         Cursor.Position = rows.PointToScreen(at)
         Dim send = Sub(msg As Integer, button As Integer) GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(rows, {Message.Create(rows.Handle, msg, New IntPtr(button), New IntPtr(at.Y << 16 Or at.X))})
@@ -181,13 +181,38 @@ Public Class AudioTests
                         send(&H202, 0)
                     End Sub
         click()
-        Assert.Equal({1}, w.olvTracks.SelectedIndices.Cast(Of Integer)().ToArray())
+        Assert.Equal({2}, w.olvTracks.SelectedIndices.Cast(Of Integer)().ToArray())
         Assert.False(w.olvTracks.LabelEdit)
         click()
         Assert.True(w.olvTracks.LabelEdit)
-        ' The right button's release opens the track menu, which must find no edit open.
-        send(&H204, 2)
-        Assert.False(w.olvTracks.LabelEdit)
+
+        ' A right click of the X server beside the title editor, whose press and release Mono finds waiting
+        ' together; in the menu it opens, Move Up, as the menu does it: the menu closes, then the item acts.
+        Dim editorOpen As Boolean = True
+        AddHandler w.cmnuTracks.Popup, Sub()
+                                           editorOpen = rows.Controls.OfType(Of TextBox)().Any(Function(editor) editor.Visible)
+                                           w.BeginInvoke(New MethodInvoker(Sub()
+                                                                               GetType(ContextMenu).GetMethod("Hide", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(w.cmnuTracks, Nothing)
+                                                                               w.cmnuTracksMoveUp.PerformClick()
+                                                                           End Sub))
+                                       End Sub
+        Dim target As Point = rows.PointToScreen(at + New Size(150, 0))
+        Diagnostics.Process.Start("xdotool", String.Format("mousemove {0} {1} click 3", target.X, target.Y)).WaitForExit()
+        Pump(1000)
+        Assert.False(editorOpen)
+        Assert.Equal({"Alpha", "Charlie", "Bravo"}, Titles(w))
+        Assert.Equal({1}, w.olvTracks.SelectedIndices.Cast(Of Integer)().ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub CtrlCInTheTrackListPutsTheTrackFilesOnTheClipboard()
+        Dim w As frmAudioCompilation = NewWindow()
+        Dim song As String = Wav("song.wav", 0.2)
+        w.AddToCompilation({song}, -1)
+        w.olvTracks.Items(0).Selected = True
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(w.olvTracks, {New KeyEventArgs(Keys.Control Or Keys.C)})
+        Assert.True(SafeClipboard.IsDataPresent(DataFormats.FileDrop))
+        Assert.Equal({song}, SafeClipboard.GetData(DataFormats.FileDrop))
     End Sub
 
     <Fact>

@@ -4,8 +4,10 @@ Namespace Controls
 
     ''' <summary>
     ''' One track of an audio compilation: the file it is made from, what its tags say, and the CD-Text
-    ''' that is written for it.
+    ''' that is written for it. Serializable, because Mono's clipboard serializes every format of the data
+    ''' copied, the tracks beside their file list, whenever a program asks what the clipboard holds.
     ''' </summary>
+    <Serializable()> _
     Public Class AudioTrack
 
         ''' <summary>

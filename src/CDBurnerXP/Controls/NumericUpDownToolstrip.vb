@@ -8,9 +8,15 @@ Namespace Controls
 
         Public Sub New()
             MyBase.New(New NumericUpDown())
-            ' Mono docks the number box before the arrows, so it runs on under them and a right-aligned
-            ' number is hidden; the arrows take their place first.
-            NumericUpDown.Controls.OfType(Of Control)().First(Function(c) Not TypeOf c Is TextBox).SendToBack()
+            DockArrowsFirst(NumericUpDown)
+        End Sub
+
+        ''' <summary>
+        ''' Mono docks the number box of a NumericUpDown before the arrows, so it runs on under them and a
+        ''' right-aligned number is hidden; the arrows take their place first.
+        ''' </summary>
+        Public Shared Sub DockArrowsFirst(ByVal box As NumericUpDown)
+            box.Controls.OfType(Of Control)().First(Function(c) Not TypeOf c Is TextBox).SendToBack()
         End Sub
 
         Public ReadOnly Property NumericUpDown As NumericUpDown

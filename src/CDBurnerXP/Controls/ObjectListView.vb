@@ -23,6 +23,7 @@ Namespace Controls
         Private m_UseAlternatingBackColors As Boolean
         ' Whether the last press came on the row that was already the only selected one.
         Private m_PressOnSelectedRow As Boolean
+        Private Const WM_CONTEXTMENU As Integer = &H7B
 
         Public Sub New()
             MyBase.New()
@@ -160,15 +161,28 @@ Namespace Controls
         End Sub
 
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
-            ' Raised before the press selects the row. A press of another button opens no editor and ends
-            ' the edit still open, before the list looks at its rows.
+            ' Raised before the press selects the row. A press of another button opens no editor.
             Dim item As ListViewItem = Me.GetItemAt(e.X, e.Y)
             m_PressOnSelectedRow = item IsNot Nothing AndAlso item.Selected AndAlso Me.SelectedIndices.Count = 1
-            If e.Button <> MouseButtons.Left AndAlso Me.LabelEdit Then
-                Me.LabelEdit = False
-                Me.Focus()
-            End If
+            If e.Button <> MouseButtons.Left Then Me.LabelEdit = False
             MyBase.OnMouseDown(e)
+        End Sub
+
+        ''' <summary>
+        ''' Mono's list takes the focus when a press reaches it, before it handles the press, and so ends an edit
+        ''' still open. Mono handles the waiting messages when an edit ends, the release among them, and the list
+        ''' would take the press only after the release and the menu it opens; so a right press leaves the edit
+        ''' open, and the menu ends it (see WndProc).
+        ''' </summary>
+        Protected Overrides Sub [Select](ByVal directed As Boolean, ByVal forward As Boolean)
+            If Me.LabelEdit AndAlso (Control.MouseButtons And MouseButtons.Right) = MouseButtons.Right Then Return
+            MyBase.Select(directed, forward)
+        End Sub
+
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            ' The right button's release opens the list's menu, which finds no edit open.
+            If m.Msg = WM_CONTEXTMENU Then Me.Focus()
+            MyBase.WndProc(m)
         End Sub
 
         Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
