@@ -391,6 +391,7 @@ Public Class MainToolStrip
                 frm = New frmOptions
                 frm.ShowDialog(Me)
         End Select
+        If frm IsNot Nothing Then frm.Dispose()
 
     End Sub
 

@@ -294,7 +294,11 @@ Partial Public Class frmAudioCompilation
         Catch ex As InvalidOperationException
 
         Catch ex As COMException
-            BeginInvoke(New ErrorRecalcCompilationSizeDelegate(AddressOf ErrorRecalcCompilationSize), New Object() {device, ex})
+            Try
+                BeginInvoke(New ErrorRecalcCompilationSizeDelegate(AddressOf ErrorRecalcCompilationSize), New Object() {device, ex})
+            Catch invokeEx As InvalidOperationException
+
+            End Try
         Finally
             Try
                 BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf FinishRecalcCompilationSize))

@@ -124,6 +124,7 @@ Public Class frmAudioDropBox : Inherits CDBurnerXP.Forms.BaseForm
             graphics.DrawString(m_FreeTwo, Me.Font, textfgBrush, xStart, 60, FormatLTR)
         End If
         textfgBrush.Dispose()
+        FormatLTR.Dispose()
     End Sub
 #End Region
 #End Region

@@ -189,12 +189,8 @@ Public Class frmAudioPlayer
         If e.Data.GetDataPresent("AudioTrack[]") Then
             e.Effect = DragDropEffects.Move
         ElseIf e.Data.GetDataPresent(DataFormats.FileDrop) Then
-            ' Move is preferred when the source allows it. Only the paths are read here.
-            If (e.AllowedEffect And DragDropEffects.Move) = DragDropEffects.Move Then
-                e.Effect = DragDropEffects.Move
-            Else
-                e.Effect = DragDropEffects.Copy
-            End If
+            ' Only the paths are read here, so the files are never moved.
+            e.Effect = DragDropEffects.Copy
         End If
     End Sub
 
@@ -227,12 +223,12 @@ Public Class frmAudioPlayer
         Dim ActiveState As Integer = Bass.BASS_ChannelIsActive(Stream)
         If (ActiveState = 0) Then
             ' StopAudio frees the finished stream and clears IsPlaying before the next entry
-            ' opens.
+            ' opens. An entry that cannot be opened is skipped for the one after it.
             StopAudio()
 
-            If m_Playlist.Count > 0 Then
+            Do While m_Playlist.Count > 0 AndAlso Not IsPlaying
                 PlayAudio(m_Playlist.Pop())
-            End If
+            Loop
             Return
         ElseIf (ActiveState = 3) Then
             Return

@@ -98,12 +98,14 @@ Public Class frmCDDVDBootOptions
     Private Function SetBootOptions() As Boolean
         If chkBootable.Checked = True Then
             ' A fresh BootImage replaces any existing one, so values not set below are left as the
-            ' new object has them.
+            ' new object has them. A file that is refused puts the existing one back.
+            Dim oldBootImage As IBootImage = m_LayoutManager.DataImage.BootImage
             m_LayoutManager.DataImage.BootImage = New BootImage()
             With m_LayoutManager.DataImage.BootImage
                 Try
                     .FileName = txtBootImagePath.Text.Trim
                 Catch ex As System.Runtime.InteropServices.COMException
+                    m_LayoutManager.DataImage.BootImage = oldBootImage
                     MessageBox.Show(Me, RM.GetString("The selected file is not a valid boot image. Please choose a different file and try again." & Environment.NewLine & Environment.NewLine & "For burning bootable ISO images, use the ISO image burning feature of CDBurnerXP."), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
                 End Try
@@ -130,7 +132,9 @@ Public Class frmCDDVDBootOptions
                 m_LayoutManager.UpdateRootIcon()
             End With
         Else
+            If m_LayoutManager.DataImage.BootImage IsNot Nothing Then m_LayoutManager.SetCompilationChanged(True)
             m_LayoutManager.DataImage.BootImage = Nothing
+            m_LayoutManager.UpdateRootIcon()
         End If
         Return True
     End Function

@@ -256,8 +256,8 @@ Public Class frmCDDVDBurn
         ActivateControls(True)
 
         ' Disc-at-once is applied only after ActivateControls, so that optFinalize.Enabled
-        ' reflects the current media.
-        If CDBurnerXP.ApplicationSettings.DataUseDiscAtOnce = True And optFinalize.Enabled = True Then
+        ' reflects the current media. An imported session stays multisession.
+        If CDBurnerXP.ApplicationSettings.DataUseDiscAtOnce = True And optFinalize.Enabled = True And m_DataImage.IsImported = False Then
             optFinalize.Checked = True
         End If
 
@@ -279,10 +279,10 @@ Public Class frmCDDVDBurn
             If TypeOf obj Is CheckBox Then CType(obj, CheckBox).Enabled = enable
         Next
 
-        ' These three stay enabled even while burning. Eject and shutdown are only read after the
-        ' burn finishes, so they can still be changed during it.
+        ' These three stay enabled even while burning, verify only when not simulating. Eject and
+        ' shutdown are only read after the burn finishes, so they can still be changed during it.
         chkEject.Enabled = True
-        chkVerify.Enabled = True
+        chkVerify.Enabled = Not optSimulate.Checked
         chkShutdown.Enabled = True
 
         optFinalize.Enabled = enable
@@ -511,14 +511,10 @@ Public Class frmCDDVDBurn
                     MessageBox.Show(Me, String.Format(BaseForm.RM.GetString("Test burning process is successfully completed at speed {0}"), m_BurnSpeedText) & Environment.NewLine & String.Format(BaseForm.RM.GetString("Total time for operation (hh:mm:ss): {0}"), burnTime.ToString), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
 
-                    ' Eject and shutdown run after every successful real disc. This happens before
-                    ' deciding whether more copies or spanned discs follow.
+                    ' Eject runs after every successful real disc. This happens before deciding
+                    ' whether more copies or spanned discs follow; shutdown waits for the last disc.
                     If chkEject.Checked = True Then
                         TryEject(StarBurnDevice)
-                    End If
-
-                    If chkShutdown.Checked = True Then
-                        ExitWindows.ForceShutdown()
                     End If
 
                     lvwStatus.AddItem(LogListView.LogType.Ok, String.Format(BaseForm.RM.GetString("Burning process is successfully completed at speed {0}"), m_BurnSpeedText))
@@ -530,6 +526,10 @@ Public Class frmCDDVDBurn
                     Dim moreCopies As Boolean = FurtherCopiesRequiredWithError(False)
 
                     If moreCopies = False Then
+                        If chkShutdown.Checked = True Then
+                            ExitWindows.ForceShutdown()
+                        End If
+
                         If m_VerificationCancelled = True Then
                             Dim message As String = String.Format(BaseForm.RM.GetString("Burning process completed at speed {0}, verifying of the disc was cancelled."), m_BurnSpeedText) & Environment.NewLine & String.Format(BaseForm.RM.GetString("Total time for operation (hh:mm:ss): {0}"), burnTime.ToString)
                             TaskDialog.ShowOptionalMessageBox(Me, "DataCompletedVerifyCancelled", Application.ProductName, "", message, eTaskDialogButtons.OK, eSysIcons.Information, System.Windows.Forms.DialogResult.None)

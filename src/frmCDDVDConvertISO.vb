@@ -92,8 +92,10 @@ Public Class frmCDDVDConvertISO
         End If
 
         cmdConvertToISO.Enabled = False
-        ' Set before the conversion starts so that Cancel and Closing see it.
+        ' Set before the conversion starts so that Cancel and Closing see it. A cancel that came
+        ' as an earlier conversion finished does not stop this one.
         isConverting = True
+        ConvertIso.CancelConvert = False
 
         ' A conversion that fails without being cancelled read no image it knows; the user is told.
         If ConvertIso.ConvertImages = True Then

@@ -169,6 +169,7 @@ Public Class frmCDDVDDropBox
         End If
 
         bkgBrush.Dispose()
+        stringFormat.Dispose()
     End Sub
 
 #End Region
@@ -278,6 +279,11 @@ Public Class frmCDDVDDropBox
         Dim selectDropFolderForm As New frmCDDVDSelectDropFolder(m_OwnerForm.tvDirectories)
         selectDropFolderForm.ShowDialog(Me)
         Application.DoEvents()
+        ' A cancelled dialog chose no node and keeps the folder dropped into so far.
+        If selectDropFolderForm.SelectedNode Is Nothing Then
+            selectDropFolderForm.Dispose()
+            Exit Sub
+        End If
         ' An empty path means the root node was chosen.
         m_sDropPath = m_OwnerForm.tvDirectories.GetPath(selectDropFolderForm.SelectedNode)
         Dim dropFolderBitmap
@@ -288,6 +294,7 @@ Public Class frmCDDVDDropBox
             dropFolderBitmap = CDBurnerXP.Controls.FileLayoutManager.FileIcons.Images("?Folder")
             m_sCurrentFolder = selectDropFolderForm.SelectedNode.Text
         End If
+        selectDropFolderForm.Dispose()
         Invalidate()
     End Sub
 

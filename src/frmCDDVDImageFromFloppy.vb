@@ -99,6 +99,8 @@ Public Class frmCDDVDImageFromFloppy
             Return
         End If
 
+        ' Only this run's image is handed back; a run that fails hands back none.
+        m_bUseImageCreated = False
         isExtracting = True
         Me.cmdCreateImage.Enabled = False
         Me.cmdCancel.Enabled = True

@@ -130,6 +130,9 @@ Public Class frmCDDVDImportSession
         ' Clearing first lets a media change rebuild the tree from scratch. The early exits below
         ' leave only one message node.
         Me.tvwSessions.Nodes.Clear()
+        ' A session chosen on the disc before is not on the new tree until it is chosen again.
+        Me.cmdImportSession.Enabled = False
+        Me.cmdImportSession.Text = RM.GetString("Import Session")
 
         If Not Me.device Is Nothing Then
             Me.device.DiscInfo.Refresh()

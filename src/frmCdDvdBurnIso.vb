@@ -292,6 +292,8 @@ Public Class frmCDDVDBurnIso
                 lblStatus.Text = RM.GetString("Aborting write, please wait...")
                 lvwStatus.AddItem(LogListView.LogType.Info, RM.GetString("The writing was cancelled by the user, aborting please wait.."))
                 ' Cancel runs on its own thread so the UI thread does not wait on the cancel call.
+                ' The flag is set here first, so that a burn that ends meanwhile is still cancelled.
+                m_BurningProcessCancelled = True
                 Dim thShutdownThread As New Threading.Thread(AddressOf Me.CancelBurningProcess)
                 thShutdownThread.Start()
             End If
@@ -303,7 +305,6 @@ Public Class frmCDDVDBurnIso
 
     Private Sub CancelBurningProcess()
         ' We stopped the writing process as requested
-        m_BurningProcessCancelled = True
         m_DataBurner.Cancel()
     End Sub
 
@@ -408,10 +409,6 @@ Public Class frmCDDVDBurnIso
                         TryEject(m_DataBurner.Drive)
                     End If
 
-                    If chkShutdown.Checked Then
-                        ExitWindows.ForceShutdown()
-                    End If
-
                     ' Elapsed time is m_ElapsedTime minus the m_StartTime recorded when the burn
                     ' began.
                     Dim elapsedTime As TimeSpan = TimeSpanSeconds(m_ElapsedTime - m_StartTime)
@@ -423,6 +420,10 @@ Public Class frmCDDVDBurnIso
                     ' With more copies pending, the method returns before ResetUiAfterWork, so the
                     ' controls stay in their working state for the next disc.
                     If moreCopiesRequired = False Then
+                        ' Shutdown waits for the last copy.
+                        If chkShutdown.Checked Then
+                            ExitWindows.ForceShutdown()
+                        End If
 
                         TaskDialog.ShowOptionalMessageBox(Me, "IsoCompleted", Application.ProductName, String.Empty, msg, eTaskDialogButtons.OK, eSysIcons.Information, System.Windows.Forms.DialogResult.None)
                     Else

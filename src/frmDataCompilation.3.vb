@@ -459,7 +459,7 @@ Partial Public Class frmDataCompilation
             ' Errors that HandleStarBurnError does not handle are rethrown with their original
             ' stack. A COMException then reaches the catch in ThreadUpdateMediaInfo, and the media
             ' values keep their previous contents.
-            If Not HandleStarBurnError(Me, CType(ex, COMException), mDevice) Then
+            If Not HandleStarBurnError(Me, TryCast(ex, COMException), mDevice) Then
                 Throw
             End If
         End Try

@@ -511,8 +511,12 @@ Public Class frmDiscInfo
 
     Private Sub bgwRefresh_RunWorkerCompleted(sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwRefresh.RunWorkerCompleted
         ' PopulateDiscInfo re-enables the button itself. This also covers runs that returned early
-        ' because no device was set.
+        ' because no device was set, or that a device error stopped, which the user is told of.
         cmdRefreshDisc.Enabled = True
+        If e.Error IsNot Nothing Then
+            Me.Cursor = Cursors.Default
+            MessageBox.Show(Me, e.Error.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
     End Sub
 
 End Class

@@ -161,11 +161,6 @@ Public Class frmEraseDisc
             Dim dlgAns As DialogResult = MessageBox.Show(Me, strText, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If dlgAns = DialogResult.No Then
                 Exit Sub
-            Else
-                ' The flag is cleared so a retry does not prompt again. The layout is cleared
-                ' here, before the disc checks below run.
-                m_blnImportedSession = False
-                m_LayoutManager.Clear()
             End If
         End If
 
@@ -192,6 +187,13 @@ Public Class frmEraseDisc
             Dim strInfo As String = BaseForm.RM.GetString("Selected drive does not support Re-Writable discs of this format, change disc and try again")
             MessageBox.Show(Me, strInfo, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Exit Sub
+        End If
+
+        ' The flag is cleared so a retry does not prompt again. The layout is cleared only now
+        ' that the disc checks have passed and the erase starts.
+        If m_blnImportedSession And bErasingFromAudio = False Then
+            m_blnImportedSession = False
+            m_LayoutManager.Clear()
         End If
 
         ' Re-enabled by the completion and error handlers.

@@ -44,7 +44,8 @@ Public Class mdiMain
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         MyBase.OnLoad(e)
 
-        CDBurnerXP.Forms.BaseForm.Culture = New CultureInfo(My.Settings.AppLanguage)
+        ' The culture chosen in New, where an invalid language setting fell back to the invariant one.
+        CDBurnerXP.Forms.BaseForm.Culture = Threading.Thread.CurrentThread.CurrentUICulture
 
         ' MediaNotifier is turned off while the window sits in the tray and back on when it is
         ' restored.
@@ -339,6 +340,7 @@ Public Class mdiMain
     Sub StartConvertIso()
         Dim form As New frmCDDVDConvertISO
         form.ShowDialog(Me)
+        form.Dispose()
     End Sub
 
     Sub ChangeBGColor(ByVal bgColor As Color)
@@ -423,6 +425,8 @@ Public Class mdiMain
         tbNew1.Enabled = False
         ' tbNew1 stays disabled while the menu is open, so it cannot be opened twice.
         menuForm.ShowDialog(Me)
+        ' ProjectType is kept in a field, so it is still read after the dispose.
+        menuForm.Dispose()
         ' _initDone must be set before the Exit case below, or Me.Close() would be cancelled by
         ' OnClosing.
         _initDone = True
@@ -532,16 +536,19 @@ Public Class mdiMain
                 'About box    
                 About = New frmAbout
                 About.ShowDialog(Me)
+                About.Dispose()
             Case "Web"
                 'Weblinks
                 Weblinks = New frmWeb
                 Weblinks.ShowDialog(Me)
+                Weblinks.Dispose()
             Case "CheckVersion"
                 CDBurnerXP.Net.AutoUpdate.CheckUpdateOnWebsite()
             Case "Options"
                 'Show options
                 Options = New frmOptions
                 Options.ShowDialog(Me)
+                Options.Dispose()
         End Select
     End Sub
 

@@ -237,6 +237,28 @@ Public Class AudioTests
     End Sub
 
     <Fact>
+    Public Sub ThePlayerGoesOnPastATrackThatCannotBeOpenedAndTakesDroppedFilesAsACopy()
+        Dim w As frmAudioCompilation = NewWindow()
+        Dim gone As String = Wav("two.wav", 1)
+        w.AddToCompilation({Wav("one.wav", 0.3), gone, Wav("three.wav", 2, title:="Three", artist:="Ann")}, -1)
+        File.Delete(gone)
+        For Each item As ListViewItem In w.olvTracks.Items
+            item.Selected = True
+        Next
+        AnswerMessageBox(m_Messages)
+        w.cmnuTracksPlayTrack.PerformClick()
+        Dim player As frmAudioPlayer = Application.OpenForms.OfType(Of frmAudioPlayer)().Single()
+        WaitFor(Function() player.TextScroller.Texts = "Ann - Three")
+        Assert.Equal("Ann - Three", player.TextScroller.Texts)
+        Assert.Contains("two.wav", m_Messages.Single())
+        player.StopAudio()
+
+        Dim drop As New DragEventArgs(New DataObject(DataFormats.FileDrop, {gone}), 0, 0, 0, DragDropEffects.Copy Or DragDropEffects.Move, DragDropEffects.None)
+        GetType(Form).GetMethod("OnDragEnter", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(player, {drop})
+        Assert.Equal(DragDropEffects.Copy, drop.Effect)
+    End Sub
+
+    <Fact>
     Public Sub ASavedCompilationOpensAgainWithTracksAndCdText()
         Dim w As frmAudioCompilation = NewWindow()
         w.AddToCompilation({Mp3(), Wav("b.wav", 0.5, title:="Bravo")}, -1)

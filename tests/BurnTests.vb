@@ -16,6 +16,9 @@ Public Class BurnTests
     ' Called on the burn thread at each progress step.
     Private m_OnProgress, m_Relay As GenericDataBurner.BurnProgressEventHandler
     Private ReadOnly m_Data As Byte() = Enumerable.Range(0, 300000).Select(Function(i) CByte(i Mod 251)).ToArray()
+    ' What the shutdown stand-in traces.
+    Private ReadOnly m_Trace As New StringWriter()
+    Private ReadOnly m_TraceListener As New Diagnostics.TextWriterTraceListener(m_Trace)
 
     Public Sub New()
         Environment.SetEnvironmentVariable("CDBXP_RECORDERS", Path.Combine(m_Folder, "recorders"))
@@ -25,6 +28,8 @@ Public Class BurnTests
         ApplicationSettings.DataBurnEject = False
         ApplicationSettings.IsoEjectDisc = False
         ApplicationSettings.DataBurnFinalize = True
+        ApplicationSettings.DataUseDiscAtOnce = False
+        Diagnostics.Trace.Listeners.Add(m_TraceListener)
         ' Optional messages switched off answer OK at once.
         For Each key As String In {"DataCompleted", "DataCancelled", "IsoCompleted", "CopyCompleted"}
             Settings.SetValue("MessageBoxes", key, False)
@@ -35,12 +40,27 @@ Public Class BurnTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         RemoveHandler GenericDataBurner.BurnProgress, m_Relay
+        Diagnostics.Trace.Listeners.Remove(m_TraceListener)
         Environment.SetEnvironmentVariable("CDBXP_RECORDERS", m_OldFolder)
         CDBurnerXP.Forms.BurningBaseForm.OnShowVerifyErrors = Nothing
         Try
             Directory.Delete(m_Folder, True)
         Catch ex As IOException
         End Try
+    End Sub
+
+    Private Function Shutdowns() As Integer
+        Return m_Trace.ToString().Split({"ForceShutdown"}, StringSplitOptions.None).Length - 1
+    End Function
+
+    ''' <summary>Answers the next-disc prompt after putting the written disc aside, so that a blank one is in; notes the shutdowns so far.</summary>
+    Private Sub NextDiscWhenAsked(r As Recorder, shutdownsAtPrompt As List(Of Integer))
+        WhenShown(Of Form)(Function(f) f.GetType().Name.Contains("MessageBox"),
+                           Sub(box)
+                               shutdownsAtPrompt.Add(Shutdowns())
+                               Directory.Move(Path.Combine(r.Folder, "disc"), Path.Combine(m_Folder, "first"))
+                               box.DialogResult = DialogResult.OK
+                           End Sub)
     End Sub
 
     Private Shared Function Insert(index As Integer, medium As String) As Recorder
@@ -117,19 +137,20 @@ Public Class BurnTests
     End Sub
 
     <Fact>
-    Public Sub TwoCopiesAskForTheSecondDiscAndBurnIt()
+    Public Sub TwoCopiesAskForTheSecondDiscAndBurnItAndShutDownAfterIt()
         Dim r As Recorder = Insert(0, "DVD+R")
-        ' The next-disc prompt is answered after putting the written disc aside; a blank one is then in.
-        WhenShown(Of Form)(Function(f) f.GetType().Name.Contains("MessageBox"),
-                           Sub(box)
-                               Directory.Move(Path.Combine(r.Folder, "disc"), Path.Combine(m_Folder, "first"))
-                               box.DialogResult = DialogResult.OK
-                           End Sub)
-        Using dlg As frmCDDVDBurn = BurnData(Layout("Copies", "readme.txt"), r, Sub(f) f.NumberOfCopies = 2)
+        Dim shutdownsAtPrompt As New List(Of Integer)
+        NextDiscWhenAsked(r, shutdownsAtPrompt)
+        Using dlg As frmCDDVDBurn = BurnData(Layout("Copies", "readme.txt"), r, Sub(f)
+                                                                                 f.NumberOfCopies = 2
+                                                                                 f.chkShutdown.Checked = True
+                                                                             End Sub)
             Assert.Equal(2, Log(dlg).Count(Function(l) l.StartsWith("Burning process is successfully completed")))
         End Using
         Assert.Equal({"readme.txt"}, DiscFiles(r).Keys)
         Assert.True(File.Exists(Path.Combine(m_Folder, "first", "track01.iso")))
+        Assert.Equal({0}, shutdownsAtPrompt)
+        Assert.Equal(1, Shutdowns())
     End Sub
 
     <Fact>
@@ -180,6 +201,8 @@ Public Class BurnTests
         Dim manager As New FileLayoutManager()
         manager.ImportFromDisc(New Drive(r), 1)
         manager.AddFiles({Src("docs")}, "")
+        ' Disc-at-once does not close a disc whose session was imported.
+        ApplicationSettings.DataUseDiscAtOnce = True
         BurnData(manager, r).Dispose()
         Assert.Equal(2, r.SessionCount)
         Assert.False(r.IsClosed)
@@ -218,6 +241,23 @@ Public Class BurnTests
             Assert.Contains(Log(dlg), Function(l) l.StartsWith("Writing process is successfully completed"))
         End Using
         Assert.Equal(File.ReadAllBytes(iso), File.ReadAllBytes(r.Tracks.Single().FilePath))
+    End Sub
+
+    <Fact>
+    Public Sub IsoCopiesAskForTheNextDiscAndShutDownAfterTheLast()
+        Dim r As Recorder = Insert(0, "DVD+R")
+        Dim shutdownsAtPrompt As New List(Of Integer)
+        NextDiscWhenAsked(r, shutdownsAtPrompt)
+        Using dlg As New frmCDDVDBurnIso(Nothing, MakeIso("image.iso"))
+            dlg.Show()
+            dlg.NumberOfCopies = 2
+            dlg.chkShutdown.Checked = True
+            Start(dlg)
+            Assert.Equal(2, Log(dlg).Count(Function(l) l.StartsWith("Writing process is successfully completed")))
+        End Using
+        Assert.True(File.Exists(Path.Combine(m_Folder, "first", "track01.iso")))
+        Assert.Equal({0}, shutdownsAtPrompt)
+        Assert.Equal(1, Shutdowns())
     End Sub
 
     <Fact>

@@ -199,12 +199,19 @@ Public Class DataTests
                 Raise(box, "OnDragDrop", FileDrop({Source("readme.txt")}))
                 Ui.Pump()
                 m_Messages.Add(CStr(form.m_FileLayoutManager.GetFileCount()) & "/" & CStr(form.m_FileLayoutManager.GetFolderCount()))
+                ' A cancelled folder dialog keeps the folder chosen before.
+                Ui.WhenShown(Of frmCDDVDSelectDropFolder)(Sub(dlg) dlg.cmdCancel.PerformClick())
+                box.cmnuDropboxSelectDropFolder.PerformClick()
+                Raise(box, "OnDragDrop", FileDrop({Source("other.txt")}))
+                Ui.Pump()
                 box.Close()
             End Sub)
+        File.WriteAllText(Source("other.txt"), "other")
         form.mnuDropBox.PerformClick()
         Assert.Equal({"3/2"}, m_Messages.ToArray())
         form.tvDirectories.SelectedNode = form.tvDirectories.Nodes(0).Nodes(0)
         Assert.Contains("readme.txt", Names(form.lvFiles))
+        Assert.Contains("other.txt", Names(form.lvFiles))
         CloseWithoutSaving(form)
     End Sub
 
@@ -266,7 +273,8 @@ Public Class DataTests
         ' An empty boot file is refused; a floppy image makes the disc bootable.
         Dim emptyFile As String = Source("empty.img")
         File.WriteAllBytes(emptyFile, New Byte() {})
-        For Each image As String In {emptyFile, bootFile}
+        ' Refused again after that, it leaves the floppy image in place.
+        For Each image As String In {emptyFile, bootFile, emptyFile}
             Ui.WhenShown(Of frmCDDVDBootOptions)(Sub(dlg)
                                                      dlg.txtBootImagePath.Text = image
                                                      dlg.chkBootable.Checked = True
@@ -276,9 +284,10 @@ Public Class DataTests
                                                      If dlg.Visible Then dlg.cmdCancel.PerformClick()
                                                  End Sub)
             form.mnuBootOptions.PerformClick()
-            If image = emptyFile Then Assert.Null(form.m_FileLayoutManager.DataImage.BootImage)
+            If image = emptyFile AndAlso m_Messages.Count = 1 Then Assert.Null(form.m_FileLayoutManager.DataImage.BootImage)
         Next
-        Assert.Single(m_Messages)
+        Assert.Equal(2, m_Messages.Count)
+        Assert.Equal(bootFile, form.m_FileLayoutManager.DataImage.BootImage.FileName)
         Assert.Equal("?RootBoot", form.tvDirectories.Nodes(0).ImageKey)
 
         Dim saved As String = Path.Combine(m_Folder, "backup.dxp")

@@ -151,6 +151,16 @@ Public Class DeviceTests
             Assert.Contains("Empty Track: Yes", shown)
             Assert.Equal(r.UsedSectors * 2048 / 1048576, dlg.UsedSpace.PieValue, 3)
             Assert.Equal(359847 * 2048 / 1048576, dlg.MediaChart.MaxValue, 3)
+
+            ' A disc that cannot be read any more is reported, and the window leaves its wait.
+            Dim toc As String = Path.Combine(r.Folder, "disc", "toc.txt")
+            File.WriteAllLines(toc, File.ReadAllLines(toc).Select(Function(l) If(l.StartsWith("track"), "track" & vbTab & "1", l)))
+            Dim texts As New List(Of String)
+            AnswerMessageBox(texts)
+            dlg.cmdRefreshDisc.PerformClick()
+            WaitFor(Function() texts.Count > 0 AndAlso Not dlg.bgwRefresh.IsBusy)
+            Assert.Single(texts)
+            Assert.Equal(Cursors.Default, dlg.Cursor)
         End Using
     End Sub
 

@@ -106,6 +106,19 @@ Public Class ShellTests
     End Sub
 
     <Fact>
+    Public Sub AnUnknownLanguageSettingStartsTheMainWindowInTheInvariantLanguage()
+        ApplicationSettings.AppLanguage = "xx-unknown"
+        Try
+            Dim main As mdiMain = StartMain(Function(menu) menu.cmdCancel)
+            Assert.True(main.tbNew1.Enabled)
+            Assert.Equal(Globalization.CultureInfo.InvariantCulture, CDBurnerXP.Forms.BaseForm.Culture)
+            main.Close()
+        Finally
+            ApplicationSettings.AppLanguage = "en-US"
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ToolbarOpensAboutAndWebLinks()
         Dim main As mdiMain = StartMain(Function(menu) menu.cmdCancel)
         Dim shown As New List(Of String)
