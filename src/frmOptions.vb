@@ -72,9 +72,9 @@ Public Class frmOptions
 		Dim i As Integer
 		' An event with no stored value starts checked, because the lookup defaults to True. The
 		' raw key is kept in the item's Tag for ApplySettings.
-		For Each e1 As String In messageBoxes
-			i = chklMessageBoxes.Items.Add(New CDBurnerXP.Forms.TaggedComboBoxItem(RM.GetString("MsgBox." & e1), e1))
-			chklMessageBoxes.SetItemChecked(i, CDBurnerXP.Conversion.ToBoolean(CDBurnerXP.Settings.GetValue("MessageBoxes", e1, True)))
+		For Each messageBoxKey As String In messageBoxes
+			i = chklMessageBoxes.Items.Add(New CDBurnerXP.Forms.TaggedComboBoxItem(RM.GetString("MsgBox." & messageBoxKey), messageBoxKey))
+			chklMessageBoxes.SetItemChecked(i, CDBurnerXP.Conversion.ToBoolean(CDBurnerXP.Settings.GetValue("MessageBoxes", messageBoxKey, True)))
 		Next
 
 		' LoadSettings adds language items without clearing the list, so it must run only once per
@@ -153,13 +153,13 @@ Public Class frmOptions
 
 	Sub LoadSettings()
 		' Method to load settings from RegSettings and apply to Interface
-        Dim humbleDown As New DirectoryInfo(Application.StartupPath)
+        Dim startupFolder As New DirectoryInfo(Application.StartupPath)
 
         ' add translated language names to combo box
 		Dim subDir As DirectoryInfo
 		' Only subfolders of the startup folder whose names are valid culture names become
 		' languages. ArgumentException, which includes unknown culture names, skips the rest.
-		For Each subDir In humbleDown.GetDirectories()
+		For Each subDir In startupFolder.GetDirectories()
 			Try
 				Dim subDirCulture As New CultureInfo(subDir.Name)
 				cboLanguage.Items.Add(New CDBurnerXP.Forms.TaggedComboBoxItem(subDirCulture.NativeName, subDirCulture.Name))
