@@ -121,13 +121,13 @@ Public Class frmOptions
         End If
 
         ' replay gain
-        If cboNoReplayGain.Checked = True Then
+        If cboNoReplayGain.Checked Then
             CDBurnerXP.ApplicationSettings.AudioReplayGain = 0
         End If
-        If cboTrackGain.Checked = True Then
+        If cboTrackGain.Checked Then
             CDBurnerXP.ApplicationSettings.AudioReplayGain = 1
         End If
-        If cboAlbumGain.Checked = True Then
+        If cboAlbumGain.Checked Then
             CDBurnerXP.ApplicationSettings.AudioReplayGain = 2
         End If
 
@@ -211,9 +211,9 @@ Public Class frmOptions
 
         ' A stored value outside 0 to 2 leaves every radio button unchecked. Apply then keeps the
         ' stored value.
-        cboTrackGain.Checked = CBool(CDBurnerXP.ApplicationSettings.AudioReplayGain = 1)
-        cboAlbumGain.Checked = CBool(CDBurnerXP.ApplicationSettings.AudioReplayGain = 2)
-        cboNoReplayGain.Checked = CBool(CDBurnerXP.ApplicationSettings.AudioReplayGain = 0)
+        cboTrackGain.Checked = (CDBurnerXP.ApplicationSettings.AudioReplayGain = 1)
+        cboAlbumGain.Checked = (CDBurnerXP.ApplicationSettings.AudioReplayGain = 2)
+        cboNoReplayGain.Checked = (CDBurnerXP.ApplicationSettings.AudioReplayGain = 0)
 
         txtDefaultDiscLabel.Text = CDBurnerXP.ApplicationSettings.DataLabel
 	End Sub
