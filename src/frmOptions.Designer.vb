@@ -34,13 +34,13 @@ Partial Class frmOptions
 		Me.chkCacheAutomatically = New System.Windows.Forms.CheckBox
 		Me.sepMiscSettingsData = New CDBurnerXP.Controls.Separator
 		Me.sepDiscLabelSettings = New CDBurnerXP.Controls.Separator
-		Me.Label2 = New System.Windows.Forms.Label
+		Me.lblVariableList = New System.Windows.Forms.Label
 		Me.txtDefaultDiscLabel = New System.Windows.Forms.TextBox
 		Me.lblExample = New System.Windows.Forms.Label
 		Me.lblDefaultDiscLabel = New System.Windows.Forms.Label
 		Me.lblDate = New System.Windows.Forms.Label
 		Me.lblInfo = New System.Windows.Forms.Label
-		Me.PictureBox5 = New System.Windows.Forms.PictureBox
+		Me.picDiscLabel = New System.Windows.Forms.PictureBox
 		Me.tabGeneral = New System.Windows.Forms.TabPage
 		Me.chklMessageBoxes = New System.Windows.Forms.CheckedListBox
 		Me.lblMessageBoxes = New System.Windows.Forms.Label
@@ -53,7 +53,7 @@ Partial Class frmOptions
 		Me.chkAskForDataType = New System.Windows.Forms.CheckBox
 		Me.sepMiscSettings = New CDBurnerXP.Controls.Separator
 		Me.chkExitToNotify = New System.Windows.Forms.CheckBox
-		Me.PictureBox1 = New System.Windows.Forms.PictureBox
+		Me.picLanguage = New System.Windows.Forms.PictureBox
 		Me.cboLanguage = New System.Windows.Forms.ComboBox
 		Me.sepLanguage = New CDBurnerXP.Controls.Separator
 		Me.lblNote = New System.Windows.Forms.Label
@@ -70,28 +70,28 @@ Partial Class frmOptions
 		Me.picReplayGain = New System.Windows.Forms.PictureBox
 		Me.sepReplayGain = New CDBurnerXP.Controls.Separator
 		Me.tblLanguage = New System.Windows.Forms.TableLayoutPanel
-		Me.Panel1 = New System.Windows.Forms.Panel
+		Me.pnlLanguage = New System.Windows.Forms.Panel
 		Me.tblTempFolder = New System.Windows.Forms.TableLayoutPanel
 		Me.tblDiscLabel = New System.Windows.Forms.TableLayoutPanel
-		Me.Panel2 = New System.Windows.Forms.Panel
-		Me.Panel3 = New System.Windows.Forms.Panel
-		Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel
+		Me.pnlDefaultDiscLabel = New System.Windows.Forms.Panel
+		Me.pnlVariables = New System.Windows.Forms.Panel
+		Me.tblReplayGain = New System.Windows.Forms.TableLayoutPanel
 		Me.tabData.SuspendLayout()
-		CType(Me.PictureBox5, System.ComponentModel.ISupportInitialize).BeginInit()
+		CType(Me.picDiscLabel, System.ComponentModel.ISupportInitialize).BeginInit()
 		Me.tabGeneral.SuspendLayout()
-		CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+		CType(Me.picLanguage, System.ComponentModel.ISupportInitialize).BeginInit()
 		Me.tabOptions.SuspendLayout()
 		Me.tabAudio.SuspendLayout()
 		Me.tableLayoutReplayGain.SuspendLayout()
 		Me.pnlReplayGainOptions.SuspendLayout()
 		CType(Me.picReplayGain, System.ComponentModel.ISupportInitialize).BeginInit()
 		Me.tblLanguage.SuspendLayout()
-		Me.Panel1.SuspendLayout()
+		Me.pnlLanguage.SuspendLayout()
 		Me.tblTempFolder.SuspendLayout()
 		Me.tblDiscLabel.SuspendLayout()
-		Me.Panel2.SuspendLayout()
-		Me.Panel3.SuspendLayout()
-		Me.TableLayoutPanel1.SuspendLayout()
+		Me.pnlDefaultDiscLabel.SuspendLayout()
+		Me.pnlVariables.SuspendLayout()
+		Me.tblReplayGain.SuspendLayout()
 		Me.SuspendLayout()
 		'
 		'cmdCancel
@@ -225,13 +225,13 @@ Partial Class frmOptions
 		Me.sepDiscLabelSettings.TabIndex = 0
 		Me.sepDiscLabelSettings.Text = "Disc Label Settings:"
 		'
-		'Label2
+		'lblVariableList
 		'
-		Me.Label2.Location = New System.Drawing.Point(15, 16)
-		Me.Label2.Name = "Label2"
-		Me.Label2.Size = New System.Drawing.Size(173, 43)
-		Me.Label2.TabIndex = 4
-		Me.Label2.Text = "$date, $time, $user, $hour, $minute, $year, $yr, $month, $day"
+		Me.lblVariableList.Location = New System.Drawing.Point(15, 16)
+		Me.lblVariableList.Name = "lblVariableList"
+		Me.lblVariableList.Size = New System.Drawing.Size(173, 43)
+		Me.lblVariableList.TabIndex = 4
+		Me.lblVariableList.Text = "$date, $time, $user, $hour, $minute, $year, $yr, $month, $day"
 		'
 		'txtDefaultDiscLabel
 		'
@@ -279,15 +279,15 @@ Partial Class frmOptions
 		Me.lblInfo.TabIndex = 6
 		Me.lblInfo.Text = "Remember that labels will be truncated to 16 characters."
 		'
-		'PictureBox5
+		'picDiscLabel
 		'
-		Me.PictureBox5.Image = My.Resources.Resources.SettingsDiscLabel
-		Me.PictureBox5.Location = New System.Drawing.Point(0, 3)
-		Me.PictureBox5.Margin = New System.Windows.Forms.Padding(0, 3, 3, 3)
-		Me.PictureBox5.Name = "PictureBox5"
-		Me.PictureBox5.Size = New System.Drawing.Size(34, 32)
-		Me.PictureBox5.TabIndex = 27
-		Me.PictureBox5.TabStop = False
+		Me.picDiscLabel.Image = My.Resources.Resources.SettingsDiscLabel
+		Me.picDiscLabel.Location = New System.Drawing.Point(0, 3)
+		Me.picDiscLabel.Margin = New System.Windows.Forms.Padding(0, 3, 3, 3)
+		Me.picDiscLabel.Name = "picDiscLabel"
+		Me.picDiscLabel.Size = New System.Drawing.Size(34, 32)
+		Me.picDiscLabel.TabIndex = 27
+		Me.picDiscLabel.TabStop = False
 		'
 		'tabGeneral
 		'
@@ -407,15 +407,15 @@ Partial Class frmOptions
 		Me.chkExitToNotify.TabIndex = 12
 		Me.chkExitToNotify.Text = "Exit to notify panel"
 		'
-		'PictureBox1
+		'picLanguage
 		'
-		Me.PictureBox1.Image = My.Resources.Resources.SettingsLanguage
-		Me.PictureBox1.Location = New System.Drawing.Point(0, 3)
-		Me.PictureBox1.Margin = New System.Windows.Forms.Padding(0, 3, 0, 0)
-		Me.PictureBox1.Name = "PictureBox1"
-		Me.PictureBox1.Size = New System.Drawing.Size(32, 32)
-		Me.PictureBox1.TabIndex = 3
-		Me.PictureBox1.TabStop = False
+		Me.picLanguage.Image = My.Resources.Resources.SettingsLanguage
+		Me.picLanguage.Location = New System.Drawing.Point(0, 3)
+		Me.picLanguage.Margin = New System.Windows.Forms.Padding(0, 3, 0, 0)
+		Me.picLanguage.Name = "picLanguage"
+		Me.picLanguage.Size = New System.Drawing.Size(32, 32)
+		Me.picLanguage.TabIndex = 3
+		Me.picLanguage.TabStop = False
 		'
 		'cboLanguage
 		'
@@ -474,7 +474,7 @@ Partial Class frmOptions
 		'
 		'tabAudio
 		'
-		Me.tabAudio.Controls.Add(Me.TableLayoutPanel1)
+		Me.tabAudio.Controls.Add(Me.tblReplayGain)
 		Me.tabAudio.Controls.Add(Me.chkAutoCDText)
 		Me.tabAudio.Controls.Add(Me.sepReplayGain)
 		Me.tabAudio.Location = New System.Drawing.Point(4, 22)
@@ -586,8 +586,8 @@ Partial Class frmOptions
 		Me.tblLanguage.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 37.0!))
 		Me.tblLanguage.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
 		Me.tblLanguage.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 210.0!))
-		Me.tblLanguage.Controls.Add(Me.PictureBox1, 0, 0)
-		Me.tblLanguage.Controls.Add(Me.Panel1, 1, 0)
+		Me.tblLanguage.Controls.Add(Me.picLanguage, 0, 0)
+		Me.tblLanguage.Controls.Add(Me.pnlLanguage, 1, 0)
 		Me.tblLanguage.Controls.Add(Me.lblNote, 2, 0)
 		Me.tblLanguage.Location = New System.Drawing.Point(16, 24)
 		Me.tblLanguage.Name = "tblLanguage"
@@ -596,15 +596,15 @@ Partial Class frmOptions
 		Me.tblLanguage.Size = New System.Drawing.Size(418, 42)
 		Me.tblLanguage.TabIndex = 0
 		'
-		'Panel1
+		'pnlLanguage
 		'
-		Me.Panel1.Controls.Add(Me.cboLanguage)
-		Me.Panel1.Controls.Add(Me.lblLanguageSelect)
-		Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
-		Me.Panel1.Location = New System.Drawing.Point(40, 3)
-		Me.Panel1.Name = "Panel1"
-		Me.Panel1.Size = New System.Drawing.Size(165, 36)
-		Me.Panel1.TabIndex = 4
+		Me.pnlLanguage.Controls.Add(Me.cboLanguage)
+		Me.pnlLanguage.Controls.Add(Me.lblLanguageSelect)
+		Me.pnlLanguage.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.pnlLanguage.Location = New System.Drawing.Point(40, 3)
+		Me.pnlLanguage.Name = "pnlLanguage"
+		Me.pnlLanguage.Size = New System.Drawing.Size(165, 36)
+		Me.pnlLanguage.TabIndex = 4
 		'
 		'tblTempFolder
 		'
@@ -630,9 +630,9 @@ Partial Class frmOptions
 		Me.tblDiscLabel.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 37.0!))
 		Me.tblDiscLabel.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
 		Me.tblDiscLabel.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 198.0!))
-		Me.tblDiscLabel.Controls.Add(Me.Panel2, 1, 0)
-		Me.tblDiscLabel.Controls.Add(Me.PictureBox5, 0, 0)
-		Me.tblDiscLabel.Controls.Add(Me.Panel3, 2, 0)
+		Me.tblDiscLabel.Controls.Add(Me.pnlDefaultDiscLabel, 1, 0)
+		Me.tblDiscLabel.Controls.Add(Me.picDiscLabel, 0, 0)
+		Me.tblDiscLabel.Controls.Add(Me.pnlVariables, 2, 0)
 		Me.tblDiscLabel.Location = New System.Drawing.Point(16, 24)
 		Me.tblDiscLabel.Name = "tblDiscLabel"
 		Me.tblDiscLabel.RowCount = 1
@@ -640,40 +640,40 @@ Partial Class frmOptions
 		Me.tblDiscLabel.Size = New System.Drawing.Size(422, 48)
 		Me.tblDiscLabel.TabIndex = 0
 		'
-		'Panel2
+		'pnlDefaultDiscLabel
 		'
-		Me.Panel2.Controls.Add(Me.lblDefaultDiscLabel)
-		Me.Panel2.Controls.Add(Me.txtDefaultDiscLabel)
-		Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
-		Me.Panel2.Location = New System.Drawing.Point(37, 0)
-		Me.Panel2.Margin = New System.Windows.Forms.Padding(0)
-		Me.Panel2.Name = "Panel2"
-		Me.Panel2.Size = New System.Drawing.Size(187, 48)
-		Me.Panel2.TabIndex = 29
+		Me.pnlDefaultDiscLabel.Controls.Add(Me.lblDefaultDiscLabel)
+		Me.pnlDefaultDiscLabel.Controls.Add(Me.txtDefaultDiscLabel)
+		Me.pnlDefaultDiscLabel.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.pnlDefaultDiscLabel.Location = New System.Drawing.Point(37, 0)
+		Me.pnlDefaultDiscLabel.Margin = New System.Windows.Forms.Padding(0)
+		Me.pnlDefaultDiscLabel.Name = "pnlDefaultDiscLabel"
+		Me.pnlDefaultDiscLabel.Size = New System.Drawing.Size(187, 48)
+		Me.pnlDefaultDiscLabel.TabIndex = 29
 		'
-		'Panel3
+		'pnlVariables
 		'
-		Me.Panel3.Controls.Add(Me.lblDate)
-		Me.Panel3.Controls.Add(Me.Label2)
-		Me.Panel3.Dock = System.Windows.Forms.DockStyle.Fill
-		Me.Panel3.Location = New System.Drawing.Point(227, 3)
-		Me.Panel3.Name = "Panel3"
-		Me.Panel3.Size = New System.Drawing.Size(192, 42)
-		Me.Panel3.TabIndex = 30
+		Me.pnlVariables.Controls.Add(Me.lblDate)
+		Me.pnlVariables.Controls.Add(Me.lblVariableList)
+		Me.pnlVariables.Dock = System.Windows.Forms.DockStyle.Fill
+		Me.pnlVariables.Location = New System.Drawing.Point(227, 3)
+		Me.pnlVariables.Name = "pnlVariables"
+		Me.pnlVariables.Size = New System.Drawing.Size(192, 42)
+		Me.pnlVariables.TabIndex = 30
 		'
-		'TableLayoutPanel1
+		'tblReplayGain
 		'
-		Me.TableLayoutPanel1.ColumnCount = 2
-		Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 41.0!))
-		Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-		Me.TableLayoutPanel1.Controls.Add(Me.picReplayGain, 0, 0)
-		Me.TableLayoutPanel1.Controls.Add(Me.tableLayoutReplayGain, 1, 0)
-		Me.TableLayoutPanel1.Location = New System.Drawing.Point(6, 56)
-		Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
-		Me.TableLayoutPanel1.RowCount = 1
-		Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-		Me.TableLayoutPanel1.Size = New System.Drawing.Size(429, 144)
-		Me.TableLayoutPanel1.TabIndex = 2
+		Me.tblReplayGain.ColumnCount = 2
+		Me.tblReplayGain.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 41.0!))
+		Me.tblReplayGain.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+		Me.tblReplayGain.Controls.Add(Me.picReplayGain, 0, 0)
+		Me.tblReplayGain.Controls.Add(Me.tableLayoutReplayGain, 1, 0)
+		Me.tblReplayGain.Location = New System.Drawing.Point(6, 56)
+		Me.tblReplayGain.Name = "tblReplayGain"
+		Me.tblReplayGain.RowCount = 1
+		Me.tblReplayGain.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+		Me.tblReplayGain.Size = New System.Drawing.Size(429, 144)
+		Me.tblReplayGain.TabIndex = 2
 		'
 		'frmOptions
 		'
@@ -694,9 +694,9 @@ Partial Class frmOptions
 		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
 		Me.Text = "CDBurnerXP Options"
 		Me.tabData.ResumeLayout(False)
-		CType(Me.PictureBox5, System.ComponentModel.ISupportInitialize).EndInit()
+		CType(Me.picDiscLabel, System.ComponentModel.ISupportInitialize).EndInit()
 		Me.tabGeneral.ResumeLayout(False)
-		CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+		CType(Me.picLanguage, System.ComponentModel.ISupportInitialize).EndInit()
 		Me.tabOptions.ResumeLayout(False)
 		Me.tabAudio.ResumeLayout(False)
 		Me.tableLayoutReplayGain.ResumeLayout(False)
@@ -704,14 +704,14 @@ Partial Class frmOptions
 		Me.pnlReplayGainOptions.ResumeLayout(False)
 		CType(Me.picReplayGain, System.ComponentModel.ISupportInitialize).EndInit()
 		Me.tblLanguage.ResumeLayout(False)
-		Me.Panel1.ResumeLayout(False)
+		Me.pnlLanguage.ResumeLayout(False)
 		Me.tblTempFolder.ResumeLayout(False)
 		Me.tblTempFolder.PerformLayout()
 		Me.tblDiscLabel.ResumeLayout(False)
-		Me.Panel2.ResumeLayout(False)
-		Me.Panel2.PerformLayout()
-		Me.Panel3.ResumeLayout(False)
-		Me.TableLayoutPanel1.ResumeLayout(False)
+		Me.pnlDefaultDiscLabel.ResumeLayout(False)
+		Me.pnlDefaultDiscLabel.PerformLayout()
+		Me.pnlVariables.ResumeLayout(False)
+		Me.tblReplayGain.ResumeLayout(False)
 		Me.ResumeLayout(False)
 
 	End Sub
@@ -722,17 +722,17 @@ Partial Class frmOptions
     Friend WithEvents cmdDefault As System.Windows.Forms.Button
 	Friend WithEvents tabData As System.Windows.Forms.TabPage
     Friend WithEvents sepDiscLabelSettings As CDBurnerXP.Controls.Separator
-	Friend WithEvents Label2 As System.Windows.Forms.Label
+	Friend WithEvents lblVariableList As System.Windows.Forms.Label
 	Friend WithEvents txtDefaultDiscLabel As System.Windows.Forms.TextBox
 	Friend WithEvents lblExample As System.Windows.Forms.Label
 	Friend WithEvents lblDefaultDiscLabel As System.Windows.Forms.Label
 	Friend WithEvents lblDate As System.Windows.Forms.Label
 	Friend WithEvents lblInfo As System.Windows.Forms.Label
-	Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
+	Friend WithEvents picDiscLabel As System.Windows.Forms.PictureBox
 	Friend WithEvents tabGeneral As System.Windows.Forms.TabPage
     Friend WithEvents sepMiscSettings As CDBurnerXP.Controls.Separator
 	Friend WithEvents chkExitToNotify As System.Windows.Forms.CheckBox
-	Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+	Friend WithEvents picLanguage As System.Windows.Forms.PictureBox
 	Friend WithEvents cboLanguage As System.Windows.Forms.ComboBox
     Friend WithEvents sepLanguage As CDBurnerXP.Controls.Separator
 	Friend WithEvents lblNote As System.Windows.Forms.Label
@@ -764,11 +764,11 @@ Partial Class frmOptions
     Friend WithEvents chkIgnoreFileRenames As System.Windows.Forms.CheckBox
     Friend WithEvents chkCacheNetworkAutomatically As System.Windows.Forms.CheckBox
     Friend WithEvents tblLanguage As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pnlLanguage As System.Windows.Forms.Panel
     Friend WithEvents tblTempFolder As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents tblDiscLabel As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents Panel2 As System.Windows.Forms.Panel
-	Friend WithEvents Panel3 As System.Windows.Forms.Panel
-    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents pnlDefaultDiscLabel As System.Windows.Forms.Panel
+	Friend WithEvents pnlVariables As System.Windows.Forms.Panel
+    Friend WithEvents tblReplayGain As System.Windows.Forms.TableLayoutPanel
 #End Region
 End Class
