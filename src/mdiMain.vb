@@ -246,9 +246,9 @@ Public Class mdiMain
             End Select
             _initDone = True
         ElseIf My.Settings.StartLastUsedProjectType Then
-            ' 1 is written by StartData and 2 by StartAudio. Any value other than 1 opens an audio
-            ' project.
-            If My.Settings.LastUsedProjectType = 1 Then
+            ' ProjectTypes.Data is written by StartData and ProjectTypes.Audio by StartAudio. Any
+            ' other value opens an audio project.
+            If My.Settings.LastUsedProjectType = ProjectTypes.Data Then
                 StartData()
             Else
                 StartAudio()
@@ -289,7 +289,7 @@ Public Class mdiMain
     End Sub
 
     Sub StartData()
-        My.Settings.LastUsedProjectType = 1
+        My.Settings.LastUsedProjectType = ProjectTypes.Data
 
         Dim QueueCommand As String = g_sActionFile
         ' A "?" marks a list of files to queue. The globals are cleared so a later StartData does
@@ -314,7 +314,7 @@ Public Class mdiMain
     End Sub
 
     Sub StartAudio(Optional ByVal copyAudioDisc As Boolean = False)
-        My.Settings.LastUsedProjectType = 2
+        My.Settings.LastUsedProjectType = ProjectTypes.Audio
         Dim New_Compi As New frmAudioCompilation()
 
         New_Compi.MdiParent = Me
