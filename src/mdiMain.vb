@@ -344,17 +344,16 @@ Public Class mdiMain
     End Sub
 
     Sub ChangeBGColor(ByVal bgColor As Color)
-        Dim objCtrl As Control, objMDI As MdiClient
+        Dim objCtrl As Control
 
         For Each objCtrl In Me.Controls
             ' This is an exact type match, so a subclass of MdiClient is skipped. Only the first
             ' client found is changed, and nothing happens if there is none.
             If objCtrl.GetType() Is GetType(MdiClient) Then
                 objCtrl.BackColor = bgColor
-                objMDI = CType(objCtrl, MdiClient)
                 ' Index -20 is GWL_EXSTYLE. Writing zero clears every extended style of the MDI
                 ' client window.
-                User32.SetWindowLong(objMDI.Handle, -20, IntPtr.Zero)
+                User32.SetWindowLong(objCtrl.Handle, -20, IntPtr.Zero)
                 Exit For
             End If
         Next
@@ -570,7 +569,7 @@ Public Class mdiMain
         ' The WinForms timer keeps ticking while a modal dialog runs its message loop.
         ' m_ProjectSelection stops the menu from opening a second time while the menu or the ISO
         ' dialog is up, since neither counts as an MDI child.
-        If Me.MdiChildren.Length = 0 And m_ProjectSelection = False Then
+        If Me.MdiChildren.Length = 0 And Not m_ProjectSelection Then
             ShowMenuForm()
         End If
     End Sub
