@@ -15,8 +15,8 @@ Public Class frmCDDVDDropBox
 #Region "Members"
 
     Private m_OwnerForm As frmDataCompilation
-    Private tmpDevice As Drive
-    Private tmpDataImage As CDBurnerXP.Controls.FileLayoutManager
+    Private m_Device As Drive
+    Private m_LayoutManager As CDBurnerXP.Controls.FileLayoutManager
 
     Private m_MediaType As STARBURN_DISC_TYPE
     Private m_sDropPath As String = ""
@@ -29,7 +29,7 @@ Public Class frmCDDVDDropBox
     Private strOnDisc As String
     Private strTotal As String
     Private strFree As String
-    Private strFree2 As String
+    Private strFreeUnknown As String
 
     Private strCurrentFolder As String
 
@@ -38,13 +38,13 @@ Public Class frmCDDVDDropBox
     ''' <summary>
     ''' Owner must not be Nothing; UpdateSizeBarValue and nearly every handler read from it.
     ''' </summary>
-    Public Sub New(ByRef mDevice As Drive, ByRef layoutManager As CDBurnerXP.Controls.FileLayoutManager, ByRef Owner As frmDataCompilation)
+    Public Sub New(ByRef device As Drive, ByRef layoutManager As CDBurnerXP.Controls.FileLayoutManager, ByRef Owner As frmDataCompilation)
         MyBase.New()
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
-        tmpDevice = mDevice
-        tmpDataImage = layoutManager
+        m_Device = device
+        m_LayoutManager = layoutManager
         m_OwnerForm = Owner
         ' Runs only after m_OwnerForm is set, because it copies the owner's Sizebar3 values.
         UpdateSizeBarValue()
@@ -63,7 +63,7 @@ Public Class frmCDDVDDropBox
         strOnDisc = CDBurnerXP.Forms.BaseForm.RM.GetString("Used: {0}")
         strTotal = CDBurnerXP.Forms.BaseForm.RM.GetString("Estimated size: {0}")
         strFree = CDBurnerXP.Forms.BaseForm.RM.GetString("Remaining: {0}")
-        strFree2 = CDBurnerXP.Forms.BaseForm.RM.GetString("Remaining: (Unknown)")
+        strFreeUnknown = CDBurnerXP.Forms.BaseForm.RM.GetString("Remaining: (Unknown)")
 
         strCurrentFolder = CDBurnerXP.Forms.BaseForm.RM.GetString("Current Drop Folder:")
 
@@ -78,8 +78,8 @@ Public Class frmCDDVDDropBox
         m_OwnerForm.MsgBoxOwner = Me
 
         ' With no drive, m_MediaType stays 0 and the paint code shows "Remaining: (Unknown)".
-        If Not (tmpDevice Is Nothing) Then
-            m_MediaType = CType(tmpDevice.DiscInfo.DiscType, STARBURN_DISC_TYPE)
+        If Not (m_Device Is Nothing) Then
+            m_MediaType = CType(m_Device.DiscInfo.DiscType, STARBURN_DISC_TYPE)
         End If
 
         ' StartPosition is Manual in the designer, so this saved location is used as is.
@@ -97,7 +97,7 @@ Public Class frmCDDVDDropBox
     Protected Overrides Sub OnMediaChanged(ByVal VolumeLabel As String)
         ' Re-reads the disc type for the new media so the "Remaining" line switches between a size
         ' and unknown.
-        m_MediaType = CType(tmpDevice.DiscInfo.DiscType, STARBURN_DISC_TYPE)
+        m_MediaType = CType(m_Device.DiscInfo.DiscType, STARBURN_DISC_TYPE)
         Me.Invalidate()
         UpdateSizeBarValue()
     End Sub
@@ -142,8 +142,8 @@ Public Class frmCDDVDDropBox
         Dim bkgBrush As New SolidBrush(Color.FromArgb(180, 0, 0, 0))
         Dim stringFormat = New StringFormat
         If CDBurnerXP.Forms.BaseForm.IsRightToLeftCulture Then stringFormat.FormatFlags = StringFormatFlags.DirectionRightToLeft
-        graphics.DrawString(String.Format(strFiles, tmpDataImage.GetFileCount()), Me.Font, bkgBrush, xStart, 12, stringFormat)
-        graphics.DrawString(CDBurnerXP.Forms.BaseForm.FormatTranslation("Directories: {0}", tmpDataImage.GetFolderCount()), Me.Font, bkgBrush, xStart, 24, stringFormat)
+        graphics.DrawString(String.Format(strFiles, m_LayoutManager.GetFileCount()), Me.Font, bkgBrush, xStart, 12, stringFormat)
+        graphics.DrawString(CDBurnerXP.Forms.BaseForm.FormatTranslation("Directories: {0}", m_LayoutManager.GetFolderCount()), Me.Font, bkgBrush, xStart, 24, stringFormat)
 
         ' Sizebar values are in MB; for example 150 becomes 157,286,400 bytes before formatting.
         graphics.DrawString(String.Format(strOnDisc, CDBurnerXP.IO.FormatFileSize.Format(Sizebar.OnDiscValue * 1024 * 1024)), Me.Font, bkgBrush, xStart, 36, stringFormat)
@@ -165,7 +165,7 @@ Public Class frmCDDVDDropBox
             ' Capacity minus added minus used; for example 600 - 300 - 150 = 150 MB.
             graphics.DrawString(String.Format(strFree, CDBurnerXP.IO.FormatFileSize.Format((Sizebar.OverDiscValue - Sizebar.BarValue - Sizebar.OnDiscValue) * 1024 * 1024)), Me.Font, bkgBrush, xStart, 60, stringFormat)
         Else
-            graphics.DrawString(strFree2, Me.Font, bkgBrush, xStart, 60, stringFormat)
+            graphics.DrawString(strFreeUnknown, Me.Font, bkgBrush, xStart, 60, stringFormat)
         End If
 
         bkgBrush.Dispose()
@@ -174,12 +174,12 @@ Public Class frmCDDVDDropBox
 
 #End Region
 
-#Region " frmDesktopWindow_DragOver "
+#Region " frmCDDVDDropBox_DragOver "
 
     ''' <summary>
     ''' Every drag is accepted as a copy; non-file data is only rejected in DragDrop.
     ''' </summary>
-    Private Sub frmDesktopWindow_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragOver
+    Private Sub frmCDDVDDropBox_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragOver
         e.Effect = DragDropEffects.Copy
     End Sub
 
@@ -202,9 +202,9 @@ Public Class frmCDDVDDropBox
 
 #End Region
 
-#Region " frmDesktopWindow_DragDrop "
+#Region " frmCDDVDDropBox_DragDrop "
 
-    Private Sub frmDesktopWindow_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+    Private Sub frmCDDVDDropBox_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         ' Only a list of file paths is added; any other dropped data is ignored.
         If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then
             Exit Sub
