@@ -159,9 +159,9 @@ Public Class frmCDDVDDropBox
             graphics.DrawString(m_sCurrentFolder, Me.Font, bkgBrush, xStart + 20, 86, stringFormat)
         End If
 
-        ' A media type of 0 means no disc type is known, so the remaining space cannot be worked
-        ' out.
-        If m_MediaType <> 0 Then
+        ' A media type of STARBURN_DISC_TYPE_NONE means no disc type is known, so the remaining
+        ' space cannot be worked out.
+        If m_MediaType <> STARBURN_DISC_TYPE.STARBURN_DISC_TYPE_NONE Then
             ' Capacity minus added minus used; for example 600 - 300 - 150 = 150 MB.
             graphics.DrawString(String.Format(strFree, CDBurnerXP.IO.FormatFileSize.Format((Sizebar.OverDiscValue - Sizebar.BarValue - Sizebar.OnDiscValue) * 1024 * 1024)), Me.Font, bkgBrush, xStart, 60, stringFormat)
         Else
