@@ -286,12 +286,9 @@ Public Class frmCDDVDDropBox
         End If
         ' An empty path means the root node was chosen.
         m_sDropPath = m_OwnerForm.tvDirectories.GetPath(selectDropFolderForm.SelectedNode)
-        Dim dropFolderBitmap
         If String.IsNullOrEmpty(m_sDropPath) Then
-            dropFolderBitmap = My.Resources.CD
             m_sCurrentFolder = CDBurnerXP.Forms.BaseForm.RM.GetString("Root")
         Else
-            dropFolderBitmap = CDBurnerXP.Controls.FileLayoutManager.FileIcons.Images("?Folder")
             m_sCurrentFolder = selectDropFolderForm.SelectedNode.Text
         End If
         selectDropFolderForm.Dispose()
