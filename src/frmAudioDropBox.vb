@@ -11,20 +11,20 @@ Public Class frmAudioDropBox : Inherits CDBurnerXP.Forms.BaseForm
     Private m_Device As Drive
 
     ' Strings
-    Private m_Track, m_OnDisc, m_Total, m_Free, m_FreeTwo As String
+    Private m_Track, m_OnDisc, m_Total, m_Free, m_FreeUnknown As String
 
     Private m_MoveMouseDown As Boolean
     Private m_MoveX, m_MoveY As Integer
 
     Private Delegate Sub DragDropDelegate(ByVal Data() As String, ByVal insertindex As Integer)
 
-    Public Sub New(ByRef mDevice As Drive, ByRef Owner As frmAudioCompilation, ByRef layoutManager As AudioLayoutManager)
+    Public Sub New(ByRef device As Drive, ByRef Owner As frmAudioCompilation, ByRef layoutManager As AudioLayoutManager)
         MyBase.New()
 
         'Dieser Aufruf ist für den Windows Form-Designer erforderlich.
         InitializeComponent()
 
-        Me.m_Device = mDevice
+        Me.m_Device = device
         Me.m_LayoutManager = layoutManager
         ' The owner must be set before UpdateSizeBarValue, which reads the owner's Sizebar3. It
         ' replaces the AudioInstance value from the field initializer.
@@ -43,7 +43,7 @@ Public Class frmAudioDropBox : Inherits CDBurnerXP.Forms.BaseForm
         m_OnDisc = RM.GetString("Used: {0}")
         m_Total = RM.GetString("Estimated size: {0}")
         m_Free = RM.GetString("Remaining: {0}")
-        m_FreeTwo = RM.GetString("Remaining: (Unknown)")
+        m_FreeUnknown = RM.GetString("Remaining: (Unknown)")
 
         cmnuDropboxPaste.Text = RM.GetString("Paste")
 
@@ -100,31 +100,31 @@ Public Class frmAudioDropBox : Inherits CDBurnerXP.Forms.BaseForm
         graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
         graphics.DrawImage(picBkg.Image, (Me.Width - picBkg.Image.Width) \ 2, (Me.ClientRectangle.Height - picBkg.Image.Height) \ 2, picBkg.Image.Width, picBkg.Image.Height)
 
-        Dim FormatLTR As New Drawing.StringFormat
-        If CDBurnerXP.Forms.BaseForm.IsRightToLeftCulture Then FormatLTR.FormatFlags = Drawing.StringFormatFlags.DirectionRightToLeft
+        Dim textFormat As New Drawing.StringFormat
+        If CDBurnerXP.Forms.BaseForm.IsRightToLeftCulture Then textFormat.FormatFlags = Drawing.StringFormatFlags.DirectionRightToLeft
         Dim textfgBrush As New Drawing.SolidBrush(Color.FromArgb(180, 0, 0, 0))
 
         'Track Count
-        graphics.DrawString(String.Format(m_Track, m_LayoutManager.Tracks.Length), Me.Font, textfgBrush, xStart, 12, FormatLTR)
+        graphics.DrawString(String.Format(m_Track, m_LayoutManager.Tracks.Length), Me.Font, textfgBrush, xStart, 12, textFormat)
 
         ' Data in layout
-        graphics.DrawString(String.Format(m_OnDisc, CDBurnerXP.IO.FormatFileSize.Format(CDBurnerXP.IO.FormatFileSize.SecondsToBytes(CInt(Me.Sizebar.OnDiscValue)))), Me.Font, textfgBrush, xStart, 36, FormatLTR)
+        graphics.DrawString(String.Format(m_OnDisc, CDBurnerXP.IO.FormatFileSize.Format(CDBurnerXP.IO.FormatFileSize.SecondsToBytes(CInt(Me.Sizebar.OnDiscValue)))), Me.Font, textfgBrush, xStart, 36, textFormat)
 
         ' Approximatly total space
-        graphics.DrawString(String.Format(m_Total, CDBurnerXP.IO.FormatFileSize.Format(CDBurnerXP.IO.FormatFileSize.SecondsToBytes(CInt(Me.Sizebar.OnDiscValue + Me.Sizebar.BarValue)))), Me.Font, textfgBrush, xStart, 48, FormatLTR)
+        graphics.DrawString(String.Format(m_Total, CDBurnerXP.IO.FormatFileSize.Format(CDBurnerXP.IO.FormatFileSize.SecondsToBytes(CInt(Me.Sizebar.OnDiscValue + Me.Sizebar.BarValue)))), Me.Font, textfgBrush, xStart, 48, textFormat)
 
         ' Free space
         If Not m_Device Is Nothing AndAlso m_Device.DiscInfo.DiscType <> RocketDivision.StarBurnX.DiscTypes.None Then
             ' Remaining is capacity minus estimate, in seconds, then converted to bytes. With the
             ' designer values, 600 - 300 - 150 = 150. It goes negative once OnDiscValue plus
             ' BarValue exceed OverDiscValue.
-            graphics.DrawString(String.Format(m_Free, CDBurnerXP.IO.FormatFileSize.Format(CDBurnerXP.IO.FormatFileSize.SecondsToBytes(CInt(Me.Sizebar.OverDiscValue - Me.Sizebar.BarValue - Me.Sizebar.OnDiscValue)))), Me.Font, textfgBrush, xStart, 60, FormatLTR)
+            graphics.DrawString(String.Format(m_Free, CDBurnerXP.IO.FormatFileSize.Format(CDBurnerXP.IO.FormatFileSize.SecondsToBytes(CInt(Me.Sizebar.OverDiscValue - Me.Sizebar.BarValue - Me.Sizebar.OnDiscValue)))), Me.Font, textfgBrush, xStart, 60, textFormat)
         Else
             ' With no device, or no disc in it, the remaining space cannot be known.
-            graphics.DrawString(m_FreeTwo, Me.Font, textfgBrush, xStart, 60, FormatLTR)
+            graphics.DrawString(m_FreeUnknown, Me.Font, textfgBrush, xStart, 60, textFormat)
         End If
         textfgBrush.Dispose()
-        FormatLTR.Dispose()
+        textFormat.Dispose()
     End Sub
 #End Region
 #End Region
