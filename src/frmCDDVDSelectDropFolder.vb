@@ -2,17 +2,17 @@ Public Class frmCDDVDSelectDropFolder
     Inherits CDBurnerXP.Forms.BaseForm
 
 #Region " VARIABLES, PROPERTIES AND FUNCTIONS "
-    Dim tmpTreeView As TreeView
+    Dim m_SourceTree As TreeView
     Dim _SelectedNode As TreeNode
 
     ''' <summary>
-    ''' TVW must hold at least one root node. Only its first root's children are copied, under a new
-    ''' localized Root node.
+    ''' sourceTree must hold at least one root node. Only its first root's children are copied, under a
+    ''' new localized Root node.
     ''' </summary>
-    Public Sub New(ByVal TVW As TreeView)
+    Public Sub New(ByVal sourceTree As TreeView)
 
         InitializeComponent()
-        tmpTreeView = TVW
+        m_SourceTree = sourceTree
 
     End Sub
 
@@ -39,17 +39,17 @@ Public Class frmCDDVDSelectDropFolder
         tvwDropFolder.ImageList = CDBurnerXP.Controls.FileLayoutManager.FileIcons
 
         tvwDropFolder.BeginUpdate()
-        Dim tmpNode As New TreeNode
+        Dim rootNode As New TreeNode
 
-        With tmpNode
+        With rootNode
             .ImageKey = "?Root"
             .SelectedImageKey = "?Root"
             .Text = RM.GetString("Root")
         End With
 
-        tvwDropFolder.Nodes.Add(tmpNode)
+        tvwDropFolder.Nodes.Add(rootNode)
         ' The nodes are copied because a TreeNode can belong to only one tree.
-        RecurseNodesAddMenu(tmpNode.Nodes, tmpTreeView.Nodes(0).Nodes)
+        CopyNodes(rootNode.Nodes, m_SourceTree.Nodes(0).Nodes)
         tvwDropFolder.EndUpdate()
 
         tvwDropFolder.Nodes(0).Expand()
@@ -59,21 +59,21 @@ Public Class frmCDDVDSelectDropFolder
     End Sub
 
     ' We add one treenodecollection to another treenodecollection and its nodes
-    Private Sub RecurseNodesAddMenu(ByRef orgNodes As TreeNodeCollection, ByRef cNodes As TreeNodeCollection)
+    Private Sub CopyNodes(ByRef targetNodes As TreeNodeCollection, ByRef sourceNodes As TreeNodeCollection)
 
-        Dim lNode As TreeNode
-        Dim nNode As TreeNode
+        Dim copiedNode As TreeNode
+        Dim sourceNode As TreeNode
 
-        For Each nNode In cNodes
-            lNode = New TreeNode
-            With lNode
-                .ImageKey = nNode.ImageKey
-                .SelectedImageKey = nNode.SelectedImageKey
-                .Tag = nNode.Tag
-                .Text = nNode.Text
+        For Each sourceNode In sourceNodes
+            copiedNode = New TreeNode
+            With copiedNode
+                .ImageKey = sourceNode.ImageKey
+                .SelectedImageKey = sourceNode.SelectedImageKey
+                .Tag = sourceNode.Tag
+                .Text = sourceNode.Text
             End With
-            orgNodes.Add(lNode)
-            RecurseNodesAddMenu(lNode.Nodes, nNode.Nodes)
+            targetNodes.Add(copiedNode)
+            CopyNodes(copiedNode.Nodes, sourceNode.Nodes)
         Next
 
     End Sub
