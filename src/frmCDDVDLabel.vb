@@ -20,7 +20,7 @@ Public Class frmCDDVDLabel
 #End Region
 
 #Region " FORM STUFF "
-    Private Sub frmLabel_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub frmCDDVDLabel_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         Me.Text = RM.GetString("Set ISO Volume Labels")
         Me.lblVolumeLabel.Text = RM.GetString("Disc name:")
