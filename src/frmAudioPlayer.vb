@@ -218,10 +218,10 @@ Public Class frmAudioPlayer
     End Sub
 
     Private Sub tmrAudio_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrAudio.Tick
-        ' 0 is BASS_ACTIVE_STOPPED, which means the file has ended, so the next playlist entry
-        ' starts. 3 is BASS_ACTIVE_PAUSED, which leaves the time and bar unchanged.
-        Dim ActiveState As Integer = Bass.BASS_ChannelIsActive(Stream)
-        If (ActiveState = 0) Then
+        ' BASS_ACTIVE_STOPPED means the file has ended, so the next playlist entry starts.
+        ' BASS_ACTIVE_PAUSED leaves the time and bar unchanged.
+        Dim ActiveState As BASSActive = Bass.BASS_ChannelIsActive(Stream)
+        If (ActiveState = BASSActive.BASS_ACTIVE_STOPPED) Then
             ' StopAudio frees the finished stream and clears IsPlaying before the next entry
             ' opens. An entry that cannot be opened is skipped for the one after it.
             StopAudio()
@@ -230,7 +230,7 @@ Public Class frmAudioPlayer
                 PlayAudio(m_Playlist.Pop())
             Loop
             Return
-        ElseIf (ActiveState = 3) Then
+        ElseIf (ActiveState = BASSActive.BASS_ACTIVE_PAUSED) Then
             Return
         End If
 
