@@ -58,43 +58,43 @@ Public Class frmAudioPlayer
         PlayAudio(m_Playlist.Pop())
     End Sub
 
-    Public Sub PlayAudio(ByVal strsPath As String)
+    Public Sub PlayAudio(ByVal filePath As String)
         If IsPlaying Then
             StopAudio()
         End If
 
         ' An empty path replays the last file, which is what the play button passes after a stop.
-        If strsPath = String.Empty And m_LastPlayed <> String.Empty Then
-            strsPath = m_LastPlayed
+        If filePath = String.Empty And m_LastPlayed <> String.Empty Then
+            filePath = m_LastPlayed
         End If
 
-        If strsPath = String.Empty Then
+        If filePath = String.Empty Then
             Return
         End If
 
         ' The path is remembered before the open is tried, so the play button retries a file that
         ' failed to open.
-        m_LastPlayed = strsPath
+        m_LastPlayed = filePath
 
         'create the stream
-        Stream = Bass.BASS_StreamCreateFile(strsPath, 0, 0, 0)
+        Stream = Bass.BASS_StreamCreateFile(filePath, 0, 0, 0)
 
         If Stream = 0 Then
-            MessageBox.Show(Me, String.Format(RM.GetString("Error opening file {0}"), Path.GetFileName(strsPath)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            MessageBox.Show(Me, String.Format(RM.GetString("Error opening file {0}"), Path.GetFileName(filePath)), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Return
         End If
 
         cmdPlay.Image = My.Resources.AudioPlayerPause
 
         'get the title to display in the text scroller
-        If Playlists.IsCda(strsPath) Then
-            TextScroller.Texts = Path.GetFileName(strsPath)
+        If Playlists.IsCda(filePath) Then
+            TextScroller.Texts = Path.GetFileName(filePath)
         Else
             Dim strTitle As String
-            Dim TagInfo As TAG_INFO = BassTags.BASS_TAG_GetFromFile(strsPath)
+            Dim TagInfo As TAG_INFO = BassTags.BASS_TAG_GetFromFile(filePath)
             strTitle = AudioTrack.FormatAudioTags(TagInfo)
             If String.IsNullOrEmpty(strTitle) Then
-                TextScroller.Texts = Path.GetFileName(strsPath)
+                TextScroller.Texts = Path.GetFileName(filePath)
             Else
                 TextScroller.Texts = strTitle
             End If
@@ -121,8 +121,8 @@ Public Class frmAudioPlayer
         cmdPlay.Image = My.Resources.AudioPlayerPlay
 
         ' fade out
-        Dim fTmp As Single
-        Bass.BASS_ChannelGetAttribute(Stream, BASSAttribute.BASS_ATTRIB_VOL, fTmp)
+        Dim volume As Single
+        Bass.BASS_ChannelGetAttribute(Stream, BASSAttribute.BASS_ATTRIB_VOL, volume)
 
         ' A paused channel is silent, so it is stopped without the 500 ms fade. DoEvents keeps the
         ' window painting during the fade.
@@ -234,27 +234,27 @@ Public Class frmAudioPlayer
             Return
         End If
 
-        Dim lenPos As Long
-        Dim PosPos As Long
-        Dim PosTime As Double
+        Dim length As Long
+        Dim position As Long
+        Dim positionSeconds As Double
         Dim level As Integer
 
         ' Get total lenght and current time
-        lenPos = Bass.BASS_ChannelGetLength(Stream)
-        PosPos = Bass.BASS_ChannelGetPosition(Stream)
-        PosTime = Bass.BASS_ChannelBytes2Seconds(Stream, PosPos)
+        length = Bass.BASS_ChannelGetLength(Stream)
+        position = Bass.BASS_ChannelGetPosition(Stream)
+        positionSeconds = Bass.BASS_ChannelBytes2Seconds(Stream, position)
 
         ' Get the current level
         level = Bass.BASS_ChannelGetLevel(Stream)
 
         ' Set the CurrentTime Timer
-        PositionTimer.CurrentTimeInSeconds = Convert.ToInt32(PosTime)
+        PositionTimer.CurrentTimeInSeconds = Convert.ToInt32(positionSeconds)
 
         'Progressbar
         m_UpdatingUi = True
         ' The seek bar runs 0 to 50, so the byte fraction is halved from a percentage and clamped.
         ' For example, 30 s into a 120 s file gives 0.25 * 100 / 2 = 12.5, which rounds to 12.
-        tbProgress.Value = Convert.ToInt32(Math.Max(0, Math.Min(50, (PosPos / lenPos * 100 / 2))))
+        tbProgress.Value = Convert.ToInt32(Math.Max(0, Math.Min(50, (position / length * 100 / 2))))
         m_UpdatingUi = False
     End Sub
 
@@ -277,9 +277,9 @@ Public Class frmAudioPlayer
         End If
 
         ' fade out, seek, fade in
-        Dim fTmp As Single
+        Dim volume As Single
 
-        Bass.BASS_ChannelGetAttribute(Stream, BASSAttribute.BASS_ATTRIB_VOL, fTmp)
+        Bass.BASS_ChannelGetAttribute(Stream, BASSAttribute.BASS_ATTRIB_VOL, volume)
         ' These wait loops do not pump messages, so the UI thread is held for each 50 ms slide.
         Bass.BASS_ChannelSlideAttribute(Stream, BASSAttribute.BASS_ATTRIB_VOL, 0, 50)
         Do
