@@ -1,6 +1,5 @@
-Imports RocketDivision.StarBurnX.Utils
 Imports RocketDivision.StarBurnX
-Imports LogicNP.FolderView
+Imports LogicNP.FolderViewControl
 Imports CDBurnerXP.Controls
 
 Public Class frmAudioDropBox : Inherits CDBurnerXP.Forms.BaseForm
