@@ -14,12 +14,12 @@ Partial Class frmAudioCompilation
         Me.mnuAddFiles = New System.Windows.Forms.MenuItem
         Me.mnuAddFolder = New System.Windows.Forms.MenuItem
         Me.mnuFileFilter = New System.Windows.Forms.MenuItem
-        Me.MenuItem9 = New System.Windows.Forms.MenuItem
+        Me.mnuEditSep1 = New System.Windows.Forms.MenuItem
         Me.mnuClearCompilation = New System.Windows.Forms.MenuItem
-        Me.MenuItem4 = New System.Windows.Forms.MenuItem
+        Me.mnuEditSep2 = New System.Windows.Forms.MenuItem
         Me.mnuRandomizeTracks = New System.Windows.Forms.MenuItem
         Me.mnuIdentifyAudioTracksOnline = New System.Windows.Forms.MenuItem
-        Me.MenuItem10 = New System.Windows.Forms.MenuItem
+        Me.mnuEditSep3 = New System.Windows.Forms.MenuItem
         Me.mnuSelectAll = New System.Windows.Forms.MenuItem
         Me.mnuInvertSelection = New System.Windows.Forms.MenuItem
         Me.mnuOptions = New System.Windows.Forms.MenuItem
@@ -37,7 +37,7 @@ Partial Class frmAudioCompilation
         Me.mnuRecorder = New System.Windows.Forms.MenuItem
         Me.mnuEject = New System.Windows.Forms.MenuItem
         Me.mnuCloseTray = New System.Windows.Forms.MenuItem
-        Me.MenuItem5 = New System.Windows.Forms.MenuItem
+        Me.mnuRecorderSep = New System.Windows.Forms.MenuItem
         Me.mnuRecorderInfo = New System.Windows.Forms.MenuItem
         Me.mnuImportFrom = New System.Windows.Forms.MenuItem
         Me.mnuAudioDisc = New System.Windows.Forms.MenuItem
@@ -50,7 +50,7 @@ Partial Class frmAudioCompilation
         Me.mnuClose = New System.Windows.Forms.MenuItem
         Me.mnuSave = New System.Windows.Forms.MenuItem
         Me.mnuSaveAs = New System.Windows.Forms.MenuItem
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem
+        Me.mnuSep1 = New System.Windows.Forms.MenuItem
         Me.mnuView = New System.Windows.Forms.MenuItem
         Me.mnuExplorer = New System.Windows.Forms.MenuItem
         Me.mnuAudioPlayer = New System.Windows.Forms.MenuItem
@@ -76,7 +76,7 @@ Partial Class frmAudioCompilation
         Me.cmnuTracksPaste = New System.Windows.Forms.MenuItem
         Me.cmnuTracksRemoveSelected = New System.Windows.Forms.MenuItem
         Me.cmnuTracksSelectAll = New System.Windows.Forms.MenuItem
-        Me.MenuItem6 = New System.Windows.Forms.MenuItem
+        Me.cmnuTracksSep4 = New System.Windows.Forms.MenuItem
         Me.mnuIdentifyOnline = New System.Windows.Forms.MenuItem
         Me.cmnuProperties = New System.Windows.Forms.MenuItem
         Me.sbRemaining = New System.Windows.Forms.ToolStripStatusLabel
@@ -97,11 +97,11 @@ Partial Class frmAudioCompilation
         Me.tbMid = New System.Windows.Forms.ToolStrip
         Me.tbMidBurn = New System.Windows.Forms.ToolStripButton
         Me.tbMidErase = New System.Windows.Forms.ToolStripButton
-        Me.MenuItem1 = New System.Windows.Forms.ToolStripSeparator
+        Me.tbMidSplit = New System.Windows.Forms.ToolStripSeparator
         Me.tbMidClear = New System.Windows.Forms.ToolStripButton
         Me.tbMidAdd = New System.Windows.Forms.ToolStripButton
         Me.tbMidRemove = New System.Windows.Forms.ToolStripButton
-        Me.MenuItem3 = New System.Windows.Forms.ToolStripSeparator
+        Me.tbMidDriveSplit = New System.Windows.Forms.ToolStripSeparator
         Me.lblDrivePic = New System.Windows.Forms.ToolStripLabel
         Me.cboDrives = New CDBurnerXP.Controls.DeviceSelectToolstip
         Me.tbLblCopies = New System.Windows.Forms.ToolStripLabel
@@ -146,7 +146,7 @@ Partial Class frmAudioCompilation
         'mnuEdit
         '
         Me.mnuEdit.Index = 1
-        Me.mnuEdit.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAddFiles, Me.mnuAddFolder, Me.mnuFileFilter, Me.MenuItem9, Me.mnuClearCompilation, Me.MenuItem4, Me.mnuRandomizeTracks, Me.mnuIdentifyAudioTracksOnline, Me.MenuItem10, Me.mnuSelectAll, Me.mnuInvertSelection})
+        Me.mnuEdit.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAddFiles, Me.mnuAddFolder, Me.mnuFileFilter, Me.mnuEditSep1, Me.mnuClearCompilation, Me.mnuEditSep2, Me.mnuRandomizeTracks, Me.mnuIdentifyAudioTracksOnline, Me.mnuEditSep3, Me.mnuSelectAll, Me.mnuInvertSelection})
         Me.mnuEdit.Text = "Edit"
         '
         'mnuAddFiles
@@ -169,20 +169,20 @@ Partial Class frmAudioCompilation
         Me.mnuFileFilter.Shortcut = System.Windows.Forms.Shortcut.F7
         Me.mnuFileFilter.Text = "File filter..."
         '
-        'MenuItem9
+        'mnuEditSep1
         '
-        Me.MenuItem9.Index = 3
-        Me.MenuItem9.Text = "-"
+        Me.mnuEditSep1.Index = 3
+        Me.mnuEditSep1.Text = "-"
         '
         'mnuClearCompilation
         '
         Me.mnuClearCompilation.Index = 4
         Me.mnuClearCompilation.Text = "&Clear compilation"
         '
-        'MenuItem4
+        'mnuEditSep2
         '
-        Me.MenuItem4.Index = 5
-        Me.MenuItem4.Text = "-"
+        Me.mnuEditSep2.Index = 5
+        Me.mnuEditSep2.Text = "-"
         '
         'mnuRandomizeTracks
         '
@@ -194,10 +194,10 @@ Partial Class frmAudioCompilation
         Me.mnuIdentifyAudioTracksOnline.Index = 7
         Me.mnuIdentifyAudioTracksOnline.Text = "I&dentify song using online database..."
         '
-        'MenuItem10
+        'mnuEditSep3
         '
-        Me.MenuItem10.Index = 8
-        Me.MenuItem10.Text = "-"
+        Me.mnuEditSep3.Index = 8
+        Me.mnuEditSep3.Text = "-"
         '
         'mnuSelectAll
         '
@@ -283,7 +283,7 @@ Partial Class frmAudioCompilation
         'mnuRecorder
         '
         Me.mnuRecorder.Index = 2
-        Me.mnuRecorder.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuEject, Me.mnuCloseTray, Me.MenuItem5, Me.mnuRecorderInfo})
+        Me.mnuRecorder.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuEject, Me.mnuCloseTray, Me.mnuRecorderSep, Me.mnuRecorderInfo})
         Me.mnuRecorder.Text = "Recorder"
         '
         'mnuEject
@@ -300,10 +300,10 @@ Partial Class frmAudioCompilation
         Me.mnuCloseTray.Shortcut = System.Windows.Forms.Shortcut.CtrlW
         Me.mnuCloseTray.Text = "Close Tray"
         '
-        'MenuItem5
+        'mnuRecorderSep
         '
-        Me.MenuItem5.Index = 2
-        Me.MenuItem5.Text = "-"
+        Me.mnuRecorderSep.Index = 2
+        Me.mnuRecorderSep.Text = "-"
         '
         'mnuRecorderInfo
         '
@@ -338,7 +338,7 @@ Partial Class frmAudioCompilation
         'mnuFile
         '
         Me.mnuFile.Index = 0
-        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpen, Me.mnuSep0, Me.mnuClose, Me.mnuSave, Me.mnuSaveAs, Me.MenuItem2, Me.mnuImportFrom, Me.mnuSep, Me.mnuPrintCover, Me.mnuPrintTrackList, Me.mnuPrintTrackListPreview, Me.mnuSep2, Me.mnuOptions, Me.mnuSep8, Me.mnuExit})
+        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpen, Me.mnuSep0, Me.mnuClose, Me.mnuSave, Me.mnuSaveAs, Me.mnuSep1, Me.mnuImportFrom, Me.mnuSep, Me.mnuPrintCover, Me.mnuPrintTrackList, Me.mnuPrintTrackListPreview, Me.mnuSep2, Me.mnuOptions, Me.mnuSep8, Me.mnuExit})
         Me.mnuFile.Text = "File"
         '
         'mnuOpen
@@ -372,10 +372,10 @@ Partial Class frmAudioCompilation
         Me.mnuSaveAs.Shortcut = System.Windows.Forms.Shortcut.CtrlShiftS
         Me.mnuSaveAs.Text = "Save As..."
         '
-        'MenuItem2
+        'mnuSep1
         '
-        Me.MenuItem2.Index = 5
-        Me.MenuItem2.Text = "-"
+        Me.mnuSep1.Index = 5
+        Me.mnuSep1.Text = "-"
         '
         'mnuView
         '
@@ -468,7 +468,7 @@ Partial Class frmAudioCompilation
         '
         'cmnuTracks
         '
-        Me.cmnuTracks.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.cmnuTracksPlayTrack, Me.cmnuTracksSep3, Me.cmnuTracksMoveUp, Me.cmnuTracksMoveDown, Me.cmnuRandomizeTracks, Me.cmnuTracksSep2, Me.cmnuTracksPaste, Me.cmnuTracksRemoveSelected, Me.cmnuTracksSelectAll, Me.MenuItem6, Me.mnuIdentifyOnline, Me.cmnuProperties})
+        Me.cmnuTracks.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.cmnuTracksPlayTrack, Me.cmnuTracksSep3, Me.cmnuTracksMoveUp, Me.cmnuTracksMoveDown, Me.cmnuRandomizeTracks, Me.cmnuTracksSep2, Me.cmnuTracksPaste, Me.cmnuTracksRemoveSelected, Me.cmnuTracksSelectAll, Me.cmnuTracksSep4, Me.mnuIdentifyOnline, Me.cmnuProperties})
         '
         'cmnuTracksPlayTrack
         '
@@ -522,10 +522,10 @@ Partial Class frmAudioCompilation
         Me.cmnuTracksSelectAll.Index = 8
         Me.cmnuTracksSelectAll.Text = "Select All"
         '
-        'MenuItem6
+        'cmnuTracksSep4
         '
-        Me.MenuItem6.Index = 9
-        Me.MenuItem6.Text = "-"
+        Me.cmnuTracksSep4.Index = 9
+        Me.cmnuTracksSep4.Text = "-"
         '
         'mnuIdentifyOnline
         '
@@ -718,7 +718,7 @@ Partial Class frmAudioCompilation
         Me.tbMid.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tbMid.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.tbMid.ImageScalingSize = New System.Drawing.Size(24, 24)
-        Me.tbMid.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tbMidBurn, Me.tbMidErase, Me.MenuItem1, Me.tbMidClear, Me.tbMidAdd, Me.tbMidRemove, Me.MenuItem3, Me.lblDrivePic, Me.cboDrives, Me.tbLblCopies, Me.tbNumCopies})
+        Me.tbMid.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tbMidBurn, Me.tbMidErase, Me.tbMidSplit, Me.tbMidClear, Me.tbMidAdd, Me.tbMidRemove, Me.tbMidDriveSplit, Me.lblDrivePic, Me.cboDrives, Me.tbLblCopies, Me.tbNumCopies})
         Me.tbMid.Location = New System.Drawing.Point(0, 0)
         Me.tbMid.Name = "tbMid"
         Me.tbMid.Size = New System.Drawing.Size(852, 34)
@@ -743,10 +743,10 @@ Partial Class frmAudioCompilation
         Me.tbMidErase.Tag = "Erase"
         Me.tbMidErase.Text = "Erase"
         '
-        'MenuItem1
+        'tbMidSplit
         '
-        Me.MenuItem1.Name = "MenuItem1"
-        Me.MenuItem1.Size = New System.Drawing.Size(6, 34)
+        Me.tbMidSplit.Name = "tbMidSplit"
+        Me.tbMidSplit.Size = New System.Drawing.Size(6, 34)
         '
         'tbMidClear
         '
@@ -775,10 +775,10 @@ Partial Class frmAudioCompilation
         Me.tbMidRemove.Tag = "Remove"
         Me.tbMidRemove.Text = "Remove"
         '
-        'MenuItem3
+        'tbMidDriveSplit
         '
-        Me.MenuItem3.Name = "MenuItem3"
-        Me.MenuItem3.Size = New System.Drawing.Size(6, 34)
+        Me.tbMidDriveSplit.Name = "tbMidDriveSplit"
+        Me.tbMidDriveSplit.Size = New System.Drawing.Size(6, 34)
         '
         'lblDrivePic
         '

@@ -27,7 +27,7 @@ Partial Class frmAudioCompilation
     Friend WithEvents mnuOpen As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSave As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSaveAs As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSep1 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuView As System.Windows.Forms.MenuItem
     Friend WithEvents mnuExplorer As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAudioPlayer As System.Windows.Forms.MenuItem
@@ -66,7 +66,7 @@ Partial Class frmAudioCompilation
     Friend WithEvents tbMid As System.Windows.Forms.ToolStrip
     Friend WithEvents tbMidBurn As System.Windows.Forms.ToolStripButton
     Friend WithEvents tbMidErase As System.Windows.Forms.ToolStripButton
-    Friend WithEvents MenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tbMidSplit As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents tbMidClear As System.Windows.Forms.ToolStripButton
     Friend WithEvents tbMidAdd As System.Windows.Forms.ToolStripButton
     Friend WithEvents tbMidRemove As System.Windows.Forms.ToolStripButton

@@ -29,13 +29,13 @@ Partial Public Class frmAudioCompilation
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents cboDrives As CDBurnerXP.Controls.DeviceSelectToolstip
-    Friend WithEvents MenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tbMidDriveSplit As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents lblDrivePic As System.Windows.Forms.ToolStripLabel
     Friend WithEvents mnuFileFilter As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAddFiles As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSelectAll As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuEditSep2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRecorderSep As System.Windows.Forms.MenuItem
     Friend WithEvents mnuRecorderInfo As System.Windows.Forms.MenuItem
     Friend WithEvents mnuReportDrive As System.Windows.Forms.MenuItem
     Friend WithEvents m_VistaMenu As CDBurnerXP.Controls.VistaMenu
@@ -57,7 +57,7 @@ Partial Public Class frmAudioCompilation
     Friend WithEvents cmnuSizebarCD74 As CDBurnerXP.Forms.RadioMenuItem
     Friend WithEvents cmnuSizebarCD80 As CDBurnerXP.Forms.RadioMenuItem
     Friend WithEvents cmnuSizebarCD90 As CDBurnerXP.Forms.RadioMenuItem
-    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuTracksSep4 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuCueSheet As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAudioDisc As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPlaylist As System.Windows.Forms.MenuItem
@@ -65,9 +65,9 @@ Partial Public Class frmAudioCompilation
     Friend WithEvents tsUpdatingDisc As System.Windows.Forms.ToolStripProgressBar
     Friend WithEvents mnuInvertSelection As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAddFolder As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuEditSep1 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuRandomizeTracks As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem10 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuEditSep3 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuIdentifyOnline As System.Windows.Forms.MenuItem
     Friend WithEvents mnuIdentifyAudioTracksOnline As System.Windows.Forms.MenuItem
 
