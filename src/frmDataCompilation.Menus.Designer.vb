@@ -25,7 +25,7 @@ Partial Public Class frmDataCompilation
     Friend WithEvents mnuRecorder As MenuItem
     Friend WithEvents mnuEjectDisc As MenuItem
     Friend WithEvents mnuCloseTray As MenuItem
-    Friend WithEvents ToolStripSeparator2 As MenuItem
+    Friend WithEvents mnuRecorderSep As MenuItem
     Friend WithEvents mnuRecorderInfo As MenuItem
     Friend WithEvents mnuDisc As MenuItem
     Friend WithEvents mnuDiscInfo As MenuItem
@@ -58,7 +58,7 @@ Partial Public Class frmDataCompilation
     Friend WithEvents tbAdd As ToolStripButton
     Friend WithEvents tbRemove As ToolStripButton
     Friend WithEvents pnlTBMid As Panel
-    Friend WithEvents Panel1 As Panel
+    Friend WithEvents pnlContent As Panel
     Friend WithEvents splVertical As SplitContainer
     Friend WithEvents splExplorer As SplitContainer
     Friend WithEvents splLayout As SplitContainer

@@ -14,7 +14,7 @@ Partial Class frmDataCompilation
         Me.mnuClose = New System.Windows.Forms.MenuItem()
         Me.mnuFile = New System.Windows.Forms.MenuItem()
         Me.mnuOpen = New System.Windows.Forms.MenuItem()
-        Me.ToolStripSeparator3 = New System.Windows.Forms.MenuItem()
+        Me.mnuSep1 = New System.Windows.Forms.MenuItem()
         Me.mnuConverISO = New System.Windows.Forms.MenuItem()
         Me.mnuSep3 = New System.Windows.Forms.MenuItem()
         Me.mnuPrintCover = New System.Windows.Forms.MenuItem()
@@ -29,16 +29,16 @@ Partial Class frmDataCompilation
         Me.mnuAddFolder = New System.Windows.Forms.MenuItem()
         Me.mnuNewFolder = New System.Windows.Forms.MenuItem()
         Me.mnuFileFilter = New System.Windows.Forms.MenuItem()
-        Me.MenuItem2 = New System.Windows.Forms.MenuItem()
+        Me.mnuEditSep1 = New System.Windows.Forms.MenuItem()
         Me.mnuUpdateCompilation = New System.Windows.Forms.MenuItem()
         Me.mnuClearCompilation = New System.Windows.Forms.MenuItem()
-        Me.ToolStripSeparator4 = New System.Windows.Forms.MenuItem()
+        Me.mnuEditSep2 = New System.Windows.Forms.MenuItem()
         Me.mnuSelectAll = New System.Windows.Forms.MenuItem()
         Me.mnuInvertSelection = New System.Windows.Forms.MenuItem()
         Me.mnuRecorder = New System.Windows.Forms.MenuItem()
         Me.mnuEjectDisc = New System.Windows.Forms.MenuItem()
         Me.mnuCloseTray = New System.Windows.Forms.MenuItem()
-        Me.ToolStripSeparator2 = New System.Windows.Forms.MenuItem()
+        Me.mnuRecorderSep = New System.Windows.Forms.MenuItem()
         Me.mnuRecorderInfo = New System.Windows.Forms.MenuItem()
         Me.mnuDisc = New System.Windows.Forms.MenuItem()
         Me.mnuDiscInfo = New System.Windows.Forms.MenuItem()
@@ -72,13 +72,13 @@ Partial Class frmDataCompilation
         Me.tbClear = New System.Windows.Forms.ToolStripButton()
         Me.tbAdd = New System.Windows.Forms.ToolStripButton()
         Me.tbRemove = New System.Windows.Forms.ToolStripButton()
-        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tbDriveSplit = New System.Windows.Forms.ToolStripSeparator()
         Me.lblDriveImage = New System.Windows.Forms.ToolStripLabel()
         Me.cboDrives = New CDBurnerXP.Controls.DeviceSelectToolstip()
         Me.tbLblCopies = New System.Windows.Forms.ToolStripLabel()
         Me.tbNumCopies = New CDBurnerXP.Controls.NumericUpDownToolstrip()
         Me.pnlTBMid = New System.Windows.Forms.Panel()
-        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.pnlContent = New System.Windows.Forms.Panel()
         Me.splVertical = New System.Windows.Forms.SplitContainer()
         Me.splExplorer = New System.Windows.Forms.SplitContainer()
         Me.dirSelect = New CDBurnerXP.Controls.RtlFolderView()
@@ -131,7 +131,7 @@ Partial Class frmDataCompilation
         Me.Sizebar3 = New CDBurnerXP.Controls.CDBSizebar()
         Me.tbMid.SuspendLayout()
         Me.pnlTBMid.SuspendLayout()
-        Me.Panel1.SuspendLayout()
+        Me.pnlContent.SuspendLayout()
         Me.splVertical.Panel1.SuspendLayout()
         Me.splVertical.Panel2.SuspendLayout()
         Me.splVertical.SuspendLayout()
@@ -178,7 +178,7 @@ Partial Class frmDataCompilation
         'mnuFile
         '
         Me.mnuFile.Index = 0
-        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpen, Me.ToolStripSeparator3, Me.mnuClose, Me.mnuSave, Me.mnuSaveAs, Me.mnuSep2, Me.mnuSaveISO, Me.mnuConverISO, Me.mnuSep3, Me.mnuPrintCover, Me.mnuPrintThumbs, Me.mnuSep4, Me.mnuOptions, Me.mnuSep5, Me.mnuExit})
+        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpen, Me.mnuSep1, Me.mnuClose, Me.mnuSave, Me.mnuSaveAs, Me.mnuSep2, Me.mnuSaveISO, Me.mnuConverISO, Me.mnuSep3, Me.mnuPrintCover, Me.mnuPrintThumbs, Me.mnuSep4, Me.mnuOptions, Me.mnuSep5, Me.mnuExit})
         Me.mnuFile.Text = "&File"
         '
         'mnuOpen
@@ -188,10 +188,10 @@ Partial Class frmDataCompilation
         Me.mnuOpen.Shortcut = System.Windows.Forms.Shortcut.CtrlO
         Me.mnuOpen.Text = "Open..."
         '
-        'ToolStripSeparator3
+        'mnuSep1
         '
-        Me.ToolStripSeparator3.Index = 1
-        Me.ToolStripSeparator3.Text = "-"
+        Me.mnuSep1.Index = 1
+        Me.mnuSep1.Text = "-"
         '
         'mnuConverISO
         '
@@ -245,7 +245,7 @@ Partial Class frmDataCompilation
         'mnuEdit
         '
         Me.mnuEdit.Index = 1
-        Me.mnuEdit.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAddFiles, Me.mnuAddFolder, Me.mnuNewFolder, Me.mnuFileFilter, Me.MenuItem2, Me.mnuUpdateCompilation, Me.mnuClearCompilation, Me.ToolStripSeparator4, Me.mnuSelectAll, Me.mnuInvertSelection})
+        Me.mnuEdit.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuAddFiles, Me.mnuAddFolder, Me.mnuNewFolder, Me.mnuFileFilter, Me.mnuEditSep1, Me.mnuUpdateCompilation, Me.mnuClearCompilation, Me.mnuEditSep2, Me.mnuSelectAll, Me.mnuInvertSelection})
         Me.mnuEdit.Text = "&Edit"
         '
         'mnuAddFiles
@@ -275,10 +275,10 @@ Partial Class frmDataCompilation
         Me.mnuFileFilter.Shortcut = System.Windows.Forms.Shortcut.F7
         Me.mnuFileFilter.Text = "&Filter files..."
         '
-        'MenuItem2
+        'mnuEditSep1
         '
-        Me.MenuItem2.Index = 4
-        Me.MenuItem2.Text = "-"
+        Me.mnuEditSep1.Index = 4
+        Me.mnuEditSep1.Text = "-"
         '
         'mnuUpdateCompilation
         '
@@ -291,10 +291,10 @@ Partial Class frmDataCompilation
         Me.mnuClearCompilation.Index = 6
         Me.mnuClearCompilation.Text = "&Clear compilation"
         '
-        'ToolStripSeparator4
+        'mnuEditSep2
         '
-        Me.ToolStripSeparator4.Index = 7
-        Me.ToolStripSeparator4.Text = "-"
+        Me.mnuEditSep2.Index = 7
+        Me.mnuEditSep2.Text = "-"
         '
         'mnuSelectAll
         '
@@ -310,7 +310,7 @@ Partial Class frmDataCompilation
         'mnuRecorder
         '
         Me.mnuRecorder.Index = 2
-        Me.mnuRecorder.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuEjectDisc, Me.mnuCloseTray, Me.ToolStripSeparator2, Me.mnuRecorderInfo})
+        Me.mnuRecorder.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuEjectDisc, Me.mnuCloseTray, Me.mnuRecorderSep, Me.mnuRecorderInfo})
         Me.mnuRecorder.Text = "&Recorder"
         '
         'mnuEjectDisc
@@ -327,10 +327,10 @@ Partial Class frmDataCompilation
         Me.mnuCloseTray.Shortcut = System.Windows.Forms.Shortcut.CtrlW
         Me.mnuCloseTray.Text = "Close Tray"
         '
-        'ToolStripSeparator2
+        'mnuRecorderSep
         '
-        Me.ToolStripSeparator2.Index = 2
-        Me.ToolStripSeparator2.Text = "-"
+        Me.mnuRecorderSep.Index = 2
+        Me.mnuRecorderSep.Text = "-"
         '
         'mnuRecorderInfo
         '
@@ -494,7 +494,7 @@ Partial Class frmDataCompilation
         Me.tbMid.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tbMid.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.tbMid.ImageScalingSize = New System.Drawing.Size(24, 24)
-        Me.tbMid.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tbBurn, Me.tbErase, Me.tbSplit, Me.tbClear, Me.tbAdd, Me.tbRemove, Me.ToolStripSeparator1, Me.lblDriveImage, Me.cboDrives, Me.tbLblCopies, Me.tbNumCopies})
+        Me.tbMid.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tbBurn, Me.tbErase, Me.tbSplit, Me.tbClear, Me.tbAdd, Me.tbRemove, Me.tbDriveSplit, Me.lblDriveImage, Me.cboDrives, Me.tbLblCopies, Me.tbNumCopies})
         Me.tbMid.Location = New System.Drawing.Point(0, 0)
         Me.tbMid.Name = "tbMid"
         Me.tbMid.Size = New System.Drawing.Size(852, 31)
@@ -538,10 +538,10 @@ Partial Class frmDataCompilation
         Me.tbRemove.Size = New System.Drawing.Size(75, 28)
         Me.tbRemove.Text = "Remove"
         '
-        'ToolStripSeparator1
+        'tbDriveSplit
         '
-        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
-        Me.ToolStripSeparator1.Size = New System.Drawing.Size(6, 31)
+        Me.tbDriveSplit.Name = "tbDriveSplit"
+        Me.tbDriveSplit.Size = New System.Drawing.Size(6, 31)
         '
         'lblDriveImage
         '
@@ -583,14 +583,14 @@ Partial Class frmDataCompilation
         Me.pnlTBMid.Size = New System.Drawing.Size(852, 32)
         Me.pnlTBMid.TabIndex = 2
         '
-        'Panel1
+        'pnlContent
         '
-        Me.Panel1.Controls.Add(Me.splVertical)
-        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Panel1.Location = New System.Drawing.Point(1, 0)
-        Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(852, 505)
-        Me.Panel1.TabIndex = 9
+        Me.pnlContent.Controls.Add(Me.splVertical)
+        Me.pnlContent.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlContent.Location = New System.Drawing.Point(1, 0)
+        Me.pnlContent.Name = "pnlContent"
+        Me.pnlContent.Size = New System.Drawing.Size(852, 505)
+        Me.pnlContent.TabIndex = 9
         '
         'splVertical
         '
@@ -1005,7 +1005,7 @@ Partial Class frmDataCompilation
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(854, 562)
-        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.pnlContent)
         Me.Controls.Add(Me.Sizebar3)
         Me.Controls.Add(Me.sbrCompilationInfo)
         Me.Menu = Me.DataMenu
@@ -1019,7 +1019,7 @@ Partial Class frmDataCompilation
         Me.tbMid.PerformLayout()
         Me.pnlTBMid.ResumeLayout(False)
         Me.pnlTBMid.PerformLayout()
-        Me.Panel1.ResumeLayout(False)
+        Me.pnlContent.ResumeLayout(False)
         Me.splVertical.Panel1.ResumeLayout(False)
         Me.splVertical.Panel2.ResumeLayout(False)
         Me.splVertical.ResumeLayout(False)

@@ -41,22 +41,22 @@ Partial Public Class frmDataCompilation
     Friend WithEvents m_SaveLayoutDialog As System.Windows.Forms.SaveFileDialog
     Friend WithEvents OpenLayoutDialog As System.Windows.Forms.OpenFileDialog
     ''' <summary>
-    ''' Despite its name this is a MenuItem, so it belongs in a menu's item collection and cannot be
-    ''' added to a ToolStrip.
+    ''' The separator after Open in the File menu. Like every entry of the main menu it is a MenuItem
+    ''' with the text "-", not a ToolStripSeparator.
     ''' </summary>
-    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSep1 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAddFiles As System.Windows.Forms.MenuItem
     Friend WithEvents mnuNewFolder As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFileFilter As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSelectAll As System.Windows.Forms.MenuItem
     ''' <summary>
-    ''' Despite its name this is a MenuItem, so it belongs in a menu's item collection and cannot be
-    ''' added to a ToolStrip.
+    ''' The separator before Select all in the Edit menu. Like every entry of the main menu it is a
+    ''' MenuItem with the text "-", not a ToolStripSeparator.
     ''' </summary>
-    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuEditSep2 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFileSystem As System.Windows.Forms.MenuItem
     Friend WithEvents cboDrives As CDBurnerXP.Controls.DeviceSelectToolstip
-    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tbDriveSplit As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents lblDriveImage As System.Windows.Forms.ToolStripLabel
     Friend WithEvents mnuUpdateCompilation As System.Windows.Forms.MenuItem
     Friend WithEvents tvDirectories As CDBurnerXP.Controls.ManagedDirectoryTreeView
@@ -92,7 +92,7 @@ Partial Public Class frmDataCompilation
     Friend WithEvents mnuDiscSpanning As System.Windows.Forms.MenuItem
     Friend WithEvents sepDiscSizes As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAddFolder As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuEditSep1 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuInvertSelection As System.Windows.Forms.MenuItem
 
 #Region "Local variables"
