@@ -17,25 +17,25 @@ Partial Public Class frmAudioCompilation
 
     Private Sub mnuAddFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Using fol As New FolderBrowserDialog
-            fol.ShowNewFolderButton = False
+        Using dlg As New FolderBrowserDialog
+            dlg.ShowNewFolderButton = False
 
             'set selected path to last path or to current FileView folder
-            Dim val As String = CStr(GetValue("Paths", "AudioAddFolder", ""))
+            Dim previousPath As String = CStr(GetValue("Paths", "AudioAddFolder", ""))
             ' The remembered path wins; the current FileView folder is used only when nothing was
             ' saved.
-            If String.IsNullOrEmpty(val) Then
-                fol.SelectedPath = filSelect.CurrentFolder
+            If String.IsNullOrEmpty(previousPath) Then
+                dlg.SelectedPath = filSelect.CurrentFolder
             Else
-                fol.SelectedPath = val
+                dlg.SelectedPath = previousPath
             End If
 
-            If fol.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 'save path
-                SetValue("Paths", "AudioAddFolder", fol.SelectedPath)
+                SetValue("Paths", "AudioAddFolder", dlg.SelectedPath)
 
                 'add folder
-                AddToCompilation(New String() {fol.SelectedPath}, -1)
+                AddToCompilation(New String() {dlg.SelectedPath}, -1)
             End If
         End Using
 
@@ -73,8 +73,8 @@ Partial Public Class frmAudioCompilation
 
     Private Sub mnuReportDrive_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Using rep As New frmReportDrive
-            rep.ShowDialog(Me)
+        Using dlg As New frmReportDrive
+            dlg.ShowDialog(Me)
         End Using
 
     End Sub

@@ -266,10 +266,10 @@ Partial Public Class frmAudioCompilation
         End If
 
         'timespan
-        Dim t As TimeSpan = m_AudioLayoutManager.GetTotalLength(True)
-        Dim t2 As TimeSpan = TimeSpanSeconds(t)
+        Dim totalLength As TimeSpan = m_AudioLayoutManager.GetTotalLength(True)
+        Dim wholePlayTime As TimeSpan = TimeSpanSeconds(totalLength)
 
-        sbTracksTime.Text = FormatTranslation("Audio CD: {0} tracks, {1} play time", m_AudioLayoutManager.Tracks.Length, t2.ToString)
+        sbTracksTime.Text = FormatTranslation("Audio CD: {0} tracks, {1} play time", m_AudioLayoutManager.Tracks.Length, wholePlayTime.ToString)
         ' The current mDevice is passed in, so a drive change during the query does not affect
         ' this run.
         ThreadPool.QueueUserWorkItem(AddressOf RecalcCompilationSize, New Object() {mDevice, refreshDisc})
@@ -345,12 +345,12 @@ Partial Public Class frmAudioCompilation
                 End If
 
                 Dim timeUsed As TimeSpan = DiscInfoExtensions.GetAudioDuration(device.DiscInfo, device.DiscInfo.UsedSize)
-                Dim timeUsed2 As TimeSpan = TimeSpanSeconds(timeUsed)
+                Dim wholeTimeUsed As TimeSpan = TimeSpanSeconds(timeUsed)
                 Dim bytesUsed As Long = FormatFileSize.BlocksToAudioBytes(device.DiscInfo.UsedSize)
                 If bytesUsed = 0 Then
                     discType &= " (" & RM.GetString("Empty") & ")"
                 Else
-                    discType &= String.Format(" " & RM.GetString("(Used: {0} / {1})"), timeUsed2.ToString, FormatFileSize.Format(bytesUsed))
+                    discType &= String.Format(" " & RM.GetString("(Used: {0} / {1})"), wholeTimeUsed.ToString, FormatFileSize.Format(bytesUsed))
                 End If
                 sbDisc.Text = discType
             Else
