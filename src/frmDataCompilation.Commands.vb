@@ -379,7 +379,7 @@ Partial Public Class frmDataCompilation
 
 #End Region
 
-    Private Sub mnuConverISO_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuConverISO.Click
+    Private Sub mnuConvertISO_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuConvertISO.Click
         Using dlg As New frmCDDVDConvertISO
             dlg.ShowDialog(Me)
         End Using

@@ -58,8 +58,8 @@ Partial Public Class frmDataCompilation
 
     Private Sub mnuReportDrive_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportDrive.Click
 
-        Dim dia As New frmReportDrive
-        dia.ShowDialog(Me)
+        Dim dlg As New frmReportDrive
+        dlg.ShowDialog(Me)
 
     End Sub
 
@@ -100,18 +100,18 @@ Partial Public Class frmDataCompilation
             End If
         End If
 
-        Using dia As New frmCDDVDImportSession(m_FileLayoutManager, mDevice)
-            dia.ShowDialog(Me)
+        Using dlg As New frmCDDVDImportSession(m_FileLayoutManager, mDevice)
+            dlg.ShowDialog(Me)
             ' This flag records that the layout now comes from the inserted disc, so
             ' OnMediaRemoved knows to clear it.
-            blnSessionImported = dia.IsImported
+            blnSessionImported = dlg.IsImported
         End Using
 
         ' The size is recalculated even when the import dialog was cancelled.
         RecalcImageSize()
     End Sub
 
-    Private Sub mnuSplit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDiscSpanning.Click
+    Private Sub mnuDiscSpanning_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDiscSpanning.Click
         Using dlgSplit As New SplitDiscDialog()
             dlgSplit.DataCompilation = m_FileLayoutManager.GetDataCompilation()
             If dlgSplit.ShowDialog(Me) = DialogResult.OK Then
@@ -382,7 +382,7 @@ Partial Public Class frmDataCompilation
 
 #Region "ContextMenu"
 
-    Private Sub cmnuProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmuiProperties.Click
+    Private Sub cmuiProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmuiProperties.Click
         m_FileLayoutManager.ShowProperties()
     End Sub
     Private Sub cmuCompilation_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmuCompilation.Popup

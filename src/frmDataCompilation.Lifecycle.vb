@@ -174,7 +174,7 @@ Partial Public Class frmDataCompilation
         Me.mnuSave.Text = RM.GetString("Save")
         Me.mnuSaveAs.Text = RM.GetString("Save As...")
         Me.mnuSaveISO.Text = RM.GetString("Save Image As ISO File...")
-        Me.mnuConverISO.Text = RM.GetString("Convert ISO Image...")
+        Me.mnuConvertISO.Text = RM.GetString("Convert ISO Image...")
         Me.mnuPrintCover.Text = RM.GetString("Print Cover...")
         Me.mnuPrintThumbs.Text = RM.GetString("Print t&humbnails...")
         Me.mnuOptions.Text = RM.GetString("Op&tions")
@@ -427,27 +427,27 @@ Partial Public Class frmDataCompilation
         End Try
     End Sub
 
-    Private Sub DisplayCurrentMediaType(ByVal mType As STARBURN_DISC_TYPE)
-        Dim mDescription As String = String.Empty
+    Private Sub DisplayCurrentMediaType(ByVal discType As STARBURN_DISC_TYPE)
+        Dim description As String = String.Empty
 
-        mDescription = BurningEngine.GetDiscDescription(mType)
+        description = BurningEngine.GetDiscDescription(discType)
 
         ' A disc type of 0 is shown as a missing disc, without any used-space text.
-        If mType = 0 Then
+        If discType = 0 Then
             sbrInDrive.Image = My.Resources.DiscMissing
         Else
             sbrInDrive.Image = My.Resources.CD
 
-            Dim Bytes As Long = FormatFileSize.BlocksToDataBytes(m_CurrentMediaInfo.MediaUsedSpaceBlocks)
+            Dim usedBytes As Long = FormatFileSize.BlocksToDataBytes(m_CurrentMediaInfo.MediaUsedSpaceBlocks)
             ' A disc with no used blocks is labelled as empty instead of showing a size of zero.
-            If Bytes = 0 Then
-                mDescription &= " (" & RM.GetString("Empty") & ")"
+            If usedBytes = 0 Then
+                description &= " (" & RM.GetString("Empty") & ")"
             Else
                 ' The translated string must keep its {0} placeholder for the formatted size.
-                mDescription &= String.Format(" " & RM.GetString("(Used: {0})"), FormatFileSize.Format(Bytes))
+                description &= String.Format(" " & RM.GetString("(Used: {0})"), FormatFileSize.Format(usedBytes))
             End If
         End If
-        sbrInDrive.Text = mDescription
+        sbrInDrive.Text = description
     End Sub
 
     Private Sub RefreshMediaInfo()

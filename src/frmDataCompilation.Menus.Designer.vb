@@ -11,7 +11,7 @@ Partial Public Class frmDataCompilation
     Friend WithEvents mnuOpen As MenuItem
     Friend WithEvents mnuWriteISO As MenuItem
     Friend WithEvents mnuCopyISODisc As MenuItem
-    Friend WithEvents mnuConverISO As MenuItem
+    Friend WithEvents mnuConvertISO As MenuItem
     Friend WithEvents mnuSep3 As MenuItem
     Friend WithEvents mnuPrintCover As MenuItem
     Friend WithEvents mnuPrintThumbs As MenuItem

@@ -15,7 +15,7 @@ Partial Class frmDataCompilation
         Me.mnuFile = New System.Windows.Forms.MenuItem()
         Me.mnuOpen = New System.Windows.Forms.MenuItem()
         Me.mnuSep1 = New System.Windows.Forms.MenuItem()
-        Me.mnuConverISO = New System.Windows.Forms.MenuItem()
+        Me.mnuConvertISO = New System.Windows.Forms.MenuItem()
         Me.mnuSep3 = New System.Windows.Forms.MenuItem()
         Me.mnuPrintCover = New System.Windows.Forms.MenuItem()
         Me.mnuPrintThumbs = New System.Windows.Forms.MenuItem()
@@ -178,7 +178,7 @@ Partial Class frmDataCompilation
         'mnuFile
         '
         Me.mnuFile.Index = 0
-        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpen, Me.mnuSep1, Me.mnuClose, Me.mnuSave, Me.mnuSaveAs, Me.mnuSep2, Me.mnuSaveISO, Me.mnuConverISO, Me.mnuSep3, Me.mnuPrintCover, Me.mnuPrintThumbs, Me.mnuSep4, Me.mnuOptions, Me.mnuSep5, Me.mnuExit})
+        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOpen, Me.mnuSep1, Me.mnuClose, Me.mnuSave, Me.mnuSaveAs, Me.mnuSep2, Me.mnuSaveISO, Me.mnuConvertISO, Me.mnuSep3, Me.mnuPrintCover, Me.mnuPrintThumbs, Me.mnuSep4, Me.mnuOptions, Me.mnuSep5, Me.mnuExit})
         Me.mnuFile.Text = "&File"
         '
         'mnuOpen
@@ -193,10 +193,10 @@ Partial Class frmDataCompilation
         Me.mnuSep1.Index = 1
         Me.mnuSep1.Text = "-"
         '
-        'mnuConverISO
+        'mnuConvertISO
         '
-        Me.mnuConverISO.Index = 7
-        Me.mnuConverISO.Text = "Convert ISO Image..."
+        Me.mnuConvertISO.Index = 7
+        Me.mnuConvertISO.Text = "Convert ISO Image..."
         '
         'mnuSep3
         '
