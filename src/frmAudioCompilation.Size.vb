@@ -334,8 +334,8 @@ Partial Public Class frmAudioCompilation
             Dim assuming As String = String.Format(RM.GetString("No usable disc present, assuming disc with {0} minutes capacity"), 80)
 
             'add CD/DVD type
-            If device.DiscInfo.DiscType <> 0 AndAlso device.LastErrorCode <> 637 Then
-                If device.DiscInfo.Status = 2 Then
+            If device.DiscInfo.DiscType <> 0 AndAlso device.LastErrorCode <> STARBURN_RESULT_CODES.STARBURN_ERROR_UNSUPPORTED_MEDIUM Then
+                If device.DiscInfo.Status = STARBURN_DISC_STATUS.STARBURN_DISC_STATUS_Complete Then
                     Sizebar3.OverDiscValue = 4800
                     usedSize = 0
                     Sizebar3.AdditionalWarningText = assuming
