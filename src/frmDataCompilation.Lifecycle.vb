@@ -217,8 +217,6 @@ Partial Public Class frmDataCompilation
         Me.lblDriveImage.ToolTipText = RM.GetString("Target device for the burning process")
         Me.cboDrives.ToolTipText = RM.GetString("Target device for the burning process")
 
-        Dim TempColName As String
-        TempColName = filSelect.GetColumnName("", 1) ' File Name
         lvFiles.Columns.Item("cName").Text = RM.GetString("Name")
         lvFiles.Columns.Item("cSize").Text = RM.GetString("Size")
         lvFiles.Columns.Item("cType").Text = RM.GetString("Type")
@@ -258,10 +256,6 @@ Partial Public Class frmDataCompilation
         Me.cmnuSizebarHDDVDSingle.Text = DiscType.HDDVD.Description
         Me.cmnuSizebarBDDual.Text = DiscType.BDDL.Description
         Me.cmnuSizebarBDSingle.Text = DiscType.BD.Description
-
-        Dim tmpAddQueueText1 As Object = RM.GetString("Adding file: ")
-        Dim tmpAddQueueText2 As Object = RM.GetString("Adding files from: ")
-        Dim tmpUpdateQueueText1 As Object = RM.GetString("Updating Compilation: ")
 
         Me.tbLblCopies.Text = RM.GetString("&Number of copies:")
 
