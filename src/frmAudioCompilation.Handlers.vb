@@ -11,10 +11,6 @@ Imports System.Windows.Forms
 Partial Public Class frmAudioCompilation
     Inherits CDBurnerXP.Forms.BaseForm
 
-#Region "frmAudioCompilation Context"
-
-#End Region
-
     Private Sub mnuAddFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Using dlg As New FolderBrowserDialog

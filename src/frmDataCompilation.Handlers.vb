@@ -27,10 +27,6 @@ Partial Public Class frmDataCompilation
 
     End Class
 
-#Region "Your RecordingDevice stuff"
-
-#End Region
-
 
     ''' <summary>
     ''' The used and total space fields are counts of disc blocks, not bytes.
@@ -41,9 +37,9 @@ Partial Public Class frmDataCompilation
         Public MediaTotalSpaceBlocks As Integer
     End Structure
 
-#Region "ScrollBox Song Creation Stuff"
+#Region "Handlers"
 
-#Region "Sizebar Handlers"
+#Region "Menus, media changes and size bar"
 
     Private Sub mnuExplorer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExplorer.Click
         ' The menu check state and the explorer pane's visibility are always switched together.
@@ -226,7 +222,7 @@ Partial Public Class frmDataCompilation
 
 #End Region
 
-#Region "Timer Handlers"
+#Region "Auto import timer and splitters"
 
     ''' <summary>
     ''' The timer keeps ticking until initialisation is done, then stops itself before importing so
@@ -278,7 +274,7 @@ Partial Public Class frmDataCompilation
 
 #End Region
 
-#Region "Context menu"
+#Region "Edit menu"
 
     Private Sub mnuAddFiles_Click(sender As Object, e As EventArgs) Handles mnuAddFiles.Click
         ShowFileSelectionDialog()
@@ -319,7 +315,7 @@ Partial Public Class frmDataCompilation
 
 #End Region
 
-#Region "Menu"
+#Region "File system"
 
     Private Sub mnuFileSystem_Click(sender As Object, e As EventArgs) Handles mnuFileSystem.Click
         Using dlg As New FileSystemDialog()
@@ -380,7 +376,7 @@ Partial Public Class frmDataCompilation
 
 #End Region
 
-#Region "ContextMenu"
+#Region "Context menu"
 
     Private Sub cmuiProperties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmuiProperties.Click
         m_FileLayoutManager.ShowProperties()
