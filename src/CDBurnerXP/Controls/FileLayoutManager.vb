@@ -689,10 +689,10 @@ Namespace Controls
             labels.SetAttribute("Application", m_DataImage.ApplicationName)
             rootElement.AppendChild(labels)
 
-            Dim fs As XmlElement = doc.CreateElement("FileSystem")
-            fs.SetAttribute("Type", m_DataImage.FileSystemType.ToString())
-            fs.SetAttribute("UdfVersion", CInt(m_DataImage.FileSystemVersion).ToString())
-            rootElement.AppendChild(fs)
+            Dim fileSystemElement As XmlElement = doc.CreateElement("FileSystem")
+            fileSystemElement.SetAttribute("Type", m_DataImage.FileSystemType.ToString())
+            fileSystemElement.SetAttribute("UdfVersion", CInt(m_DataImage.FileSystemVersion).ToString())
+            rootElement.AppendChild(fileSystemElement)
 
             Dim boot As IBootImage = m_DataImage.BootImage
             If boot IsNot Nothing Then
@@ -754,10 +754,10 @@ Namespace Controls
                 m_DataImage.ApplicationName = labels.GetAttribute("Application")
             End If
 
-            Dim fs As XmlElement = TryCast(rootElement.SelectSingleNode("FileSystem"), XmlElement)
-            If fs IsNot Nothing Then
-                m_DataImage.SetFileSystemType(CType([Enum].Parse(GetType(GenericDataBurner.FileSystem), fs.GetAttribute("Type")), GenericDataBurner.FileSystem))
-                m_DataImage.FileSystemVersion = CType(CInt(fs.GetAttribute("UdfVersion")), STARBURN_UDF_VERSION)
+            Dim fileSystemElement As XmlElement = TryCast(rootElement.SelectSingleNode("FileSystem"), XmlElement)
+            If fileSystemElement IsNot Nothing Then
+                m_DataImage.SetFileSystemType(CType([Enum].Parse(GetType(GenericDataBurner.FileSystem), fileSystemElement.GetAttribute("Type")), GenericDataBurner.FileSystem))
+                m_DataImage.FileSystemVersion = CType(CInt(fileSystemElement.GetAttribute("UdfVersion")), STARBURN_UDF_VERSION)
             End If
 
             Dim missing As New List(Of String)
@@ -790,19 +790,19 @@ Namespace Controls
         Private Sub ReadFolder(ByVal element As XmlElement, ByVal folder As IDataFolder, ByVal missing As List(Of String))
             Dim items As List(Of IDataFile) = ItemsOf(folder)
             For Each child As XmlNode In element.ChildNodes
-                Dim e As XmlElement = TryCast(child, XmlElement)
-                If e Is Nothing Then Continue For
-                Dim source As String = e.GetAttribute("Source")
-                If e.Name = "Folder" Then
-                    Dim sub_ As New DataFolder(e.GetAttribute("Name"), source)
-                    items.Add(sub_)
-                    ReadFolder(e, sub_, missing)
-                ElseIf e.Name = "File" Then
+                Dim childElement As XmlElement = TryCast(child, XmlElement)
+                If childElement Is Nothing Then Continue For
+                Dim source As String = childElement.GetAttribute("Source")
+                If childElement.Name = "Folder" Then
+                    Dim subFolder As New DataFolder(childElement.GetAttribute("Name"), source)
+                    items.Add(subFolder)
+                    ReadFolder(childElement, subFolder, missing)
+                ElseIf childElement.Name = "File" Then
                     Dim info As New FileInfo(source)
                     If source = "" OrElse Not info.Exists Then
-                        missing.Add(If(source = "", e.GetAttribute("Name"), source))
+                        missing.Add(If(source = "", childElement.GetAttribute("Name"), source))
                     Else
-                        items.Add(New DataFile(e.GetAttribute("Name"), source, info.Length, info.LastWriteTime))
+                        items.Add(New DataFile(childElement.GetAttribute("Name"), source, info.Length, info.LastWriteTime))
                     End If
                 End If
             Next
