@@ -108,8 +108,8 @@ Namespace Controls
         ''' </summary>
         Public Function GetTotalLength(ByVal asOnDisc As Boolean) As TimeSpan
             Dim total As TimeSpan = TimeSpan.Zero
-            For Each t As AudioTrack In m_Tracks
-                total += If(asOnDisc, t.DiscDuration, t.Duration)
+            For Each track As AudioTrack In m_Tracks
+                total += If(asOnDisc, track.DiscDuration, track.Duration)
             Next
             Return total
         End Function
@@ -124,13 +124,13 @@ Namespace Controls
         Public Function AddFiles(ByVal paths As String(), ByVal insertIndex As Integer) As List(Of KeyValuePair(Of String, String))
             Dim errors As New List(Of KeyValuePair(Of String, String))
             Dim files As New List(Of String)
-            For Each p As String In paths
-                If Directory.Exists(p) Then
+            For Each path As String In paths
+                If Directory.Exists(path) Then
                     ' Inside a folder only the known audio types are taken; other files there are
                     ' not an error.
-                    files.AddRange(Directory.GetFiles(p, "*", SearchOption.AllDirectories).Where(Function(f) Playlists.IsAudioFile(f)).OrderBy(Function(f) f, StringComparer.OrdinalIgnoreCase))
+                    files.AddRange(Directory.GetFiles(path, "*", SearchOption.AllDirectories).Where(Function(f) Playlists.IsAudioFile(f)).OrderBy(Function(f) f, StringComparer.OrdinalIgnoreCase))
                 Else
-                    files.Add(p)
+                    files.Add(path)
                 End If
             Next
 
@@ -154,16 +154,16 @@ Namespace Controls
 
             If insertIndex < 0 OrElse insertIndex > m_Tracks.Count Then insertIndex = m_Tracks.Count
             Dim added As Integer = 0
-            For Each f As String In files
+            For Each file As String In files
                 Try
-                    m_Tracks.Insert(insertIndex + added, New AudioTrack(f))
+                    m_Tracks.Insert(insertIndex + added, New AudioTrack(file))
                     added += 1
                 Catch ex As AudioTrack.TrackInvalidException
-                    errors.Add(New KeyValuePair(Of String, String)(f, ex.Message))
+                    errors.Add(New KeyValuePair(Of String, String)(file, ex.Message))
                 Catch ex As IOException
-                    errors.Add(New KeyValuePair(Of String, String)(f, ex.Message))
+                    errors.Add(New KeyValuePair(Of String, String)(file, ex.Message))
                 Catch ex As UnauthorizedAccessException
-                    errors.Add(New KeyValuePair(Of String, String)(f, ex.Message))
+                    errors.Add(New KeyValuePair(Of String, String)(file, ex.Message))
                 End Try
             Next
 
@@ -245,9 +245,9 @@ Namespace Controls
                         Case UIText.ColDuration : Return t.Duration
                         Case UIText.ColBitrate : Return t.Bitrate
                         Case UIText.TagTrackNr
-                            Dim n As Integer
-                            Integer.TryParse(t.TagTrackNumber, n)
-                            Return n
+                            Dim number As Integer
+                            Integer.TryParse(t.TagTrackNumber, number)
+                            Return number
                         Case Else : Return CellText(t, Columns(column))
                     End Select
                 End Function
@@ -294,8 +294,8 @@ Namespace Controls
         Public Sub SaveCompilation(ByVal fileName As String)
             Dim lines As New List(Of String)
             lines.Add(String.Join(vbTab, "CDText", Clean(CDTextArtist), Clean(CDTextTitle)))
-            For Each t As AudioTrack In m_Tracks
-                lines.Add(String.Join(vbTab, "Track", t.FileName, Clean(t.Title), Clean(t.Artist)))
+            For Each track As AudioTrack In m_Tracks
+                lines.Add(String.Join(vbTab, "Track", track.FileName, Clean(track.Title), Clean(track.Artist)))
             Next
             File.WriteAllLines(fileName, lines, System.Text.Encoding.UTF8)
             IsUnsaved = False
@@ -309,14 +309,14 @@ Namespace Controls
             Dim records As List(Of String()) = File.ReadAllLines(fileName, System.Text.Encoding.UTF8).Select(Function(l) l.Split(CChar(vbTab))).ToList()
             m_Tracks.Clear()
             Dim errors As New List(Of KeyValuePair(Of String, String))
-            For Each r As String() In records.Where(Function(x) x(0) = "Track" AndAlso x.Length >= 2)
+            For Each record As String() In records.Where(Function(x) x(0) = "Track" AndAlso x.Length >= 2)
                 Try
-                    Dim t As New AudioTrack(r(1))
-                    If r.Length > 2 Then t.Title = r(2)
-                    If r.Length > 3 Then t.Artist = r(3)
-                    m_Tracks.Add(t)
+                    Dim track As New AudioTrack(record(1))
+                    If record.Length > 2 Then track.Title = record(2)
+                    If record.Length > 3 Then track.Artist = record(3)
+                    m_Tracks.Add(track)
                 Catch ex As AudioTrack.TrackInvalidException
-                    errors.Add(New KeyValuePair(Of String, String)(r(1), ex.Message))
+                    errors.Add(New KeyValuePair(Of String, String)(record(1), ex.Message))
                 End Try
             Next
             Dim cdText As String() = records.FirstOrDefault(Function(x) x(0) = "CDText")
@@ -356,17 +356,17 @@ Namespace Controls
             Return item
         End Function
 
-        Private Function CellText(ByVal t As AudioTrack, ByVal column As UIText) As String
+        Private Function CellText(ByVal track As AudioTrack, ByVal column As UIText) As String
             Select Case column
-                Case UIText.ColTrackNr : Return (m_Tracks.IndexOf(t) + 1).ToString()
-                Case UIText.ColArtist : Return t.Artist
-                Case UIText.ColDuration : Return Utility.TimeSpanSeconds(t.Duration).ToString()
-                Case UIText.ColBitrate : Return t.Bitrate & " " & Translation(UIText.KBitPerSecond)
-                Case UIText.ColType : Return t.TypeName
-                Case UIText.Album : Return t.Album
-                Case UIText.TagTrackNr : Return t.TagTrackNumber
-                Case UIText.FullPath : Return t.FileName
-                Case Else : Return t.Title
+                Case UIText.ColTrackNr : Return (m_Tracks.IndexOf(track) + 1).ToString()
+                Case UIText.ColArtist : Return track.Artist
+                Case UIText.ColDuration : Return Utility.TimeSpanSeconds(track.Duration).ToString()
+                Case UIText.ColBitrate : Return track.Bitrate & " " & Translation(UIText.KBitPerSecond)
+                Case UIText.ColType : Return track.TypeName
+                Case UIText.Album : Return track.Album
+                Case UIText.TagTrackNr : Return track.TagTrackNumber
+                Case UIText.FullPath : Return track.FileName
+                Case Else : Return track.Title
             End Select
         End Function
 
@@ -419,8 +419,8 @@ Namespace Controls
 
         Private Sub m_ListView_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles m_ListView.DragDrop
             ' Dropped onto a track, the new tracks go before it; onto empty space, they go at the end.
-            Dim p As Point = m_ListView.PointToClient(New Point(e.X, e.Y))
-            Dim target As ListViewItem = m_ListView.GetItemAt(p.X, p.Y)
+            Dim dropPoint As Point = m_ListView.PointToClient(New Point(e.X, e.Y))
+            Dim target As ListViewItem = m_ListView.GetItemAt(dropPoint.X, dropPoint.Y)
             Dim index As Integer = If(target Is Nothing, -1, target.Index)
 
             If e.Data.GetDataPresent(TrackDataFormat) Then
