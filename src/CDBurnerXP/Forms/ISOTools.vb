@@ -81,9 +81,9 @@ Namespace Forms
                 Dim count As Integer = CInt(Math.Min(SectorsPerRead, sectors - done))
                 Dim got As Integer = 0
                 While got < count * sectorSize
-                    Dim n As Integer = source.Read(buffer, got, count * sectorSize - got)
-                    If n <= 0 Then Exit While
-                    got += n
+                    Dim bytesRead As Integer = source.Read(buffer, got, count * sectorSize - got)
+                    If bytesRead <= 0 Then Exit While
+                    got += bytesRead
                 End While
                 count = got \ sectorSize
                 If count = 0 Then Exit While
@@ -156,10 +156,10 @@ Namespace Forms
                   target As New FileStream(targetFile, FileMode.Create, FileAccess.Write)
                 Dim done As Long = 0
                 Do
-                    Dim n As Integer = source.Read(buffer, 0, buffer.Length)
-                    If n <= 0 Then Exit Do
-                    target.Write(buffer, 0, n)
-                    done += n
+                    Dim bytesRead As Integer = source.Read(buffer, 0, buffer.Length)
+                    If bytesRead <= 0 Then Exit Do
+                    target.Write(buffer, 0, bytesRead)
+                    done += bytesRead
                     RaiseEvent ExtractImageProgress(CSng(Math.Min(100, done * 100 / total)))
                     Application.DoEvents()
                     If CancelExtract Then
