@@ -65,10 +65,10 @@ Namespace IO
                 Dim buffer(Recorder.AudioSectorSize * 75 - 1) As Byte
                 Dim done As Long = 0
                 Do
-                    Dim n As Integer = source.Read(buffer, 0, buffer.Length)
-                    If n <= 0 Then Exit Do
-                    output.Write(buffer, 0, n)
-                    done += n
+                    Dim bytesRead As Integer = source.Read(buffer, 0, buffer.Length)
+                    If bytesRead <= 0 Then Exit Do
+                    output.Write(buffer, 0, bytesRead)
+                    done += bytesRead
                     RaiseEvent ProgressChanged(Nothing, New ProgressChangedEventArgs(CInt(done * 100 \ Math.Max(1, length)), path))
                     If m_Cancelled Then Exit Do
                 Loop
@@ -87,39 +87,39 @@ Namespace IO
         ''' </summary>
         Private Shared Sub WriteWavHeader(ByVal output As Stream, ByVal dataLength As Long, ByVal title As String, ByVal artist As String, ByVal albumArtist As String, ByVal album As String)
             Dim info As New MemoryStream()
-            Dim w As New BinaryWriter(info)
-            w.Write(Encoding.ASCII.GetBytes("INFO"))
+            Dim infoWriter As New BinaryWriter(info)
+            infoWriter.Write(Encoding.ASCII.GetBytes("INFO"))
             For Each pair As KeyValuePair(Of String, String) In {New KeyValuePair(Of String, String)("INAM", title), New KeyValuePair(Of String, String)("ISTR", artist), New KeyValuePair(Of String, String)("IART", albumArtist), New KeyValuePair(Of String, String)("DIRC", album)}
                 If String.IsNullOrEmpty(pair.Value) Then Continue For
                 Dim text As Byte() = Encoding.UTF8.GetBytes(pair.Value & ChrW(0))
-                w.Write(Encoding.ASCII.GetBytes(pair.Key))
-                w.Write(text.Length)
-                w.Write(text)
-                If text.Length Mod 2 = 1 Then w.Write(CByte(0))
+                infoWriter.Write(Encoding.ASCII.GetBytes(pair.Key))
+                infoWriter.Write(text.Length)
+                infoWriter.Write(text)
+                If text.Length Mod 2 = 1 Then infoWriter.Write(CByte(0))
             Next
-            w.Flush()
+            infoWriter.Flush()
             Dim infoBytes As Byte() = info.ToArray()
             Dim listSize As Integer = If(infoBytes.Length > 4, 8 + infoBytes.Length, 0)
 
-            Dim h As New BinaryWriter(output)
-            h.Write(Encoding.ASCII.GetBytes("RIFF"))
-            h.Write(CInt(36 + listSize + dataLength))
-            h.Write(Encoding.ASCII.GetBytes("WAVEfmt "))
-            h.Write(16)
-            h.Write(CShort(1))
-            h.Write(CShort(2))
-            h.Write(44100)
-            h.Write(44100 * 4)
-            h.Write(CShort(4))
-            h.Write(CShort(16))
+            Dim headerWriter As New BinaryWriter(output)
+            headerWriter.Write(Encoding.ASCII.GetBytes("RIFF"))
+            headerWriter.Write(CInt(36 + listSize + dataLength))
+            headerWriter.Write(Encoding.ASCII.GetBytes("WAVEfmt "))
+            headerWriter.Write(16)
+            headerWriter.Write(CShort(1))
+            headerWriter.Write(CShort(2))
+            headerWriter.Write(44100)
+            headerWriter.Write(44100 * 4)
+            headerWriter.Write(CShort(4))
+            headerWriter.Write(CShort(16))
             If listSize > 0 Then
-                h.Write(Encoding.ASCII.GetBytes("LIST"))
-                h.Write(infoBytes.Length)
-                h.Write(infoBytes)
+                headerWriter.Write(Encoding.ASCII.GetBytes("LIST"))
+                headerWriter.Write(infoBytes.Length)
+                headerWriter.Write(infoBytes)
             End If
-            h.Write(Encoding.ASCII.GetBytes("data"))
-            h.Write(CInt(dataLength))
-            h.Flush()
+            headerWriter.Write(Encoding.ASCII.GetBytes("data"))
+            headerWriter.Write(CInt(dataLength))
+            headerWriter.Flush()
         End Sub
 
         ''' <summary>The audio track a path like "E:\Track01.cda" names, and the recorder it is in.</summary>
