@@ -59,22 +59,22 @@ Namespace IO
                     Case "DAOX", "DAOI"
                         ' A 22-byte header, then one entry per track: ISRC, sector size, mode, and the
                         ' pregap, start and end offsets (8 bytes each in DAOX, 4 in DAOI).
-                        Dim wide As Integer = If(id = "DAOX", 8, 4)
-                        Dim entry As Integer = 18 + 3 * wide
-                        For p As Integer = 22 To body.Length - entry Step entry
-                            Dim sectorSize As Integer = CInt(BigEndian(body, p + 12, 2))
-                            Dim start As Long = CLng(BigEndian(body, p + 18 + wide, wide))
-                            Dim finish As Long = CLng(BigEndian(body, p + 18 + 2 * wide, wide))
-                            tracks.Add(New NrgTrack With {.Offset = start, .Length = finish - start, .SectorSize = sectorSize, .IsAudio = IsAudioMode(body(p + 14))})
+                        Dim fieldSize As Integer = If(id = "DAOX", 8, 4)
+                        Dim entrySize As Integer = 18 + 3 * fieldSize
+                        For entryStart As Integer = 22 To body.Length - entrySize Step entrySize
+                            Dim sectorSize As Integer = CInt(BigEndian(body, entryStart + 12, 2))
+                            Dim start As Long = CLng(BigEndian(body, entryStart + 18 + fieldSize, fieldSize))
+                            Dim finish As Long = CLng(BigEndian(body, entryStart + 18 + 2 * fieldSize, fieldSize))
+                            tracks.Add(New NrgTrack With {.Offset = start, .Length = finish - start, .SectorSize = sectorSize, .IsAudio = IsAudioMode(body(entryStart + 14))})
                         Next
                     Case "ETN2", "ETNF"
                         ' Track-at-once images: offset, length, mode and start sector per track.
-                        Dim wide As Integer = If(id = "ETN2", 8, 4)
-                        Dim entry As Integer = If(id = "ETN2", 32, 20)
-                        For p As Integer = 0 To body.Length - entry Step entry
-                            Dim offset As Long = CLng(BigEndian(body, p, wide))
-                            Dim length As Long = CLng(BigEndian(body, p + wide, wide))
-                            Dim mode As Integer = CInt(BigEndian(body, p + 2 * wide, 4))
+                        Dim fieldSize As Integer = If(id = "ETN2", 8, 4)
+                        Dim entrySize As Integer = If(id = "ETN2", 32, 20)
+                        For entryStart As Integer = 0 To body.Length - entrySize Step entrySize
+                            Dim offset As Long = CLng(BigEndian(body, entryStart, fieldSize))
+                            Dim length As Long = CLng(BigEndian(body, entryStart + fieldSize, fieldSize))
+                            Dim mode As Integer = CInt(BigEndian(body, entryStart + 2 * fieldSize, 4))
                             tracks.Add(New NrgTrack With {.Offset = offset, .Length = length, .SectorSize = SectorSizeOfMode(mode), .IsAudio = IsAudioMode(mode)})
                         Next
                 End Select
