@@ -232,10 +232,10 @@ Namespace Controls
             Dim angle As Single = -90
             Dim starts As New List(Of Single)
             If m_MaxValue > 0 Then
-                For Each p As MyPie In m_Pies
-                    Dim sweep As Single = CSng(Math.Max(0, Math.Min(360 - (angle + 90), p.PieValue / m_MaxValue * 360)))
+                For Each slice As MyPie In m_Pies
+                    Dim sweep As Single = CSng(Math.Max(0, Math.Min(360 - (angle + 90), slice.PieValue / m_MaxValue * 360)))
                     If sweep > 0 Then
-                        Using brush As New SolidBrush(Color.FromArgb(Clamp(m_AlphaValue), p.PieColor))
+                        Using brush As New SolidBrush(Color.FromArgb(Clamp(m_AlphaValue), slice.PieColor))
                             g.FillPie(brush, pie, angle, sweep)
                         End Using
                         starts.Add(angle)
@@ -246,8 +246,8 @@ Namespace Controls
             If m_UsePieSeparators AndAlso starts.Count > 1 Then
                 Using pen As New Pen(m_SeparatorColor, m_SeparatorThickness)
                     Dim centre As New PointF(pie.X + size / 2.0F, pie.Y + size / 2.0F)
-                    For Each a As Single In starts.Concat({angle})
-                        Dim rad As Double = a * Math.PI / 180
+                    For Each edgeAngle As Single In starts.Concat({angle})
+                        Dim rad As Double = edgeAngle * Math.PI / 180
                         g.DrawLine(pen, centre, New PointF(CSng(centre.X + Math.Cos(rad) * size / 2), CSng(centre.Y + Math.Sin(rad) * size / 2)))
                     Next
                 End Using
