@@ -373,7 +373,7 @@ Namespace Forms
             ' A new series: nothing made yet, nothing cancelled.
             m_CopiesMade = 0
             m_BurningProcessCancelled = False
-            If OneTimeInitialisationBeforeBurn() = False Then Return
+            If Not OneTimeInitialisationBeforeBurn() Then Return
             OnStartBurnClick(sender, e)
         End Sub
 
