@@ -64,17 +64,17 @@ Namespace Controls
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
-            Dim r As New Rectangle(0, 0, Width - 1, Height - 1)
-            Using b As New Drawing2D.LinearGradientBrush(r, FrameBaseColor, FrameMidColor, Drawing2D.LinearGradientMode.Vertical)
-                e.Graphics.FillRectangle(b, r)
+            Dim frame As New Rectangle(0, 0, Width - 1, Height - 1)
+            Using b As New Drawing2D.LinearGradientBrush(frame, FrameBaseColor, FrameMidColor, Drawing2D.LinearGradientMode.Vertical)
+                e.Graphics.FillRectangle(b, frame)
             End Using
             If TextTexture IsNot Nothing Then
                 Using b As New TextureBrush(TextTexture)
-                    e.Graphics.FillRectangle(b, r)
+                    e.Graphics.FillRectangle(b, frame)
                 End Using
             End If
-            Using p As New Pen(FrameBorderColor, FrameBorderWidth)
-                e.Graphics.DrawRectangle(p, r)
+            Using pen As New Pen(FrameBorderColor, FrameBorderWidth)
+                e.Graphics.DrawRectangle(pen, frame)
             End Using
 
             Dim size As SizeF = e.Graphics.MeasureString(m_Texts, TextsFont)
@@ -84,7 +84,7 @@ Namespace Controls
                 x = Width - (m_Offset Mod CInt(size.Width + Width))
             End If
             Dim y As Single = (Height - size.Height) / 2
-            e.Graphics.SetClip(Rectangle.Inflate(r, -FrameBorderWidth, -FrameBorderWidth))
+            e.Graphics.SetClip(Rectangle.Inflate(frame, -FrameBorderWidth, -FrameBorderWidth))
             Using b As New SolidBrush(TextsColor)
                 e.Graphics.DrawString(m_Texts, TextsFont, b, x, y)
             End Using
