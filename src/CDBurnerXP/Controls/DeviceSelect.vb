@@ -48,8 +48,8 @@ Namespace Controls
         ' through SelectedDevice, or when the list is shown) raises SelectedIndexChanged for the window.
         Private Sub FillDrives()
             Items.Clear()
-            For Each r As VirtualRecorder.Recorder In VirtualRecorder.Recorder.All()
-                If m_IncludeReadonly OrElse r.CanWrite(VirtualRecorder.MediumKind.CDR) Then Items.Add(New DeviceItem(New Drive(r)))
+            For Each recorder As VirtualRecorder.Recorder In VirtualRecorder.Recorder.All()
+                If m_IncludeReadonly OrElse recorder.CanWrite(VirtualRecorder.MediumKind.CDR) Then Items.Add(New DeviceItem(New Drive(recorder)))
             Next
             If Items.Count = 0 Then
                 Items.Add(TranslationNoDrives)

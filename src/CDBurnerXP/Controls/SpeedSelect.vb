@@ -90,10 +90,10 @@ Namespace Controls
             Dim keep As Long = If(m_Speeds.SelectedItem Is Nothing, m_WantedSpeed, WriteSpeedLongValue)
             m_Speeds.Items.Clear()
             m_Speeds.Items.Add(New SpeedItem(0, 0))
-            Dim r As VirtualRecorder.Recorder = VirtualRecorder.Recorder.ByLetter(m_DeviceLetter)
-            If r IsNot Nothing Then
-                Dim oneX As Integer = VirtualRecorder.Recorder.OneXSpeedKB(r.Medium)
-                For Each kb As Integer In r.WriteSpeedsKB()
+            Dim recorder As VirtualRecorder.Recorder = VirtualRecorder.Recorder.ByLetter(m_DeviceLetter)
+            If recorder IsNot Nothing Then
+                Dim oneX As Integer = VirtualRecorder.Recorder.OneXSpeedKB(recorder.Medium)
+                For Each kb As Integer In recorder.WriteSpeedsKB()
                     m_Speeds.Items.Add(New SpeedItem(kb, CShort(Math.Round(kb / oneX))))
                 Next
             End If

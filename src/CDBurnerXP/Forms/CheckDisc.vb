@@ -48,30 +48,30 @@ Namespace Forms
                 MessageBox.Show(owner, BaseForm.RM.GetString("No Compatible Drives"), caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return False
             End If
-            Dim r As VirtualRecorder.Recorder = DirectCast(device, DeviceX).Recorder
+            Dim recorder As VirtualRecorder.Recorder = DirectCast(device, DeviceX).Recorder
 
             Do
-                If Not r.HasMedium Then
+                If Not recorder.HasMedium Then
                     If MessageBox.Show(owner, BaseForm.RM.GetString("There is no disc in the drive, please insert a disc and press Retry."), caption,
                                        MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation) = DialogResult.Retry Then Continue Do
                     Return False
                 End If
 
-                Dim kind As VirtualRecorder.MediumKind = r.Medium
+                Dim kind As VirtualRecorder.MediumKind = recorder.Medium
                 If feature = DiscFeature.AnyRewriteable Then
-                    If Not r.CanWrite(VirtualRecorder.MediumKind.CDRW) Then
+                    If Not recorder.CanWrite(VirtualRecorder.MediumKind.CDRW) Then
                         MessageBox.Show(owner, BaseForm.RM.GetString("The selected drive cannot erase discs."), caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Return False
                     End If
                     Return True
                 End If
 
-                If Not r.CanWrite(kind) Then
+                If Not recorder.CanWrite(kind) Then
                     MessageBox.Show(owner, BaseForm.RM.GetString("The selected drive cannot write the disc in it, please insert another disc."), caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
                 End If
 
-                If r.IsClosed OrElse (isImage AndAlso Not r.IsBlank) Then
+                If recorder.IsClosed OrElse (isImage AndAlso Not recorder.IsBlank) Then
                     If VirtualRecorder.Recorder.IsRewritable(kind) AndAlso OnShowEraseDialog IsNot Nothing Then
                         If MessageBox.Show(owner, BaseForm.RM.GetString("The disc is not empty. Do you want to erase it now?"), caption,
                                            MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
@@ -84,14 +84,14 @@ Namespace Forms
                     Return False
                 End If
 
-                If isImported AndAlso r.IsBlank Then
+                If isImported AndAlso recorder.IsBlank Then
                     MessageBox.Show(owner, BaseForm.RM.GetString("The compilation contains an imported session, but the disc in the drive is empty."), caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
                 End If
 
-                If Not allowOverburn AndAlso requiredBytes > r.FreeSectors * VirtualRecorder.Recorder.DataSectorSize Then
+                If Not allowOverburn AndAlso requiredBytes > recorder.FreeSectors * VirtualRecorder.Recorder.DataSectorSize Then
                     MessageBox.Show(owner, BaseForm.FormatTranslation("There is not enough free space on the disc: {0} needed, {1} free.",
-                                    IO.FormatFileSize.Format(requiredBytes), IO.FormatFileSize.Format(r.FreeSectors * VirtualRecorder.Recorder.DataSectorSize)),
+                                    IO.FormatFileSize.Format(requiredBytes), IO.FormatFileSize.Format(recorder.FreeSectors * VirtualRecorder.Recorder.DataSectorSize)),
                                     caption, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
                 End If
