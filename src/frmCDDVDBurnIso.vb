@@ -97,7 +97,7 @@ Public Class frmCDDVDBurnIso
     Private Sub UpdateControlsForDriveCompatibility()
         ' Also true when nothing is selected; the old list entries are kept but the combo box is
         ' disabled.
-        If (TypeOf StarBurnDevice Is Drive) = False Then
+        If Not TypeOf StarBurnDevice Is Drive Then
             cboBurnMethod.Enabled = False
             Return
         End If
@@ -147,7 +147,7 @@ Public Class frmCDDVDBurnIso
         Dim sourceList() As String = CType(drgevent.Data.GetData(DataFormats.FileDrop), String())
         ' Empty drops are ignored; of several dropped files only the first is used, with no check
         ' of its extension.
-        If (sourceList Is Nothing = True OrElse (sourceList IsNot Nothing AndAlso sourceList.Length < 1)) Then
+        If (sourceList Is Nothing OrElse sourceList.Length < 1) Then
             Return
         End If
         Me.txtISOPath.Text = sourceList(0)
@@ -158,12 +158,12 @@ Public Class frmCDDVDBurnIso
             .Title = RM.GetString("Select ISO File To Write")
             .Filter = RM.GetString("ISO File") & " (*.iso; *.mds)|*.iso; *.mds|" & RM.GetString("All files") & " (*.*)|*.*"
             .InitialDirectory = ApplicationSettings.LastUsedIsoPath
-            If (CType(.ShowDialog(Me), System.Windows.Forms.DialogResult) = System.Windows.Forms.DialogResult.Cancel) Then
+            If (.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel) Then
                 Return
             End If
 
             Try
-                If (File.Exists(.FileName) = True) Then
+                If File.Exists(.FileName) Then
                     txtISOPath.Text = .FileName
                     ' Remembers the folder so the next Browse starts there.
                     ApplicationSettings.LastUsedIsoPath = Path.GetDirectoryName(.FileName)
@@ -261,7 +261,7 @@ Public Class frmCDDVDBurnIso
             m_DataBurner.BurnEx(False, IsMds, IsChecked(Me.chkMode2XA))
 
             ' The verify process (if enabled)
-            If IsChecked(Me.chkVerify) = True Then
+            If IsChecked(Me.chkVerify) Then
                 ' BeginInvoke does not wait, so verification starts right away; the status
                 ' switches to Verifying on the UI thread.
                 Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf OnVerifyStarted))
@@ -322,7 +322,7 @@ Public Class frmCDDVDBurnIso
     End Sub
 
     Private Sub HandleProgress(ByVal percent As Integer, ByVal timeRemaining As Integer)
-        If m_BurningProcessCancelled = True Then
+        If m_BurningProcessCancelled Then
             lblStatus.Text = RM.GetString("Aborting write, please wait...", BaseForm.Culture)
         Else
             ' When we start writing the animation started
@@ -370,13 +370,13 @@ Public Class frmCDDVDBurnIso
         ' True only when the cancel came during verification; the write itself had already
         ' finished, so this case takes the success path with one extra log line instead of the
         ' cancelled path.
-        Dim verifyingCancelled As Boolean = CBool(IIf(m_Status = Status.Verifying AndAlso m_BurningProcessCancelled = True, 1, 0))
+        Dim verifyingCancelled As Boolean = (m_Status = Status.Verifying AndAlso m_BurningProcessCancelled)
         ' Reset the current write state anyway
         m_Status = Status.Idle
 
         Me.SetTitle(RM.GetString("Write ISO Image"))
         ' Check if the writing process was successful
-        If m_BurningProcessCancelled = True AndAlso verifyingCancelled = False Then
+        If m_BurningProcessCancelled AndAlso Not verifyingCancelled Then
             If Animation.FirstFrame <> 74 Then
                 Animation.FirstFrame = 74
                 Animation.LastFrame = 82
@@ -399,7 +399,7 @@ Public Class frmCDDVDBurnIso
                     Animation.Delay = 90
                     Animation.Pause = 500
                     Animation.StartAnimation()
-                    If verifyingCancelled = True Then
+                    If verifyingCancelled Then
                         lvwStatus.AddItem(LogListView.LogType.Info, RM.GetString("Verifying was cancelled by user."))
                     End If
 
@@ -419,7 +419,7 @@ Public Class frmCDDVDBurnIso
 
                     ' With more copies pending, the method returns before ResetUiAfterWork, so the
                     ' controls stay in their working state for the next disc.
-                    If moreCopiesRequired = False Then
+                    If Not moreCopiesRequired Then
                         ' Shutdown waits for the last copy.
                         If chkShutdown.Checked Then
                             ExitWindows.ForceShutdown()
