@@ -237,11 +237,11 @@ Public Class frmCDDVDBurnIso
 
         ' No selection, for example when no Drive was selected and the list was never filled,
         ' falls back to NONE, the same as "Choose automatically".
-        Dim t As TaggedComboBoxItem = TryCast(Me.cboBurnMethod.SelectedItem, TaggedComboBoxItem)
-        If (t Is Nothing) Then
+        Dim selectedMethod As TaggedComboBoxItem = TryCast(Me.cboBurnMethod.SelectedItem, TaggedComboBoxItem)
+        If (selectedMethod Is Nothing) Then
             m_DataBurner.Mode = STARBURN_WRITE_MODE.STARBURN_WRITE_MODE_NONE
         Else
-            m_DataBurner.Mode = CType(t.Tag, STARBURN_WRITE_MODE)
+            m_DataBurner.Mode = CType(selectedMethod.Tag, STARBURN_WRITE_MODE)
         End If
 
         PrepareUiForWork()
