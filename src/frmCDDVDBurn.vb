@@ -123,7 +123,7 @@ Public Class frmCDDVDBurn
         Try
             Return FurtherCopiesRequired()
         Finally
-            If withError = True Then
+            If withError Then
                 cboDiscNumber.ItemImages(previousIndex) = 2
             Else
                 cboDiscNumber.ItemImages(previousIndex) = 1
@@ -147,8 +147,8 @@ Public Class frmCDDVDBurn
         If Not m_MultipleImages Is Nothing Then
             Dim moreMediaInSet As Boolean = (m_CurrentDataImageIndex < (m_MultipleImages.Length - 1))
 
-            If copiesRequired = False Then
-                If moreMediaInSet = True Then
+            If Not copiesRequired Then
+                If moreMediaInSet Then
                     m_CopiesMade = 0
                     m_CurrentDataImageIndex = m_CurrentDataImageIndex + 1
                     DataImage = m_MultipleImages(m_CurrentDataImageIndex)
@@ -240,14 +240,14 @@ Public Class frmCDDVDBurn
 
         chkEject.Checked = CDBurnerXP.ApplicationSettings.DataBurnEject
         chkVerify.Checked = CDBurnerXP.ApplicationSettings.DataBurnVerify
-        If CDBurnerXP.ApplicationSettings.DataBurnFinalize = True Then
+        If CDBurnerXP.ApplicationSettings.DataBurnFinalize Then
             optFinalize.Checked = True
         Else
             optLeaveOpen.Checked = True
         End If
         ' An imported session always forces a multisession disc, overriding the saved finalize
         ' setting. ActivateControls enforces this again.
-        If m_DataImage.IsImported = True Then
+        If m_DataImage.IsImported Then
             ' ... if the session is imported, always make a multisession disc
             optLeaveOpen.Checked = True
         End If
@@ -257,7 +257,7 @@ Public Class frmCDDVDBurn
 
         ' Disc-at-once is applied only after ActivateControls, so that optFinalize.Enabled
         ' reflects the current media. An imported session stays multisession.
-        If CDBurnerXP.ApplicationSettings.DataUseDiscAtOnce = True And optFinalize.Enabled = True And m_DataImage.IsImported = False Then
+        If CDBurnerXP.ApplicationSettings.DataUseDiscAtOnce And optFinalize.Enabled And Not m_DataImage.IsImported Then
             optFinalize.Checked = True
         End If
 
@@ -296,7 +296,7 @@ Public Class frmCDDVDBurn
         cmdBootOptions.Enabled = enable
         cmdLabels.Enabled = enable
 
-        If m_DataImage.IsImported = True Then
+        If m_DataImage.IsImported Then
             optLeaveOpen.Checked = True
         End If
     End Sub
@@ -323,7 +323,7 @@ Public Class frmCDDVDBurn
             cdbBS.UpdateBurningSpeeds()
             m_DataImage.WriteSpeed = cdbBS.WriteSpeedLongValue
 
-            If m_MultipleImages Is Nothing = False Then
+            If m_MultipleImages IsNot Nothing Then
                 For Each image As GenericDataBurner In m_MultipleImages
                     image.WriteSpeed = cdbBS.WriteSpeedLongValue
                 Next
@@ -334,7 +334,7 @@ Public Class frmCDDVDBurn
 
             ' When the user accepts the fallback, -1 leaves the speed at the drive default.
             ' Otherwise False stops the burn from starting.
-            If HandleStarBurnSpeedError(Me, ex, cdbBS.WriteSpeedShortValue) = True Then
+            If HandleStarBurnSpeedError(Me, ex, cdbBS.WriteSpeedShortValue) Then
                 ' Default - no need to set the write speed
                 m_DataImage.WriteSpeed = -1
                 If Not m_MultipleImages Is Nothing Then
@@ -362,7 +362,7 @@ Public Class frmCDDVDBurn
 
 
         ' Needs to do some checking first...
-        If CheckDisc.Show(Me, StarBurnDevice, CheckDisc.DiscFeature.Writable, CheckDisc.DiscType.Any, CLng(m_DataImage.GetSizeInBytes), m_DataImage.IsImported, False) = False Then
+        If Not CheckDisc.Show(Me, StarBurnDevice, CheckDisc.DiscFeature.Writable, CheckDisc.DiscType.Any, m_DataImage.GetSizeInBytes, m_DataImage.IsImported, False) Then
             ResetUiAfterWork()
             Return
         End If
@@ -381,12 +381,12 @@ Public Class frmCDDVDBurn
         End With
 
         ' Check if test write is supported
-        If m_DataImage.SimulateBurning = True AndAlso (StarBurnDevice.DriveInfo.SupportTestWrite = False OrElse StarBurnDevice.DiscInfo.IsCDMediaType = False) Then
+        If m_DataImage.SimulateBurning AndAlso (Not StarBurnDevice.DriveInfo.SupportTestWrite OrElse Not StarBurnDevice.DiscInfo.IsCDMediaType) Then
 
             Dim skip As Boolean
             HandleTestWriteDisabled(skip)
 
-            If skip = True Then
+            If skip Then
                 Exit Sub
             End If
 
@@ -450,7 +450,7 @@ Public Class frmCDDVDBurn
 
     Protected Overrides Sub SetBurnProcessStartedText()
 
-        If m_DataImage.SimulateBurning = True Then
+        If m_DataImage.SimulateBurning Then
             lvwStatus.AddItem(LogListView.LogType.Ok, String.Format(BaseForm.RM.GetString("Test burn process started at {0}"), m_BurnSpeedText))
         Else
             lvwStatus.AddItem(LogListView.LogType.Ok, String.Format(BaseForm.RM.GetString("Burn process started at {0}"), m_BurnSpeedText))
@@ -470,7 +470,7 @@ Public Class frmCDDVDBurn
 
         ' Three outcomes: cancelled, success, or anything else. Errors fall through to
         ' ResetUiAfterWork, having been reported already by HandleError.
-        If m_DataImage.IsCancelled = True Then
+        If m_DataImage.IsCancelled Then
 
             lblStatus.Text = BaseForm.RM.GetString("Status: Burning cancelled...")
             lvwStatus.AddItem(LogListView.LogType.Warning, BaseForm.RM.GetString("Burning cancelled"))
@@ -503,7 +503,7 @@ Public Class frmCDDVDBurn
                 lblTime.Text = String.Format(BaseForm.RM.GetString("Time Elapsed (hh:mm:ss): {0}"), "")
                 prgProgress.Style = ProgressBarStyle.Blocks
 
-                If m_DataImage.SimulateBurning = True Then
+                If m_DataImage.SimulateBurning Then
                     lvwStatus.AddItem(LogListView.LogType.Ok, String.Format(BaseForm.RM.GetString("Test burning process is successfully completed at speed {0}"), m_BurnSpeedText))
 
                     Dim burnTime As TimeSpan = CDBurnerXP.Utility.TimeSpanSeconds(m_ElapsedTime - m_StartTime)
@@ -513,7 +513,7 @@ Public Class frmCDDVDBurn
 
                     ' Eject runs after every successful real disc. This happens before deciding
                     ' whether more copies or spanned discs follow; shutdown waits for the last disc.
-                    If chkEject.Checked = True Then
+                    If chkEject.Checked Then
                         TryEject(StarBurnDevice)
                     End If
 
@@ -525,12 +525,12 @@ Public Class frmCDDVDBurn
                     ' DataImage to the next image in the set.
                     Dim moreCopies As Boolean = FurtherCopiesRequiredWithError(False)
 
-                    If moreCopies = False Then
-                        If chkShutdown.Checked = True Then
+                    If Not moreCopies Then
+                        If chkShutdown.Checked Then
                             ExitWindows.ForceShutdown()
                         End If
 
-                        If m_VerificationCancelled = True Then
+                        If m_VerificationCancelled Then
                             Dim message As String = String.Format(BaseForm.RM.GetString("Burning process completed at speed {0}, verifying of the disc was cancelled."), m_BurnSpeedText) & Environment.NewLine & String.Format(BaseForm.RM.GetString("Total time for operation (hh:mm:ss): {0}"), burnTime.ToString)
                             TaskDialog.ShowOptionalMessageBox(Me, "DataCompletedVerifyCancelled", Application.ProductName, "", message, eTaskDialogButtons.OK, eSysIcons.Information, System.Windows.Forms.DialogResult.None)
                         Else
@@ -543,14 +543,14 @@ Public Class frmCDDVDBurn
 
                     ' Exits before ResetUiAfterWork so the dialog stays in its busy state while
                     ' the next disc is prepared.
-                    If moreCopies = True Then
+                    If moreCopies Then
                         BeginBurnNextDisc()
                         Exit Sub
                     End If
 
                 End If
 
-                If testBurnAgain = True Then
+                If testBurnAgain Then
                     ' Reset the testburn flag
                     testBurnAgain = False
                     ' To save the location to the last code before continuing here,
@@ -587,7 +587,7 @@ Public Class frmCDDVDBurn
         CDBurnerXP.ApplicationSettings.DataUseDiscAtOnce = optFinalize.Checked
         CDBurnerXP.ApplicationSettings.DataBurnVerify = chkVerify.Checked
         CDBurnerXP.ApplicationSettings.DataBurnEject = chkEject.Checked
-        CDBurnerXP.ApplicationSettings.LastDataBurnSpeed = CLng(cdbBS.WriteSpeedLongValue)
+        CDBurnerXP.ApplicationSettings.LastDataBurnSpeed = cdbBS.WriteSpeedLongValue
         BaseForm.m_AutoImportEnabled = True
     End Sub
 
@@ -693,7 +693,7 @@ Public Class frmCDDVDBurn
     ''' verify.
     ''' </summary>
     Private Sub optSimulate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optSimulate.CheckedChanged
-        If optSimulate.Checked = True AndAlso chkVerify.Checked = True Then
+        If optSimulate.Checked AndAlso chkVerify.Checked Then
             chkVerify.Checked = False
         End If
         chkVerify.Enabled = Not optSimulate.Checked
