@@ -78,7 +78,7 @@ Public Class frmCDDVDBurn
     ''' layout manager's image is used. A Nothing m_MultipleImages means single-disc mode everywhere
     ''' in this form.
     ''' </summary>
-    Public Sub New(ByVal layoutManager As FileLayoutManager, ByRef mDevice As IDrive, Optional ByVal multipleDataImages As GenericDataBurner() = Nothing)
+    Public Sub New(ByVal layoutManager As FileLayoutManager, ByRef device As IDrive, Optional ByVal multipleDataImages As GenericDataBurner() = Nothing)
 
         ' Dieser Aufruf ist für den Windows Form-Designer erforderlich.
         InitializeComponent()
@@ -90,7 +90,7 @@ Public Class frmCDDVDBurn
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         m_LayoutManager = layoutManager
 
-        m_Device = mDevice
+        m_Device = device
 
         If Not multipleDataImages Is Nothing Then
             DataImage = multipleDataImages(0)
@@ -274,9 +274,9 @@ Public Class frmCDDVDBurn
 
 
         ' Only CheckBoxes placed directly on the tab are affected.
-        Dim obj As Object
-        For Each obj In tabBurnOptions.Controls
-            If TypeOf obj Is CheckBox Then CType(obj, CheckBox).Enabled = enable
+        Dim child As Object
+        For Each child In tabBurnOptions.Controls
+            If TypeOf child Is CheckBox Then CType(child, CheckBox).Enabled = enable
         Next
 
         ' These three stay enabled even while burning, verify only when not simulating. Eject and
@@ -404,8 +404,8 @@ Public Class frmCDDVDBurn
         tmrElapsed.Enabled = True
         m_Status = Status.Burning
         cmdCancel.Tag = "Burn"
-        Dim t As New Thread(AddressOf Me.StartBurnThread)
-        t.Start()
+        Dim burnThread As New Thread(AddressOf Me.StartBurnThread)
+        burnThread.Start()
 
     End Sub
 
