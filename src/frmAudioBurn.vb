@@ -99,7 +99,7 @@ Public Class frmAudioBurn
 
         ' CheckDisc counts in 2048-byte sectors; an audio sector (1/75 second) takes one of them.
         m_AudioBurner.Tracks = m_LayoutManager.Tracks
-        If CheckDisc.Show(Me, StarBurnDevice, CheckDisc.DiscFeature.Writable, CheckDisc.DiscType.Any, m_AudioBurner.GetSizeInSectors() * 2048, False, False) = False Then
+        If Not CheckDisc.Show(Me, StarBurnDevice, CheckDisc.DiscFeature.Writable, CheckDisc.DiscType.Any, m_AudioBurner.GetSizeInSectors() * 2048, False, False) Then
             ResetUiAfterWork()
             Return
         End If

@@ -96,7 +96,7 @@ Public Class frmCDDVDBootOptions
     End Sub
 
     Private Function SetBootOptions() As Boolean
-        If chkBootable.Checked = True Then
+        If chkBootable.Checked Then
             ' A fresh BootImage replaces any existing one, so values not set below are left as the
             ' new object has them. A file that is refused puts the existing one back.
             Dim oldBootImage As IBootImage = m_LayoutManager.DataImage.BootImage
@@ -146,7 +146,7 @@ Public Class frmCDDVDBootOptions
     End Sub
 
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
-        If SetBootOptions() = True Then
+        If SetBootOptions() Then
             Me.Close()
         Else
             ' cmdOk has DialogResult OK, so the form would close on its own; resetting it to None

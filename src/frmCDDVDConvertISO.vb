@@ -58,7 +58,7 @@ Public Class frmCDDVDConvertISO
 
         ' FileNotFoundException derives from IOException, so its Catch must stay first.
         Try
-            If (ISOFunctions.IsNrgAudioImage(txtImageFile.Text) = True) Then
+            If ISOFunctions.IsNrgAudioImage(txtImageFile.Text) Then
                 MessageBox.Show(Me, _
                     String.Format(RM.GetString("The selected NRG file contains an audio disc image and cannot be converted to an ISO image."), Path.GetFileName(txtImageFile.Text)), _
                     Application.ProductName, _
@@ -98,12 +98,12 @@ Public Class frmCDDVDConvertISO
         ConvertIso.CancelConvert = False
 
         ' A conversion that fails without being cancelled read no image it knows; the user is told.
-        If ConvertIso.ConvertImages = True Then
+        If ConvertIso.ConvertImages Then
 
             Application.DoEvents()
             MessageBox.Show(Me, String.Format(RM.GetString("ISO file {0} was created sucessfully."), ConvertIso.OutputFilename), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             Application.DoEvents()
-        ElseIf ConvertIso.CancelConvert = True Then
+        ElseIf ConvertIso.CancelConvert Then
             ' Clear the flag, or the next conversion would stop at once.
             ConvertIso.CancelConvert = False
             lblStatus.Text = RM.GetString("Status: Idle")

@@ -75,7 +75,7 @@ Public Class frmCDDVDImageFromFloppy
     Private Sub frmCDDVDFloppyImage_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' While extracting, closing is refused, so Escape or the Cancel button cannot leave the
         ' form before the tool stops.
-        If isExtracting = True Then
+        If isExtracting Then
             e.Cancel = True
             Exit Sub
         End If
@@ -89,7 +89,7 @@ Public Class frmCDDVDImageFromFloppy
         ' Cleared so that a retry after a cancelled run can return its path.
         m_bExtractCancelled = False
         ' A removable drive with no media makes Directory.Exists return False for its root.
-        If Directory.Exists(DirectCast(cboFloppy.SelectedItem, CDBurnerXP.Forms.TaggedComboBoxItem).Name) = False Then
+        If Not Directory.Exists(DirectCast(cboFloppy.SelectedItem, CDBurnerXP.Forms.TaggedComboBoxItem).Name) Then
             CDBurnerXP.Forms.MessageBox.Show(Me, String.Format(BaseForm.RM.GetString("Please insert a disc into drive {0}"), DirectCast(cboFloppy.SelectedItem, CDBurnerXP.Forms.TaggedComboBoxItem).Name), "CDBurnerXP 3", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Return
         End If
@@ -125,14 +125,14 @@ Public Class frmCDDVDImageFromFloppy
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         ' During extraction, Cancel only asks the tool to stop and keeps the dialog open. The
         ' ExtractCancelled handler resets the controls and deletes the file.
-        If isExtracting = True Then
+        If isExtracting Then
             ImageTool.CancelExtract = True
             Exit Sub
         End If
 
         ' After a cancelled run the partial file has been deleted, so its path must not be handed
         ' back.
-        If m_bExtractCancelled = False Then
+        If Not m_bExtractCancelled Then
             _ImagePath = txtImagePath.Text
         Else
             _ImagePath = ""

@@ -305,20 +305,20 @@ Public Class frmDiscInfo
         ' For example, 2295104 blocks * 2048 = 4700372992 bytes = 4482.625 MB.
         nTotalBlocks = oDevice.GetCapacityBlocks(optLogical.Checked)
         dblCapacity = nTotalBlocks * 2048.0
-        MediaChart.MaxValue = CDbl(dblCapacity / 1048576)
+        MediaChart.MaxValue = dblCapacity / 1048576
         'DISPLAY FREE SPACE
         nFreeBlocks = oDevice.GetFreeSpaceBlocks(optLogical.Checked)
         dblCapacity = nFreeBlocks * 2048.0
-        FreeSpace.PieValue = CDbl(dblCapacity / 1048576)
+        FreeSpace.PieValue = dblCapacity / 1048576
 
         'DISPLAY USED SPACE
         nUsedBlocks = oDevice.GetUsedSpaceBlocks(optLogical.Checked)
         dblCapacity = nUsedBlocks * 2048.0
-        UsedSpace.PieValue = CDbl(dblCapacity / 1048576)
+        UsedSpace.PieValue = dblCapacity / 1048576
 
         ' {1:0#######} zero-pads the block count to at least 8 digits, so 359844 shows as
         ' 00359844.
-        tnSubNode = tnDiscNode.Nodes.Add(String.Format(RM.GetString("Total Space:") & " {0} MB, {1:0#######} " & RM.GetString("Blocks"), CStr(MediaChart.MaxValue.ToString("0.00")), nTotalBlocks))
+        tnSubNode = tnDiscNode.Nodes.Add(String.Format(RM.GetString("Total Space:") & " {0} MB, {1:0#######} " & RM.GetString("Blocks"), MediaChart.MaxValue.ToString("0.00"), nTotalBlocks))
         tnSubNode.ImageIndex = 2
         tnSubNode.SelectedImageIndex = 2
 
@@ -342,7 +342,7 @@ Public Class frmDiscInfo
 
             ' ReadTrackInfo refills the same oTrack object each time. On failure one "No Track
             ' Data" row is added and the loop stops; tracks already listed stay.
-            If oDevice.ReadTrackInfo(oTrack, nTrackNumber) = False Then                 ' this should never fail
+            If Not oDevice.ReadTrackInfo(oTrack, nTrackNumber) Then                 ' this should never fail
                 tnSubNode = tnDiscNode.Nodes.Add(RM.GetString("No Track Data"))
                 tnSubNode.ImageIndex = 4
                 tnSubNode.SelectedImageIndex = 4
@@ -398,7 +398,7 @@ Public Class frmDiscInfo
 
                 ' get CDDBId from TOC
                 ' ---------------------
-                If oDevice.ReadToc(oTocX) = True Then
+                If oDevice.ReadToc(oTocX) Then
                     tnSubNode = tnTrackNode.Nodes.Add(RM.GetString("CDDB Id:") & " " & oTocX.GetCDDBID())
                     tnSubNode.ImageIndex = 2
                     tnSubNode.SelectedImageIndex = 2
@@ -486,7 +486,7 @@ Public Class frmDiscInfo
 
     Private Sub cmdRefreshDisc_Click(sender As Object, e As EventArgs) Handles cmdRefreshDisc.Click
         ' A click during a running refresh is ignored for the same reason.
-        If bgwRefresh.IsBusy = True Then
+        If bgwRefresh.IsBusy Then
             Exit Sub
         End If
         bgwRefresh.RunWorkerAsync()
@@ -498,7 +498,7 @@ Public Class frmDiscInfo
     ''' </summary>
     Private Sub bgwRefresh_DoWork(sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwRefresh.DoWork
 
-        If Me.InvokeRequired = True Then
+        If Me.InvokeRequired Then
             'to refresh UI
             Me.Invoke(New DiscRefreshDelegate(AddressOf PopulateDiscInfo))
         Else

@@ -155,7 +155,7 @@ Public Class frmEraseDisc
 
     Private Sub cmdEraseDisc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEraseDisc.Click
         ' confirm erase - files already added from an imported session will be lost
-        If m_blnImportedSession And bErasingFromAudio = False Then
+        If m_blnImportedSession And Not bErasingFromAudio Then
             Dim strText As String = BaseForm.RM.GetString("The layout contains an imported session from the media about to be erased.")
             strText += ControlChars.CrLf & BaseForm.RM.GetString("Erasing the media will clear the current layout. Do you want to continue?")
             Dim dlgAns As DialogResult = MessageBox.Show(Me, strText, Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
@@ -191,7 +191,7 @@ Public Class frmEraseDisc
 
         ' The flag is cleared so a retry does not prompt again. The layout is cleared only now
         ' that the disc checks have passed and the erase starts.
-        If m_blnImportedSession And bErasingFromAudio = False Then
+        If m_blnImportedSession And Not bErasingFromAudio Then
             m_blnImportedSession = False
             m_LayoutManager.Clear()
         End If

@@ -49,7 +49,7 @@ Public Class frmReportDrive
       m_SentSuccessful = False
       cmdReport.Enabled = False
       ' RunWorkerAsync throws while the worker is still running.
-      If bgwSendDrive.IsBusy = False Then bgwSendDrive.RunWorkerAsync()
+      If Not bgwSendDrive.IsBusy Then bgwSendDrive.RunWorkerAsync()
    End Sub
 
    Private Sub bgwSendDrive_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwSendDrive.RunWorkerCompleted
