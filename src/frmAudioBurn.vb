@@ -124,8 +124,8 @@ Public Class frmAudioBurn
         tmrElapsed.Enabled = True
         m_Status = Status.Burning
         cmdCancel.Tag = "Burn"
-        Dim t As New Thread(AddressOf Me.StartBurnThread)
-        t.Start()
+        Dim burnThread As New Thread(AddressOf Me.StartBurnThread)
+        burnThread.Start()
     End Sub
 
     ''' <summary>Runs on a worker thread; Burn returns when the disc is done, cancelled or failed.</summary>

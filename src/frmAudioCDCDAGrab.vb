@@ -24,13 +24,13 @@ Public Class frmAudioCDCDAGrab
     ''' </summary>
     Public ReadOnly Property RippedPaths() As String()
         Get
-            Dim tmp As New List(Of String)
+            Dim paths As New List(Of String)
             For Each item As String In m_RippedPaths
                 If item IsNot Nothing Then
-                    tmp.Add(item)
+                    paths.Add(item)
                 End If
             Next
-            m_RippedPaths = tmp.ToArray
+            m_RippedPaths = paths.ToArray
             Return m_RippedPaths
         End Get
     End Property
@@ -43,10 +43,10 @@ Public Class frmAudioCDCDAGrab
     End Sub
 
     Private Sub RipTracks()
-        Dim m_Pos As Integer = 0
+        Dim trackIndex As Integer = 0
         For Each item As String In Me.m_RipPaths
             ' Redim
-            ReDim Preserve m_RippedPaths(m_Pos)
+            ReDim Preserve m_RippedPaths(trackIndex)
             ' Check if enough free disk space is left
             If Not DiskSpaceRequiredDialog.Show(Me, AudioConverter.GetAudioTrackSize(item)) Then
                 ' Close dialog
@@ -54,13 +54,13 @@ Public Class frmAudioCDCDAGrab
                 Return
             End If
             ' Inform User
-            lblStatus.Text = String.Format(RM.GetString("Status: Ripping track {0} of {1}..."), m_Pos + 1, Me.m_RipPaths.Length)
+            lblStatus.Text = String.Format(RM.GetString("Status: Ripping track {0} of {1}..."), trackIndex + 1, Me.m_RipPaths.Length)
             Me.m_IsGrabbing = True
             ' Must be raised before the rip starts, because the progress handler treats
             ' m_CurrentTrack as the 1-based number of the track in progress.
             Me.m_CurrentTrack += 1
 
-            Dim tmp As String = AudioConverter.RipAudioTrack(item)
+            Dim rippedPath As String = AudioConverter.RipAudioTrack(item)
             ' Cleared before any Close below, otherwise the Closing handler would cancel the
             ' close.
             Me.m_IsGrabbing = False
@@ -71,13 +71,13 @@ Public Class frmAudioCDCDAGrab
                 Me.Close()
                 Return
             End If
-            If String.IsNullOrEmpty(tmp) Then
+            If String.IsNullOrEmpty(rippedPath) Then
                 MessageBox.Show(RM.GetString("Cannot rip track, not located on optical disc."), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Close()
                 Return
             End If
-            Me.m_RippedPaths(m_Pos) = tmp
-            m_Pos += 1
+            Me.m_RippedPaths(trackIndex) = rippedPath
+            trackIndex += 1
         Next
         Application.DoEvents()
         ' Close
