@@ -20,8 +20,8 @@ Partial Class frmVerifyFiles
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmVerifyFiles))
-        Me.Header1 = New System.Windows.Forms.ColumnHeader
-        Me.Header2 = New System.Windows.Forms.ColumnHeader
+        Me.colFile = New System.Windows.Forms.ColumnHeader
+        Me.colDetails = New System.Windows.Forms.ColumnHeader
         Me.cmdOK = New System.Windows.Forms.Button
         Me.lblText = New System.Windows.Forms.Label
         Me.picIcon = New System.Windows.Forms.PictureBox
@@ -29,15 +29,15 @@ Partial Class frmVerifyFiles
         CType(Me.picIcon, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'Header1
+        'colFile
         '
-        Me.Header1.Text = "File"
-        Me.Header1.Width = 234
+        Me.colFile.Text = "File"
+        Me.colFile.Width = 234
         '
-        'Header2
+        'colDetails
         '
-        Me.Header2.Text = "Details"
-        Me.Header2.Width = 272
+        Me.colDetails.Text = "Details"
+        Me.colDetails.Width = 272
         '
         'cmdOK
         '
@@ -76,7 +76,7 @@ Partial Class frmVerifyFiles
         Me.lvwBusyFiles.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.lvwBusyFiles.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.Header1, Me.Header2})
+        Me.lvwBusyFiles.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.colFile, Me.colDetails})
         Me.lvwBusyFiles.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.Nonclickable
         Me.lvwBusyFiles.LabelWrap = False
         Me.lvwBusyFiles.Location = New System.Drawing.Point(12, 66)
@@ -112,8 +112,8 @@ Partial Class frmVerifyFiles
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Header1 As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Header2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colFile As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colDetails As System.Windows.Forms.ColumnHeader
     Friend WithEvents cmdOK As System.Windows.Forms.Button
     Friend WithEvents lblText As System.Windows.Forms.Label
     Friend WithEvents picIcon As System.Windows.Forms.PictureBox

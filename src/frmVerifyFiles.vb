@@ -8,24 +8,24 @@ Public Class frmVerifyFiles
         Me.CancelButton = Me.cmdOK
     End Sub
 
-    Private Sub frmBusyFiles_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmVerifyFiles_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Each lookup key is the English designer text, so a changed caption needs a matching
         ' resource key.
         lblText.Text = RM.GetString("Some files failed verification. See list for details.")
-        Header1.Text = RM.GetString("File")
-        Header2.Text = RM.GetString("Details")
+        colFile.Text = RM.GetString("File")
+        colDetails.Text = RM.GetString("Details")
         cmdOK.Text = RM.GetString("Close")
     End Sub
 
     Public Sub AddBusyFile(ByVal strPath As String, ByVal strInformation As String)
-        Dim tmp As New ListViewItem
+        Dim item As New ListViewItem
 
-        tmp.Text = strPath
-        tmp.SubItems.Add(strInformation)
-        lvwBusyFiles.Items.Add(tmp)
+        item.Text = strPath
+        item.SubItems.Add(strInformation)
+        lvwBusyFiles.Items.Add(item)
     End Sub
 
-    Private Sub frmBusyFiles_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmVerifyFiles_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' Clearing on close means a reused instance starts with an empty list.
         lvwBusyFiles.Items.Clear()
     End Sub
