@@ -46,7 +46,7 @@ Public Class frmCDDVDImageFromFloppy
 
 #Region "Form"
 
-    Private Sub frmCDDVDFloppyImage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCDDVDImageFromFloppy_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = BaseForm.RM.GetString("Create Floppy Image")
         Me.lblSelectDrive.Text = BaseForm.RM.GetString("Select Removable Drive:")
         Me.lblImagePath.Text = BaseForm.RM.GetString("Select Path To The Created Image:")
@@ -54,10 +54,10 @@ Public Class frmCDDVDImageFromFloppy
         Me.cmdCreateImage.Text = BaseForm.RM.GetString("Create Image")
         Me.cmdCancel.Text = BaseForm.RM.GetString("Cancel")
 
-        Dim s As String
-        For Each s In ImageTool.LogicalDrives
-            If ImageTool.isFloppy(s) Then
-                Me.cboFloppy.Items.Add(New TaggedComboBoxItem(s, s))
+        Dim drive As String
+        For Each drive In ImageTool.LogicalDrives
+            If ImageTool.isFloppy(drive) Then
+                Me.cboFloppy.Items.Add(New TaggedComboBoxItem(drive, drive))
             End If
         Next
         ' With no drives, a plain string is added and both buttons are disabled, so the DirectCast
@@ -72,7 +72,7 @@ Public Class frmCDDVDImageFromFloppy
         End If
     End Sub
 
-    Private Sub frmCDDVDFloppyImage_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmCDDVDImageFromFloppy_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' While extracting, closing is refused, so Escape or the Cancel button cannot leave the
         ' form before the tool stops.
         If isExtracting Then
