@@ -151,17 +151,17 @@ Public Class frmCDDVDImportSession
 
             Me.lblValueSessions.Text = Me.device.DiscInfo.Sessions.Count
 
-            Dim disIsOpenable As Boolean
+            Dim discIsOpenable As Boolean
             ' Completed discs never count as open. Other discs count as open only when TotalSize
             ' is above 0, so an incomplete disc reporting 0 shows "No".
             If Me.device.DiscInfo.Status = STARBURN_DISC_STATUS.STARBURN_DISC_STATUS_Complete Then
-                disIsOpenable = False
+                discIsOpenable = False
             ElseIf Me.device.DiscInfo.TotalSize > 0 Then
-                disIsOpenable = True
+                discIsOpenable = True
             Else
-                disIsOpenable = False
+                discIsOpenable = False
             End If
-            If disIsOpenable Then
+            If discIsOpenable Then
                 Me.lblValueIsOpen.Text = RM.GetString("Yes")
             Else
                 Me.lblValueIsOpen.Text = RM.GetString("No")
@@ -182,7 +182,7 @@ Public Class frmCDDVDImportSession
                 Exit Sub
             End If
 
-            If disIsOpenable Then
+            If discIsOpenable Then
                 root = Me.tvwSessions.Nodes.Add(Me.lblValueMediaType.Text)
                 root.ImageIndex = 0
                 root.SelectedImageIndex = 0
