@@ -33,9 +33,9 @@ Partial Class frmDiscInfo
         Me.MediaChart = New CDBurnerXP.Controls.CDBChart()
         Me.UsedSpace = New CDBurnerXP.Controls.MyPie()
         Me.FreeSpace = New CDBurnerXP.Controls.MyPie()
-        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.picIcon = New System.Windows.Forms.PictureBox()
         Me.m_VistaMenu = New CDBurnerXP.Controls.VistaMenu(Me.components)
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.picIcon, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.m_VistaMenu, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -156,14 +156,14 @@ Partial Class frmDiscInfo
         Me.FreeSpace.PieText = "Free Space {0}Mb"
         Me.FreeSpace.PieValue = 0.0R
         '
-        'PictureBox1
+        'picIcon
         '
-        Me.PictureBox1.Image = My.Resources.Resources.DiscInformation
-        Me.PictureBox1.Location = New System.Drawing.Point(12, 12)
-        Me.PictureBox1.Name = "PictureBox1"
-        Me.PictureBox1.Size = New System.Drawing.Size(50, 50)
-        Me.PictureBox1.TabIndex = 9
-        Me.PictureBox1.TabStop = False
+        Me.picIcon.Image = My.Resources.Resources.DiscInformation
+        Me.picIcon.Location = New System.Drawing.Point(12, 12)
+        Me.picIcon.Name = "picIcon"
+        Me.picIcon.Size = New System.Drawing.Size(50, 50)
+        Me.picIcon.TabIndex = 9
+        Me.picIcon.TabStop = False
         '
         'm_VistaMenu
         '
@@ -174,7 +174,7 @@ Partial Class frmDiscInfo
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(634, 323)
-        Me.Controls.Add(Me.PictureBox1)
+        Me.Controls.Add(Me.picIcon)
         Me.Controls.Add(Me.cmdRefreshDisc)
         Me.Controls.Add(Me.optPhysical)
         Me.Controls.Add(Me.cmdClose)
@@ -189,7 +189,7 @@ Partial Class frmDiscInfo
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Disc Information"
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.picIcon, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.m_VistaMenu, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -200,7 +200,7 @@ Partial Class frmDiscInfo
     Friend WithEvents UsedSpace As CDBurnerXP.Controls.MyPie
     Friend WithEvents imlIcons As System.Windows.Forms.ImageList
     Friend WithEvents tvwDiscInfo As System.Windows.Forms.TreeView
-    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents picIcon As System.Windows.Forms.PictureBox
     Friend WithEvents optPhysical As System.Windows.Forms.RadioButton
     Friend WithEvents MediaChart As CDBurnerXP.Controls.CDBChart
     Friend WithEvents cmdClose As System.Windows.Forms.Button

@@ -22,7 +22,7 @@ Public Class frmDiscInfo
         oDevice = objDeviceX
     End Sub
 
-    Private Sub frmCDDVDDiscInfo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmDiscInfo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Designer texts are replaced with localized strings before the first refresh starts.
         Me.Text = RM.GetString("Disc Information")
         cmdClose.Text = RM.GetString("Close")
@@ -450,7 +450,7 @@ Public Class frmDiscInfo
         End If
     End Sub
 
-    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
+    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
         Me.Close()
     End Sub
 
@@ -476,9 +476,9 @@ Public Class frmDiscInfo
     ''' cursor. Without this, Copy would act on the previously selected node.
     ''' </summary>
     Private Sub tvwDiscInfo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tvwDiscInfo.MouseDown
-        Dim Selected As TreeNode = tvwDiscInfo.GetNodeAt(e.Location)
-        If Not (Selected Is Nothing) Then
-            tvwDiscInfo.SelectedNode = Selected
+        Dim clickedNode As TreeNode = tvwDiscInfo.GetNodeAt(e.Location)
+        If Not (clickedNode Is Nothing) Then
+            tvwDiscInfo.SelectedNode = clickedNode
         End If
     End Sub
 
