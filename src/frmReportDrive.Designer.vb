@@ -20,7 +20,7 @@ Partial Class frmReportDrive
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.lblDrive = New System.Windows.Forms.Label
-        Me.PictureBox1 = New System.Windows.Forms.PictureBox
+        Me.picIcon = New System.Windows.Forms.PictureBox
         Me.cbDevice = New CDBurnerXP.Controls.DeviceSelect
         Me.lblBusType = New System.Windows.Forms.Label
         Me.cboBus = New System.Windows.Forms.ComboBox
@@ -29,7 +29,7 @@ Partial Class frmReportDrive
         Me.cmdReport = New System.Windows.Forms.Button
         Me.bgwSendDrive = New System.ComponentModel.BackgroundWorker
         Me.lnkPrivacy = New CDBurnerXP.Controls.WebLink
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.picIcon, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'lblDrive
@@ -41,14 +41,14 @@ Partial Class frmReportDrive
         Me.lblDrive.TabIndex = 0
         Me.lblDrive.Text = "Select drive to report:"
         '
-        'PictureBox1
+        'picIcon
         '
-        Me.PictureBox1.Image = My.Resources.Resources.SubmitDrive
-        Me.PictureBox1.Location = New System.Drawing.Point(12, 12)
-        Me.PictureBox1.Name = "PictureBox1"
-        Me.PictureBox1.Size = New System.Drawing.Size(48, 48)
-        Me.PictureBox1.TabIndex = 13
-        Me.PictureBox1.TabStop = False
+        Me.picIcon.Image = My.Resources.Resources.SubmitDrive
+        Me.picIcon.Location = New System.Drawing.Point(12, 12)
+        Me.picIcon.Name = "picIcon"
+        Me.picIcon.Size = New System.Drawing.Size(48, 48)
+        Me.picIcon.TabIndex = 13
+        Me.picIcon.TabStop = False
         '
         'cbDevice
         '
@@ -135,7 +135,7 @@ Partial Class frmReportDrive
         Me.ClientSize = New System.Drawing.Size(360, 196)
         Me.Controls.Add(Me.lnkPrivacy)
         Me.Controls.Add(Me.cbDevice)
-        Me.Controls.Add(Me.PictureBox1)
+        Me.Controls.Add(Me.picIcon)
         Me.Controls.Add(Me.lblDrive)
         Me.Controls.Add(Me.lblBusType)
         Me.Controls.Add(Me.cboBus)
@@ -150,13 +150,13 @@ Partial Class frmReportDrive
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Report working drive"
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.picIcon, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
     Friend WithEvents lblDrive As System.Windows.Forms.Label
-    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents picIcon As System.Windows.Forms.PictureBox
     Friend WithEvents lblBusType As System.Windows.Forms.Label
     Friend WithEvents cboBus As System.Windows.Forms.ComboBox
     Friend WithEvents lblReport As System.Windows.Forms.Label

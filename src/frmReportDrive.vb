@@ -33,7 +33,7 @@ Public Class frmReportDrive
 
       ' Fills m_Model and m_Vendor for the preselected drive, since no change event may fire, and
       ' disables Report when no drive is selected.
-      cboDrive_SelectedIndexChanged(Me, Nothing)
+      cbDevice_SelectedIndexChanged(Me, Nothing)
 
    End Sub
 
@@ -104,7 +104,7 @@ Public Class frmReportDrive
 
    End Sub
 
-   Private Sub cboDrive_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDevice.SelectedIndexChanged
+   Private Sub cbDevice_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbDevice.SelectedIndexChanged
 
       If cbDevice.SelectedDevice IsNot Nothing Then
          m_Model = cbDevice.SelectedDevice.DriveInfo.Product
