@@ -203,7 +203,7 @@ Public Class frmRecorderInfo
         DriveCaps(20).Feat = Feature.Write
 
         DriveCaps(21).Name = sWrite & " DVD-R Dual Layer (LJ)"
-        DriveCaps(21).Value = 21
+        DriveCaps(21).Value = eFeatureX.eFeatureX_WrtDVDRDualLayerJump
         DriveCaps(21).Feat = Feature.Write
 
         DriveCaps(22).Name = sWrite & " DVD-RAM"
