@@ -5,7 +5,7 @@ Imports CDBurnerXP.Forms
 Public Class frmEraseDisc
     Inherits BaseForm
 
-    Private tmpDevice As IDeviceX
+    Private m_Device As IDeviceX
 
     Private m_blnImportedSession As Boolean = False ' flag to indicate that files were added from an imported session
     Private m_blnIsErasing As Boolean = False       ' flag to indicate disc erase is in progress
@@ -16,18 +16,18 @@ Public Class frmEraseDisc
     Private m_LayoutManager As FileLayoutManager
 
     <CLSCompliant(False)> _
-    Public Sub New(ByVal mDevice As IDeviceX, ByVal layoutManager As FileLayoutManager, Optional ByVal blnImportedSessions As Boolean = False, Optional ByVal blnShowmsgbox As Boolean = False, Optional ByVal blnSkipEject As Boolean = False)
+    Public Sub New(ByVal device As IDeviceX, ByVal layoutManager As FileLayoutManager, Optional ByVal blnImportedSessions As Boolean = False, Optional ByVal blnShowmsgbox As Boolean = False, Optional ByVal blnSkipEject As Boolean = False)
         InitializeComponent()
         Me.AcceptButton = Me.cmdEraseDisc
         Me.CancelButton = Me.cmdCancel
 
-        tmpDevice = mDevice
+        m_Device = device
 
         ' Without a device argument, the drive currently selected in the selector is used.
-        If Not tmpDevice Is Nothing Then
-            cboDrive.SelectedDevice = tmpDevice
+        If Not m_Device Is Nothing Then
+            cboDrive.SelectedDevice = m_Device
         Else
-            tmpDevice = cboDrive.SelectedDevice
+            m_Device = cboDrive.SelectedDevice
         End If
 
         ' With no layout manager the imported-session prompt is skipped, so Clear is never called
@@ -70,7 +70,7 @@ Public Class frmEraseDisc
                     Application.DoEvents()
                 End If
                 ' When a message is shown, the eject only happens after the user has dismissed it.
-                If chkEjectDisc.Checked Then tmpDevice.Eject()
+                If chkEjectDisc.Checked Then m_Device.Eject()
                 cboDrive.Enabled = True
                 cmdCancel.Enabled = True
                 cmdEraseDisc.Enabled = True
@@ -165,23 +165,23 @@ Public Class frmEraseDisc
         End If
 
         ' Stops here when the disc check returns False; any rewritable disc type is accepted.
-        If Not CDBurnerXP.Forms.CheckDisc.Show(Me, tmpDevice, CDBurnerXP.Forms.CheckDisc.DiscFeature.AnyRewriteable, CDBurnerXP.Forms.CheckDisc.DiscType.Any, 0L, False, False) Then
+        If Not CDBurnerXP.Forms.CheckDisc.Show(Me, m_Device, CDBurnerXP.Forms.CheckDisc.DiscFeature.AnyRewriteable, CDBurnerXP.Forms.CheckDisc.DiscType.Any, 0L, False, False) Then
             Exit Sub
         End If
 
-        Dim mt As eMediaTypeX = tmpDevice.GetDiscInfo.GetMediaType()
+        Dim mediaType As eMediaTypeX = m_Device.GetDiscInfo.GetMediaType()
         Dim bEraseOK As Boolean = False
         ' Erasing goes ahead only when the loaded media type matches a rewritable feature that the
         ' drive reports, for one of these five formats.
-        If (tmpDevice.IsFeatureSupported(eFeatureX.NMS_FEATURE_CD_REWRITABLE) And mt = eMediaTypeX.NMS_MEDIA_CDRW) Then
+        If (m_Device.IsFeatureSupported(eFeatureX.NMS_FEATURE_CD_REWRITABLE) And mediaType = eMediaTypeX.NMS_MEDIA_CDRW) Then
             bEraseOK = True
-        ElseIf (tmpDevice.IsFeatureSupported(eFeatureX.NMS_FEATURE_DVD_MINUS_RW) And mt = eMediaTypeX.NMS_MEDIA_DVDMINUSRW) Then
+        ElseIf (m_Device.IsFeatureSupported(eFeatureX.NMS_FEATURE_DVD_MINUS_RW) And mediaType = eMediaTypeX.NMS_MEDIA_DVDMINUSRW) Then
             bEraseOK = True
-        ElseIf (tmpDevice.IsFeatureSupported(eFeatureX.NMS_FEATURE_DVD_PLUS_RW) And mt = eMediaTypeX.NMS_MEDIA_DVDPLUSRW) Then
+        ElseIf (m_Device.IsFeatureSupported(eFeatureX.NMS_FEATURE_DVD_PLUS_RW) And mediaType = eMediaTypeX.NMS_MEDIA_DVDPLUSRW) Then
             bEraseOK = True
-        ElseIf (tmpDevice.IsFeatureSupported(eFeatureX.NMS_FEATURE_DVD_PLUS_RW_DUAL_LAYER) And mt = eMediaTypeX.NMS_MEDIA_DVDPLUSRW_DOUBLELAYER) Then
+        ElseIf (m_Device.IsFeatureSupported(eFeatureX.NMS_FEATURE_DVD_PLUS_RW_DUAL_LAYER) And mediaType = eMediaTypeX.NMS_MEDIA_DVDPLUSRW_DOUBLELAYER) Then
             bEraseOK = True
-        ElseIf (tmpDevice.IsFeatureSupported(eFeatureX.NMS_FEATURE_BD) And mt = eMediaTypeX.NMS_MEDIA_BDREWRITABLE_DB) Then
+        ElseIf (m_Device.IsFeatureSupported(eFeatureX.NMS_FEATURE_BD) And mediaType = eMediaTypeX.NMS_MEDIA_BDREWRITABLE_DB) Then
             bEraseOK = True
         Else
             Dim strInfo As String = BaseForm.RM.GetString("Selected drive does not support Re-Writable discs of this format, change disc and try again")
@@ -201,7 +201,7 @@ Public Class frmEraseDisc
 
         ' True asks for a quick erase; index 0 is the quick entry added first in Load. The drive's
         ' maximum write speed is always used.
-        tmpDevice.EraseDisc(cboEraseMethod.SelectedIndex = 0, tmpDevice.GetMaxWriteSpeed())
+        m_Device.EraseDisc(cboEraseMethod.SelectedIndex = 0, m_Device.GetMaxWriteSpeed())
     End Sub
 
     Private Sub tmrClose_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrClose.Tick
@@ -210,8 +210,8 @@ Public Class frmEraseDisc
     End Sub
 
     Private Sub cboDrive_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboDrive.SelectedIndexChanged
-        ' Keeps tmpDevice in step with the selector, which is the drive that gets checked and
+        ' Keeps m_Device in step with the selector, which is the drive that gets checked and
         ' erased.
-        tmpDevice = cboDrive.SelectedDevice
+        m_Device = cboDrive.SelectedDevice
     End Sub
 End Class
