@@ -499,14 +499,14 @@ Namespace Burning
             Using source As Stream = expected.OpenFile(path, FileMode.Open, FileAccess.Read),
                   onDisc As Stream = written.OpenFile(path, FileMode.Open, FileAccess.Read)
                 If source.Length <> onDisc.Length Then Return "The size on the disc differs from the source."
-                Dim a(65535) As Byte
-                Dim b(65535) As Byte
+                Dim sourceBytes(65535) As Byte
+                Dim discBytes(65535) As Byte
                 Do
-                    Dim n As Integer = ReadFull(source, a)
-                    If ReadFull(onDisc, b) <> n Then Return "The contents on the disc differ from the source."
+                    Dim n As Integer = ReadFull(source, sourceBytes)
+                    If ReadFull(onDisc, discBytes) <> n Then Return "The contents on the disc differ from the source."
                     If n = 0 Then Exit Do
                     For i As Integer = 0 To n - 1
-                        If a(i) <> b(i) Then Return "The contents on the disc differ from the source."
+                        If sourceBytes(i) <> discBytes(i) Then Return "The contents on the disc differ from the source."
                     Next
                 Loop
             End Using

@@ -117,12 +117,12 @@ Namespace Burning
                     Dim done As Long = 0
                     Dim started As Date = Now
                     Dim lastPercent As Integer = -1
-                    Dim a(65535) As Byte
-                    Dim b(65535) As Byte
+                    Dim imageBytes(65535) As Byte
+                    Dim discBytes(65535) As Byte
                     Report(True, 0, total, started, lastPercent)
                     While done < total AndAlso Not m_VerifyCancelled
-                        Dim n As Integer = GenericDataBurner.ReadFull(image, a)
-                        If GenericDataBurner.ReadFull(track, b) < n OrElse Not SameBytes(a, b, n) Then
+                        Dim n As Integer = GenericDataBurner.ReadFull(image, imageBytes)
+                        If GenericDataBurner.ReadFull(track, discBytes) < n OrElse Not SameBytes(imageBytes, discBytes, n) Then
                             m_LastErrorCode = STARBURN_RESULT_CODES.STARBURN_ERROR_BAD_SECTOR
                             Throw New COMException(String.Format("The disc differs from the image at sector {0}.", done \ VirtualRecorder.Recorder.DataSectorSize),
                                                    GenericDataBurner.ErrorHResult(m_LastErrorCode))

@@ -41,12 +41,12 @@ Namespace Burning
         End Property
 
         Private Shared Sub RecorderChanged(sender As Object, e As EventArgs)
-            Dim r As VirtualRecorder.Recorder = DirectCast(sender, VirtualRecorder.Recorder)
-            If m_DriveLetter <> "" AndAlso Not r.Letter.StartsWith(m_DriveLetter.Substring(0, 1), StringComparison.OrdinalIgnoreCase) Then Return
-            Dim inserted As Boolean = r.HasMedium
+            Dim recorder As VirtualRecorder.Recorder = DirectCast(sender, VirtualRecorder.Recorder)
+            If m_DriveLetter <> "" AndAlso Not recorder.Letter.StartsWith(m_DriveLetter.Substring(0, 1), StringComparison.OrdinalIgnoreCase) Then Return
+            Dim inserted As Boolean = recorder.HasMedium
             Dim label As String = ""
             Try
-                If inserted Then label = r.VolumeLabel
+                If inserted Then label = recorder.VolumeLabel
             Catch ex As System.IO.IOException
                 ' A disc being written or taken out right now has no label yet.
             End Try
