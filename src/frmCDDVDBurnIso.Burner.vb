@@ -19,7 +19,7 @@ Partial Public Class frmCDDVDBurnIso
         If drive IsNot Nothing Then cdbBS.DeviceSelect.SelectedDevice = drive
 
         ' The burn method list follows the chosen drive.
-        AddHandler cdbBS.DeviceSelect.SelectedIndexChanged, AddressOf cbDriveSelect_SelectedIndexChanged
+        AddHandler cdbBS.DeviceSelect.SelectedIndexChanged, AddressOf DeviceSelect_SelectedIndexChanged
         AddHandler m_DataBurner.Progress, AddressOf DataBurner_Progress
         AddHandler m_DataBurner.VerifyProgress, AddressOf DataBurner_VerifyProgress
     End Sub

@@ -6,7 +6,7 @@ Partial Class frmCDDVDBurnIso
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing AndAlso components IsNot Nothing Then
-            RemoveHandler cdbBS.DeviceSelect.SelectedIndexChanged, AddressOf cbDriveSelect_SelectedIndexChanged
+            RemoveHandler cdbBS.DeviceSelect.SelectedIndexChanged, AddressOf DeviceSelect_SelectedIndexChanged
             components.Dispose()
         End If
         MyBase.Dispose(disposing)

@@ -452,7 +452,7 @@ Public Class frmCDDVDBurnIso
     ''' Hooked to the device list's SelectedIndexChanged and removed in Dispose; rebuilds the mode
     ''' list for the new drive and resets the selection to automatic.
     ''' </summary>
-    Private Sub cbDriveSelect_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DeviceSelect_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         UpdateControlsForDriveCompatibility()
     End Sub
 End Class
