@@ -9,7 +9,7 @@ Imports System.IO
 Imports System.Text
 Imports System.Runtime.InteropServices
 Imports RocketDivision.StarBurnX
-Imports LogicNP.FileView
+Imports LogicNP.FileViewControl
 Partial Public Class frmAudioCompilation
     Inherits BaseForm
 
@@ -68,8 +68,8 @@ Partial Public Class frmAudioCompilation
 
         tbMidAdd.Text = RM.GetString("Add")
         tbMidRemove.Text = RM.GetString("Re&move")
-        Sizebar3.WarningText = RM.GetString("Data exceeds the size of the media")
-        Sizebar3.UnitText = RM.GetString("MB")
+        Sizebar.WarningText = RM.GetString("Data exceeds the size of the media")
+        Sizebar.UnitText = RM.GetString("MB")
 
         cmnuProperties.Text = RM.GetString("Pr&operties")
         mnuCDText.Text = RM.GetString("&CD-Text")
@@ -312,8 +312,8 @@ Partial Public Class frmAudioCompilation
         sbDisc.Text = RM.GetString("No Disc")
         sbDisc.ImageIndex = 1
         ' 4800 seconds is 80 minutes × 60, the capacity assumed when no usable disc is found.
-        Sizebar3.OverDiscValue = 4800
-        Sizebar3.AdditionalWarningText = String.Format(RM.GetString("No usable disc present, assuming disc with {0} minutes capacity"), 80)
+        Sizebar.OverDiscValue = 4800
+        Sizebar.AdditionalWarningText = String.Format(RM.GetString("No usable disc present, assuming disc with {0} minutes capacity"), 80)
 
         ' This runs on the UI thread via BeginInvoke, so a rethrown error surfaces there rather
         ' than on the worker thread.
@@ -336,12 +336,12 @@ Partial Public Class frmAudioCompilation
             'add CD/DVD type
             If device.DiscInfo.DiscType <> 0 AndAlso device.LastErrorCode <> STARBURN_RESULT_CODES.STARBURN_ERROR_UNSUPPORTED_MEDIUM Then
                 If device.DiscInfo.Status = STARBURN_DISC_STATUS.STARBURN_DISC_STATUS_Complete Then
-                    Sizebar3.OverDiscValue = 4800
+                    Sizebar.OverDiscValue = 4800
                     usedSize = 0
-                    Sizebar3.AdditionalWarningText = assuming
+                    Sizebar.AdditionalWarningText = assuming
                 Else
-                    Sizebar3.AdditionalWarningText = String.Empty
-                    Sizebar3.OverDiscValue = (device.DiscInfo.UsedSize + device.DiscInfo.AvailableSize) / 75
+                    Sizebar.AdditionalWarningText = String.Empty
+                    Sizebar.OverDiscValue = (device.DiscInfo.UsedSize + device.DiscInfo.AvailableSize) / 75
                 End If
 
                 Dim timeUsed As TimeSpan = DiscInfoExtensions.GetAudioDuration(device.DiscInfo, device.DiscInfo.UsedSize)
@@ -356,27 +356,27 @@ Partial Public Class frmAudioCompilation
             Else
                 sbDisc.Text = RM.GetString("No Disc")
                 sbDisc.ImageIndex = 1
-                Sizebar3.OverDiscValue = 4800
-                Sizebar3.AdditionalWarningText = assuming
+                Sizebar.OverDiscValue = 4800
+                Sizebar.AdditionalWarningText = assuming
             End If
 
             'if forcemedia is used...
             If m_ForceMedia > 0 Then
-                Sizebar3.AdditionalWarningText = String.Empty
-                Sizebar3.OverDiscValue = m_ForceMedia
+                Sizebar.AdditionalWarningText = String.Empty
+                Sizebar.OverDiscValue = m_ForceMedia
             End If
             ' The bar's scale runs 100 seconds past capacity, so an overrun stays visible. For
             ' example, 4800 gives a maximum of 4900.
-            Sizebar3.MaxValue = Sizebar3.OverDiscValue + 100
+            Sizebar.MaxValue = Sizebar.OverDiscValue + 100
 
             'Tracks Total
             Dim timeTracks As TimeSpan = m_AudioLayoutManager.GetTotalLength(True)
-            Sizebar3.NumberOfTracks = m_AudioLayoutManager.Tracks.Length
-            Sizebar3.DurationArray = m_AudioLayoutManager.TrackTimes
-            Sizebar3.BarValue = timeTracks.TotalSeconds
+            Sizebar.NumberOfTracks = m_AudioLayoutManager.Tracks.Length
+            Sizebar.DurationArray = m_AudioLayoutManager.TrackTimes
+            Sizebar.BarValue = timeTracks.TotalSeconds
             'if erase...
-            Sizebar3.OnDiscValue = usedSize
-            Sizebar3.UpdateSizeBar()
+            Sizebar.OnDiscValue = usedSize
+            Sizebar.UpdateSizeBar()
 
             '//recalc Bar remaining size
             Dim remainingBytes As Long
@@ -395,9 +395,9 @@ Partial Public Class frmAudioCompilation
             End If
 
             If String.IsNullOrEmpty(sbRemaining.Text) Then
-                Sizebar3.AccessibleDescription = discType.Trim
+                Sizebar.AccessibleDescription = discType.Trim
             Else
-                Sizebar3.AccessibleDescription = discType.Trim & ", " & sbRemaining.Text
+                Sizebar.AccessibleDescription = discType.Trim & ", " & sbRemaining.Text
             End If
 
         Catch ex As COMException
