@@ -33,7 +33,7 @@ Partial Public Class frmAudioCompilation
 
         m_AudioPlayer = New frmAudioPlayer
         sbrCompilationInfo.ImageList = imlDiscIcon
-        Sizebar3.ContextMenu = cmuSizebar
+        Sizebar.ContextMenu = cmuSizebar
         ' Tracks of an audio CD that are added to the list are ripped to files first.
         m_AudioLayoutManager.CdaRipper = AddressOf RipAudioTracks
 

@@ -40,7 +40,7 @@ Partial Class frmAudioCompilation
     Friend WithEvents mnuSep5 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuWeb As System.Windows.Forms.MenuItem
     Friend WithEvents mnuAbout As System.Windows.Forms.MenuItem
-    Friend WithEvents Sizebar3 As CDBurnerXP.Controls.CDBSizebar
+    Friend WithEvents Sizebar As CDBurnerXP.Controls.CDBSizebar
     Friend WithEvents cmnuTracks As System.Windows.Forms.ContextMenu
     Friend WithEvents cmnuTracksSep3 As System.Windows.Forms.MenuItem
     Friend WithEvents cmnuTracksMoveUp As System.Windows.Forms.MenuItem

@@ -25,7 +25,7 @@ Public Class frmAudioDropBox : Inherits CDBurnerXP.Forms.BaseForm
 
         Me.m_Device = device
         Me.m_LayoutManager = layoutManager
-        ' The owner must be set before UpdateSizeBarValue, which reads the owner's Sizebar3. It
+        ' The owner must be set before UpdateSizeBarValue, which reads the owner's Sizebar. It
         ' replaces the AudioInstance value from the field initializer.
         Me.m_OwnerForm = Owner
         UpdateSizeBarValue()
@@ -135,12 +135,12 @@ Public Class frmAudioDropBox : Inherits CDBurnerXP.Forms.BaseForm
     End Sub
 
     Private Sub UpdateSizeBarValue()
-        ' This bar only mirrors the compilation window's Sizebar3. The painted text also reads
+        ' This bar only mirrors the compilation window's Sizebar. The painted text also reads
         ' these values, so the form is invalidated too.
-        Me.Sizebar.MaxValue = m_OwnerForm.Sizebar3.MaxValue
-        Me.Sizebar.BarValue = m_OwnerForm.Sizebar3.BarValue
-        Me.Sizebar.OnDiscValue = m_OwnerForm.Sizebar3.OnDiscValue
-        Me.Sizebar.OverDiscValue = m_OwnerForm.Sizebar3.OverDiscValue
+        Me.Sizebar.MaxValue = m_OwnerForm.Sizebar.MaxValue
+        Me.Sizebar.BarValue = m_OwnerForm.Sizebar.BarValue
+        Me.Sizebar.OnDiscValue = m_OwnerForm.Sizebar.OnDiscValue
+        Me.Sizebar.OverDiscValue = m_OwnerForm.Sizebar.OverDiscValue
 
         Me.Sizebar.UpdateSizeBar()
         Me.Invalidate()

@@ -46,7 +46,7 @@ Public Class frmCDDVDDropBox
         m_Device = device
         m_LayoutManager = layoutManager
         m_OwnerForm = Owner
-        ' Runs only after m_OwnerForm is set, because it copies the owner's Sizebar3 values.
+        ' Runs only after m_OwnerForm is set, because it copies the owner's Sizebar values.
         UpdateSizeBarValue()
     End Sub
 
@@ -188,14 +188,14 @@ Public Class frmCDDVDDropBox
 #Region " UpdateSizeBarValue "
 
     ''' <summary>
-    ''' Mirrors the main form's Sizebar3. The 500 ms timer calls this as well, so changes made
+    ''' Mirrors the main form's Sizebar. The 500 ms timer calls this as well, so changes made
     ''' elsewhere show up here.
     ''' </summary>
     Private Sub UpdateSizeBarValue()
-        Sizebar.MaxValue = m_OwnerForm.Sizebar3.MaxValue
-        Sizebar.BarValue = m_OwnerForm.Sizebar3.BarValue
-        Sizebar.OnDiscValue = m_OwnerForm.Sizebar3.OnDiscValue
-        Sizebar.OverDiscValue = m_OwnerForm.Sizebar3.OverDiscValue
+        Sizebar.MaxValue = m_OwnerForm.Sizebar.MaxValue
+        Sizebar.BarValue = m_OwnerForm.Sizebar.BarValue
+        Sizebar.OnDiscValue = m_OwnerForm.Sizebar.OnDiscValue
+        Sizebar.OverDiscValue = m_OwnerForm.Sizebar.OverDiscValue
         Sizebar.UpdateSizeBar()
         Invalidate()
     End Sub

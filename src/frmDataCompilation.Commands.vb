@@ -161,7 +161,7 @@ Partial Public Class frmDataCompilation
         Dim capacityBytes As Long
         Dim hasDisc As Boolean = m_CurrentMediaInfo.MediaType <> 0 AndAlso m_CurrentMediaInfo.MediaTotalSpaceBlocks > 0
 
-        Sizebar3.AdditionalWarningText = String.Empty
+        Sizebar.AdditionalWarningText = String.Empty
         If m_ForceMedia > 0 Then
             capacityBytes = CLng(m_ForceMedia * MB)
         ElseIf hasDisc Then
@@ -169,15 +169,15 @@ Partial Public Class frmDataCompilation
             capacityBytes = FormatFileSize.BlocksToDataBytes(m_CurrentMediaInfo.MediaTotalSpaceBlocks)
         Else
             capacityBytes = DiscType.CD80.SizeInBytes
-            Sizebar3.AdditionalWarningText = FormatTranslation("No usable disc present, assuming {0}", DiscType.CD80.Description)
+            Sizebar.AdditionalWarningText = FormatTranslation("No usable disc present, assuming {0}", DiscType.CD80.Description)
         End If
 
-        Sizebar3.OverDiscValue = capacityBytes / MB
-        Sizebar3.OnDiscValue = usedBytes / MB
-        Sizebar3.BarValue = compilationBytes / MB
+        Sizebar.OverDiscValue = capacityBytes / MB
+        Sizebar.OnDiscValue = usedBytes / MB
+        Sizebar.BarValue = compilationBytes / MB
         ' The scale leaves room past the end of the disc, or past the compilation when it is larger.
-        Sizebar3.MaxValue = Math.Max(capacityBytes, usedBytes + compilationBytes) * 1.1F / MB
-        Sizebar3.UpdateSizeBar()
+        Sizebar.MaxValue = Math.Max(capacityBytes, usedBytes + compilationBytes) * 1.1F / MB
+        Sizebar.UpdateSizeBar()
 
         DisplayCurrentMediaType(m_CurrentMediaInfo.MediaType)
         sbrISOFormat.Text = FileSystemDialog.GetFileSystemName(m_FileLayoutManager.DataImage.FileSystemType)

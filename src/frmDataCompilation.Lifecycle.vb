@@ -228,8 +228,8 @@ Partial Public Class frmDataCompilation
         Me.tbClear.Text = RM.GetString("Clear")
         Me.tbAdd.Text = RM.GetString("Add")
         Me.tbRemove.Text = RM.GetString("Re&move")
-        Me.Sizebar3.WarningText = RM.GetString("Data exceeds the size of the media")
-        Me.Sizebar3.UnitText = RM.GetString("MB")
+        Me.Sizebar.WarningText = RM.GetString("Data exceeds the size of the media")
+        Me.Sizebar.UnitText = RM.GetString("MB")
 
         Me.cmuiUpdateCompilation.Text = RM.GetString("&Update compilation")
         Me.cmuiRemove.Text = RM.GetString("&Remove")

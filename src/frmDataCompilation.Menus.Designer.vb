@@ -67,7 +67,7 @@ Partial Public Class frmDataCompilation
     Friend WithEvents sbrISOFormat As ToolStripStatusLabel
     Friend WithEvents sbrEstimated As ToolStripStatusLabel
     Friend WithEvents sbrRemaining As ToolStripStatusLabel
-    Friend WithEvents Sizebar3 As CDBurnerXP.Controls.CDBSizebar
+    Friend WithEvents Sizebar As CDBurnerXP.Controls.CDBSizebar
     Friend WithEvents cmnuSizebar As ContextMenu
     Friend WithEvents cmnuSizebarRefreshDisc As MenuItem
     Friend WithEvents cmnuSizebarForceDiscType As MenuItem

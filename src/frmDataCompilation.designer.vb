@@ -128,7 +128,7 @@ Partial Class frmDataCompilation
         Me.cmuSep4 = New System.Windows.Forms.MenuItem()
         Me.cmuiProperties = New System.Windows.Forms.MenuItem()
         Me.tmrQueue = New System.Windows.Forms.Timer(Me.components)
-        Me.Sizebar3 = New CDBurnerXP.Controls.CDBSizebar()
+        Me.Sizebar = New CDBurnerXP.Controls.CDBSizebar()
         Me.tbMid.SuspendLayout()
         Me.pnlTBMid.SuspendLayout()
         Me.pnlContent.SuspendLayout()
@@ -966,39 +966,39 @@ Partial Class frmDataCompilation
         '
         Me.tmrQueue.Enabled = True
         '
-        'Sizebar3
+        'Sizebar
         '
-        Me.Sizebar3.AddedToDiscColor = System.Drawing.Color.ForestGreen
-        Me.Sizebar3.AdditionalWarningText = ""
-        Me.Sizebar3.BackColor = System.Drawing.SystemColors.ControlText
-        Me.Sizebar3.BarValue = 0.0!
-        Me.Sizebar3.ContextMenu = Me.cmuSizebar
-        Me.Sizebar3.DiscType = CDBurnerXP.Controls.CDBSizebar.enmDiscType.Automatic_Detect
-        Me.Sizebar3.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.Sizebar3.DurationArray = Nothing
-        Me.Sizebar3.Font = New System.Drawing.Font("Tahoma", 8.25!)
-        Me.Sizebar3.Location = New System.Drawing.Point(1, 505)
-        Me.Sizebar3.MaxValue = 800.0!
-        Me.Sizebar3.MinValue = 0.0!
-        Me.Sizebar3.Name = "Sizebar3"
-        Me.Sizebar3.NumberOfTracks = 0
-        Me.Sizebar3.OnDiscColor = System.Drawing.Color.CornflowerBlue
-        Me.Sizebar3.OnDiscValue = 0.0!
-        Me.Sizebar3.OverDiscColor = System.Drawing.Color.Firebrick
-        Me.Sizebar3.OverDiscValue = 700.0!
-        Me.Sizebar3.Size = New System.Drawing.Size(852, 35)
-        Me.Sizebar3.SizeBarBorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.Sizebar3.TabIndex = 0
-        Me.Sizebar3.TrackIndicatorColor = System.Drawing.Color.Yellow
-        Me.Sizebar3.TrackIndicatorFont = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Sizebar3.TrackLinesColor = System.Drawing.Color.Yellow
-        Me.Sizebar3.UnitText = "MB"
-        Me.Sizebar3.UseWarning = True
-        Me.Sizebar3.ValueTextFont = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Sizebar3.ValueTextFontColor = System.Drawing.Color.Gold
-        Me.Sizebar3.WarningText = "Data exceeds the size of the media"
-        Me.Sizebar3.WarningTextFont = New System.Drawing.Font("Tahoma", 6.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Sizebar3.WarningTextFontColor = System.Drawing.Color.Yellow
+        Me.Sizebar.AddedToDiscColor = System.Drawing.Color.ForestGreen
+        Me.Sizebar.AdditionalWarningText = ""
+        Me.Sizebar.BackColor = System.Drawing.SystemColors.ControlText
+        Me.Sizebar.BarValue = 0.0!
+        Me.Sizebar.ContextMenu = Me.cmuSizebar
+        Me.Sizebar.DiscType = CDBurnerXP.Controls.CDBSizebar.enmDiscType.Automatic_Detect
+        Me.Sizebar.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Sizebar.DurationArray = Nothing
+        Me.Sizebar.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.Sizebar.Location = New System.Drawing.Point(1, 505)
+        Me.Sizebar.MaxValue = 800.0!
+        Me.Sizebar.MinValue = 0.0!
+        Me.Sizebar.Name = "Sizebar"
+        Me.Sizebar.NumberOfTracks = 0
+        Me.Sizebar.OnDiscColor = System.Drawing.Color.CornflowerBlue
+        Me.Sizebar.OnDiscValue = 0.0!
+        Me.Sizebar.OverDiscColor = System.Drawing.Color.Firebrick
+        Me.Sizebar.OverDiscValue = 700.0!
+        Me.Sizebar.Size = New System.Drawing.Size(852, 35)
+        Me.Sizebar.SizeBarBorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Sizebar.TabIndex = 0
+        Me.Sizebar.TrackIndicatorColor = System.Drawing.Color.Yellow
+        Me.Sizebar.TrackIndicatorFont = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Sizebar.TrackLinesColor = System.Drawing.Color.Yellow
+        Me.Sizebar.UnitText = "MB"
+        Me.Sizebar.UseWarning = True
+        Me.Sizebar.ValueTextFont = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Sizebar.ValueTextFontColor = System.Drawing.Color.Gold
+        Me.Sizebar.WarningText = "Data exceeds the size of the media"
+        Me.Sizebar.WarningTextFont = New System.Drawing.Font("Tahoma", 6.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Sizebar.WarningTextFontColor = System.Drawing.Color.Yellow
         '
         'frmDataCompilation
         '
@@ -1006,7 +1006,7 @@ Partial Class frmDataCompilation
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(854, 562)
         Me.Controls.Add(Me.pnlContent)
-        Me.Controls.Add(Me.Sizebar3)
+        Me.Controls.Add(Me.Sizebar)
         Me.Controls.Add(Me.sbrCompilationInfo)
         Me.Menu = Me.DataMenu
         Me.MinimumSize = New System.Drawing.Size(400, 300)

@@ -128,8 +128,8 @@ Public Class AudioTests
         Assert.Equal(2.0, tracks(0).Duration.TotalSeconds, 2)
         Assert.Equal(0.18, tracks(1).Duration.TotalSeconds, 2)
         Assert.StartsWith("Audio CD: 2 tracks, 00:00:02", w.sbTracksTime.Text)
-        WaitFor(Function() w.Sizebar3.BarValue > 2.1)
-        Assert.Equal(2.187, w.Sizebar3.BarValue, 2)
+        WaitFor(Function() w.Sizebar.BarValue > 2.1)
+        Assert.Equal(2.187, w.Sizebar.BarValue, 2)
     End Sub
 
     <Fact>
@@ -288,7 +288,7 @@ Public Class AudioTests
             GetType(Form).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {drop})
             Assert.Single(w.m_AudioLayoutManager.Tracks)
             WaitFor(Function() box.Sizebar.BarValue > 2)
-            Assert.Equal(w.Sizebar3.BarValue, box.Sizebar.BarValue)
+            Assert.Equal(w.Sizebar.BarValue, box.Sizebar.BarValue)
         End Using
     End Sub
 

@@ -100,7 +100,7 @@ Public Class DataTests
         Assert.Equal("Disc", form.tvDirectories.Nodes(0).Text)
         Assert.Empty(form.lvFiles.Items)
         Assert.Equal({"Name", "Size", "Type", "Date Modified"}, form.lvFiles.Columns.Cast(Of ColumnHeader)().Select(Function(c) c.Text).ToArray())
-        Assert.Equal(CSng(Recorder.CapacityOf(Recorder.ParseMedium("DVD+R")) * 2048 / 1048576.0), form.Sizebar3.OverDiscValue, 0)
+        Assert.Equal(CSng(Recorder.CapacityOf(Recorder.ParseMedium("DVD+R")) * 2048 / 1048576.0), form.Sizebar.OverDiscValue, 0)
         CloseWithoutSaving(form)
     End Sub
 
