@@ -32,7 +32,7 @@ Partial Class frmCDDVDBurn
         Me.cmdBootOptions = New System.Windows.Forms.Button
         Me.tmrTestBurn = New System.Windows.Forms.Timer(Me.components)
         Me.lblCopies = New System.Windows.Forms.Label
-        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel
+        Me.tblDeviceAndCopies = New System.Windows.Forms.TableLayoutPanel
         Me.picIcon = New System.Windows.Forms.PictureBox
         Me.sepBurnMethod = New CDBurnerXP.Controls.Separator
         Me.numCopies = New System.Windows.Forms.NumericUpDown
@@ -47,7 +47,7 @@ Partial Class frmCDDVDBurn
         Me.tabBurnTabs.SuspendLayout()
         Me.tabBurnOptions.SuspendLayout()
         Me.tabBurnProgress.SuspendLayout()
-        Me.TableLayoutPanel1.SuspendLayout()
+        Me.tblDeviceAndCopies.SuspendLayout()
         CType(Me.picIcon, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.numCopies, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picDiscSpanning, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -65,7 +65,7 @@ Partial Class frmCDDVDBurn
         Me.tabBurnOptions.Controls.Add(Me.tblCheckOptions)
         Me.tabBurnOptions.Controls.Add(Me.tblBurnOptions)
         Me.tabBurnOptions.Controls.Add(Me.sepAfterBurn)
-        Me.tabBurnOptions.Controls.Add(Me.TableLayoutPanel1)
+        Me.tabBurnOptions.Controls.Add(Me.tblDeviceAndCopies)
         Me.tabBurnOptions.Size = New System.Drawing.Size(501, 233)
         '
         'tabBurnProgress
@@ -200,27 +200,27 @@ Partial Class frmCDDVDBurn
         Me.lblCopies.Text = "&Number of copies:"
         Me.lblCopies.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'TableLayoutPanel1
+        'tblDeviceAndCopies
         '
-        Me.TableLayoutPanel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.tblDeviceAndCopies.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TableLayoutPanel1.ColumnCount = 4
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
-        Me.TableLayoutPanel1.Controls.Add(Me.cdbBS, 0, 0)
-        Me.TableLayoutPanel1.Controls.Add(Me.picIcon, 3, 0)
-        Me.TableLayoutPanel1.Controls.Add(Me.lblCopies, 1, 0)
-        Me.TableLayoutPanel1.Controls.Add(Me.sepBurnMethod, 0, 1)
-        Me.TableLayoutPanel1.Controls.Add(Me.numCopies, 2, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(1, 3)
-        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
-        Me.TableLayoutPanel1.RowCount = 2
-        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(497, 52)
-        Me.TableLayoutPanel1.TabIndex = 23
+        Me.tblDeviceAndCopies.ColumnCount = 4
+        Me.tblDeviceAndCopies.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.tblDeviceAndCopies.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.tblDeviceAndCopies.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.tblDeviceAndCopies.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
+        Me.tblDeviceAndCopies.Controls.Add(Me.cdbBS, 0, 0)
+        Me.tblDeviceAndCopies.Controls.Add(Me.picIcon, 3, 0)
+        Me.tblDeviceAndCopies.Controls.Add(Me.lblCopies, 1, 0)
+        Me.tblDeviceAndCopies.Controls.Add(Me.sepBurnMethod, 0, 1)
+        Me.tblDeviceAndCopies.Controls.Add(Me.numCopies, 2, 0)
+        Me.tblDeviceAndCopies.Location = New System.Drawing.Point(1, 3)
+        Me.tblDeviceAndCopies.Name = "tblDeviceAndCopies"
+        Me.tblDeviceAndCopies.RowCount = 2
+        Me.tblDeviceAndCopies.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.tblDeviceAndCopies.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.tblDeviceAndCopies.Size = New System.Drawing.Size(497, 52)
+        Me.tblDeviceAndCopies.TabIndex = 23
         '
         'picIcon
         '
@@ -229,7 +229,7 @@ Partial Class frmCDDVDBurn
         Me.picIcon.Location = New System.Drawing.Point(446, 0)
         Me.picIcon.Margin = New System.Windows.Forms.Padding(0, 0, 3, 0)
         Me.picIcon.Name = "picIcon"
-        Me.TableLayoutPanel1.SetRowSpan(Me.picIcon, 2)
+        Me.tblDeviceAndCopies.SetRowSpan(Me.picIcon, 2)
         Me.picIcon.Size = New System.Drawing.Size(48, 48)
         Me.picIcon.TabIndex = 22
         Me.picIcon.TabStop = False
@@ -238,7 +238,7 @@ Partial Class frmCDDVDBurn
         '
         Me.sepBurnMethod.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TableLayoutPanel1.SetColumnSpan(Me.sepBurnMethod, 3)
+        Me.tblDeviceAndCopies.SetColumnSpan(Me.sepBurnMethod, 3)
         Me.sepBurnMethod.Location = New System.Drawing.Point(6, 32)
         Me.sepBurnMethod.Margin = New System.Windows.Forms.Padding(6, 0, 3, 0)
         Me.sepBurnMethod.Name = "sepBurnMethod"
@@ -382,8 +382,8 @@ Partial Class frmCDDVDBurn
         Me.tabBurnTabs.ResumeLayout(False)
         Me.tabBurnOptions.ResumeLayout(False)
         Me.tabBurnProgress.ResumeLayout(False)
-        Me.TableLayoutPanel1.ResumeLayout(False)
-        Me.TableLayoutPanel1.PerformLayout()
+        Me.tblDeviceAndCopies.ResumeLayout(False)
+        Me.tblDeviceAndCopies.PerformLayout()
         CType(Me.picIcon, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.numCopies, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.picDiscSpanning, System.ComponentModel.ISupportInitialize).EndInit()
@@ -407,7 +407,7 @@ Partial Class frmCDDVDBurn
     Friend WithEvents chkShutdown As System.Windows.Forms.CheckBox
     Friend WithEvents cdbBS As CDBurnerXP.Controls.SpeedSelect
     Friend WithEvents lblCopies As System.Windows.Forms.Label
-    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tblDeviceAndCopies As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents picDiscSpanning As System.Windows.Forms.PictureBox
     Friend WithEvents lblDiscSpanning As System.Windows.Forms.Label
     Friend WithEvents cboDiscNumber As CDBurnerXP.Controls.ImageComboBox

@@ -35,20 +35,20 @@ Partial Class frmCDDVDBurnIso
         Me.cboBurnMethod = New System.Windows.Forms.ComboBox
         Me.cdbBS = New CDBurnerXP.Controls.DeviceAndSpeedSelect
         Me.lblTargetDevice = New System.Windows.Forms.Label
-        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel
+        Me.tblDeviceAndMethod = New System.Windows.Forms.TableLayoutPanel
         Me.numCopies = New System.Windows.Forms.NumericUpDown
         Me.lblCopies = New System.Windows.Forms.Label
-        Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel
+        Me.tblOptions = New System.Windows.Forms.TableLayoutPanel
         Me.chkEject = New System.Windows.Forms.CheckBox
-        Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel
+        Me.flpISOPath = New System.Windows.Forms.FlowLayoutPanel
         Me.pnlNumUpdown = New System.Windows.Forms.Panel
         Me.tabBurnTabs.SuspendLayout()
         Me.tabBurnOptions.SuspendLayout()
         Me.tabBurnProgress.SuspendLayout()
-        Me.TableLayoutPanel1.SuspendLayout()
+        Me.tblDeviceAndMethod.SuspendLayout()
         CType(Me.numCopies, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.TableLayoutPanel2.SuspendLayout()
-        Me.FlowLayoutPanel1.SuspendLayout()
+        Me.tblOptions.SuspendLayout()
+        Me.flpISOPath.SuspendLayout()
         Me.pnlNumUpdown.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -60,9 +60,9 @@ Partial Class frmCDDVDBurnIso
         'tabBurnOptions
         '
         Me.tabBurnOptions.Controls.Add(Me.lblSelectPath)
-        Me.tabBurnOptions.Controls.Add(Me.FlowLayoutPanel1)
-        Me.tabBurnOptions.Controls.Add(Me.TableLayoutPanel2)
-        Me.tabBurnOptions.Controls.Add(Me.TableLayoutPanel1)
+        Me.tabBurnOptions.Controls.Add(Me.flpISOPath)
+        Me.tabBurnOptions.Controls.Add(Me.tblOptions)
+        Me.tabBurnOptions.Controls.Add(Me.tblDeviceAndMethod)
         Me.tabBurnOptions.Controls.Add(Me.sepSettings)
         Me.tabBurnOptions.Size = New System.Drawing.Size(465, 228)
         '
@@ -213,7 +213,7 @@ Partial Class frmCDDVDBurnIso
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cdbBS.AutoSize = True
         Me.cdbBS.BurnSpeedLabel = ""
-        Me.TableLayoutPanel1.SetColumnSpan(Me.cdbBS, 3)
+        Me.tblDeviceAndMethod.SetColumnSpan(Me.cdbBS, 3)
         Me.cdbBS.Location = New System.Drawing.Point(79, 3)
         Me.cdbBS.Margin = New System.Windows.Forms.Padding(0, 3, 3, 3)
         Me.cdbBS.Name = "cdbBS"
@@ -234,29 +234,29 @@ Partial Class frmCDDVDBurnIso
         Me.lblTargetDevice.Text = "&Target device:"
         Me.lblTargetDevice.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'TableLayoutPanel1
+        'tblDeviceAndMethod
         '
-        Me.TableLayoutPanel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.tblDeviceAndMethod.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TableLayoutPanel1.ColumnCount = 4
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
-        Me.TableLayoutPanel1.Controls.Add(Me.pnlNumUpdown, 3, 1)
-        Me.TableLayoutPanel1.Controls.Add(Me.lblBurnMethod, 0, 1)
-        Me.TableLayoutPanel1.Controls.Add(Me.lblTargetDevice, 0, 0)
-        Me.TableLayoutPanel1.Controls.Add(Me.cboBurnMethod, 1, 1)
-        Me.TableLayoutPanel1.Controls.Add(Me.cdbBS, 1, 0)
-        Me.TableLayoutPanel1.Controls.Add(Me.lblCopies, 2, 1)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(4, 51)
-        Me.TableLayoutPanel1.Margin = New System.Windows.Forms.Padding(0)
-        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
-        Me.TableLayoutPanel1.RowCount = 2
-        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(461, 62)
-        Me.TableLayoutPanel1.TabIndex = 3
+        Me.tblDeviceAndMethod.ColumnCount = 4
+        Me.tblDeviceAndMethod.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
+        Me.tblDeviceAndMethod.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.tblDeviceAndMethod.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
+        Me.tblDeviceAndMethod.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
+        Me.tblDeviceAndMethod.Controls.Add(Me.pnlNumUpdown, 3, 1)
+        Me.tblDeviceAndMethod.Controls.Add(Me.lblBurnMethod, 0, 1)
+        Me.tblDeviceAndMethod.Controls.Add(Me.lblTargetDevice, 0, 0)
+        Me.tblDeviceAndMethod.Controls.Add(Me.cboBurnMethod, 1, 1)
+        Me.tblDeviceAndMethod.Controls.Add(Me.cdbBS, 1, 0)
+        Me.tblDeviceAndMethod.Controls.Add(Me.lblCopies, 2, 1)
+        Me.tblDeviceAndMethod.Location = New System.Drawing.Point(4, 51)
+        Me.tblDeviceAndMethod.Margin = New System.Windows.Forms.Padding(0)
+        Me.tblDeviceAndMethod.Name = "tblDeviceAndMethod"
+        Me.tblDeviceAndMethod.RowCount = 2
+        Me.tblDeviceAndMethod.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.tblDeviceAndMethod.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.tblDeviceAndMethod.Size = New System.Drawing.Size(461, 62)
+        Me.tblDeviceAndMethod.TabIndex = 3
         '
         'numCopies
         '
@@ -281,25 +281,25 @@ Partial Class frmCDDVDBurnIso
         Me.lblCopies.TabIndex = 4
         Me.lblCopies.Text = "&Number of copies:"
         '
-        'TableLayoutPanel2
+        'tblOptions
         '
-        Me.TableLayoutPanel2.ColumnCount = 2
-        Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
-        Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
-        Me.TableLayoutPanel2.Controls.Add(Me.chkPadding, 0, 0)
-        Me.TableLayoutPanel2.Controls.Add(Me.chkEject, 1, 1)
-        Me.TableLayoutPanel2.Controls.Add(Me.chkMode2XA, 0, 1)
-        Me.TableLayoutPanel2.Controls.Add(Me.chkShutdown, 1, 2)
-        Me.TableLayoutPanel2.Controls.Add(Me.chkFinalizeDisc, 0, 2)
-        Me.TableLayoutPanel2.Controls.Add(Me.chkVerify, 1, 0)
-        Me.TableLayoutPanel2.Location = New System.Drawing.Point(5, 148)
-        Me.TableLayoutPanel2.Name = "TableLayoutPanel2"
-        Me.TableLayoutPanel2.RowCount = 3
-        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.TableLayoutPanel2.Size = New System.Drawing.Size(454, 78)
-        Me.TableLayoutPanel2.TabIndex = 5
+        Me.tblOptions.ColumnCount = 2
+        Me.tblOptions.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
+        Me.tblOptions.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
+        Me.tblOptions.Controls.Add(Me.chkPadding, 0, 0)
+        Me.tblOptions.Controls.Add(Me.chkEject, 1, 1)
+        Me.tblOptions.Controls.Add(Me.chkMode2XA, 0, 1)
+        Me.tblOptions.Controls.Add(Me.chkShutdown, 1, 2)
+        Me.tblOptions.Controls.Add(Me.chkFinalizeDisc, 0, 2)
+        Me.tblOptions.Controls.Add(Me.chkVerify, 1, 0)
+        Me.tblOptions.Location = New System.Drawing.Point(5, 148)
+        Me.tblOptions.Name = "tblOptions"
+        Me.tblOptions.RowCount = 3
+        Me.tblOptions.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.tblOptions.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.tblOptions.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.tblOptions.Size = New System.Drawing.Size(454, 78)
+        Me.tblOptions.TabIndex = 5
         '
         'chkEject
         '
@@ -311,15 +311,15 @@ Partial Class frmCDDVDBurnIso
         Me.chkEject.TabIndex = 7
         Me.chkEject.Text = "Eject Disc After Burn"
         '
-        'FlowLayoutPanel1
+        'flpISOPath
         '
-        Me.FlowLayoutPanel1.Controls.Add(Me.txtISOPath)
-        Me.FlowLayoutPanel1.Controls.Add(Me.cmdSelectPath)
-        Me.FlowLayoutPanel1.Location = New System.Drawing.Point(4, 22)
-        Me.FlowLayoutPanel1.Margin = New System.Windows.Forms.Padding(3, 0, 3, 3)
-        Me.FlowLayoutPanel1.Name = "FlowLayoutPanel1"
-        Me.FlowLayoutPanel1.Size = New System.Drawing.Size(461, 26)
-        Me.FlowLayoutPanel1.TabIndex = 1
+        Me.flpISOPath.Controls.Add(Me.txtISOPath)
+        Me.flpISOPath.Controls.Add(Me.cmdSelectPath)
+        Me.flpISOPath.Location = New System.Drawing.Point(4, 22)
+        Me.flpISOPath.Margin = New System.Windows.Forms.Padding(3, 0, 3, 3)
+        Me.flpISOPath.Name = "flpISOPath"
+        Me.flpISOPath.Size = New System.Drawing.Size(461, 26)
+        Me.flpISOPath.TabIndex = 1
         '
         'pnlNumUpdown
         '
@@ -350,13 +350,13 @@ Partial Class frmCDDVDBurnIso
         Me.tabBurnTabs.ResumeLayout(False)
         Me.tabBurnOptions.ResumeLayout(False)
         Me.tabBurnProgress.ResumeLayout(False)
-        Me.TableLayoutPanel1.ResumeLayout(False)
-        Me.TableLayoutPanel1.PerformLayout()
+        Me.tblDeviceAndMethod.ResumeLayout(False)
+        Me.tblDeviceAndMethod.PerformLayout()
         CType(Me.numCopies, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.TableLayoutPanel2.ResumeLayout(False)
-        Me.TableLayoutPanel2.PerformLayout()
-        Me.FlowLayoutPanel1.ResumeLayout(False)
-        Me.FlowLayoutPanel1.PerformLayout()
+        Me.tblOptions.ResumeLayout(False)
+        Me.tblOptions.PerformLayout()
+        Me.flpISOPath.ResumeLayout(False)
+        Me.flpISOPath.PerformLayout()
         Me.pnlNumUpdown.ResumeLayout(False)
         Me.ResumeLayout(False)
 
@@ -376,10 +376,10 @@ Partial Class frmCDDVDBurnIso
     Friend WithEvents cboBurnMethod As System.Windows.Forms.ComboBox
     Friend WithEvents lblBurnMethod As System.Windows.Forms.Label
     Friend WithEvents lblTargetDevice As System.Windows.Forms.Label
-    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tblDeviceAndMethod As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents chkEject As System.Windows.Forms.CheckBox
-    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents tblOptions As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents flpISOPath As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents lblCopies As System.Windows.Forms.Label
     Friend WithEvents numCopies As System.Windows.Forms.NumericUpDown
     Friend WithEvents pnlNumUpdown As System.Windows.Forms.Panel

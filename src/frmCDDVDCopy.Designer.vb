@@ -24,16 +24,16 @@ Partial Class frmCDDVDCopy
         Me.cboSource = New CDBurnerXP.Controls.DeviceSelect
         Me.lblTargetDevice = New System.Windows.Forms.Label
         Me.cdbBS = New CDBurnerXP.Controls.DeviceAndSpeedSelect
-        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel
+        Me.tblSourceAndTarget = New System.Windows.Forms.TableLayoutPanel
         Me.sepSettings = New CDBurnerXP.Controls.Separator
-        Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel
+        Me.tblOptions = New System.Windows.Forms.TableLayoutPanel
         Me.chkVerify = New System.Windows.Forms.CheckBox
         Me.chkEject = New System.Windows.Forms.CheckBox
         Me.tabBurnTabs.SuspendLayout()
         Me.tabBurnOptions.SuspendLayout()
         Me.tabBurnProgress.SuspendLayout()
-        Me.TableLayoutPanel1.SuspendLayout()
-        Me.TableLayoutPanel2.SuspendLayout()
+        Me.tblSourceAndTarget.SuspendLayout()
+        Me.tblOptions.SuspendLayout()
         Me.SuspendLayout()
         '
         'tabBurnTabs
@@ -43,9 +43,9 @@ Partial Class frmCDDVDCopy
         '
         'tabBurnOptions
         '
-        Me.tabBurnOptions.Controls.Add(Me.TableLayoutPanel2)
+        Me.tabBurnOptions.Controls.Add(Me.tblOptions)
         Me.tabBurnOptions.Controls.Add(Me.sepSettings)
-        Me.tabBurnOptions.Controls.Add(Me.TableLayoutPanel1)
+        Me.tabBurnOptions.Controls.Add(Me.tblSourceAndTarget)
         Me.tabBurnOptions.Size = New System.Drawing.Size(465, 228)
         '
         'tabBurnProgress
@@ -123,25 +123,25 @@ Partial Class frmCDDVDCopy
         Me.cdbBS.Size = New System.Drawing.Size(379, 30)
         Me.cdbBS.TabIndex = 3
         '
-        'TableLayoutPanel1
+        'tblSourceAndTarget
         '
-        Me.TableLayoutPanel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.tblSourceAndTarget.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.TableLayoutPanel1.ColumnCount = 2
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
-        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel1.Controls.Add(Me.lblSource, 0, 0)
-        Me.TableLayoutPanel1.Controls.Add(Me.cboSource, 1, 0)
-        Me.TableLayoutPanel1.Controls.Add(Me.lblTargetDevice, 0, 1)
-        Me.TableLayoutPanel1.Controls.Add(Me.cdbBS, 1, 1)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(4, 10)
-        Me.TableLayoutPanel1.Margin = New System.Windows.Forms.Padding(0)
-        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
-        Me.TableLayoutPanel1.RowCount = 2
-        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(461, 66)
-        Me.TableLayoutPanel1.TabIndex = 0
+        Me.tblSourceAndTarget.ColumnCount = 2
+        Me.tblSourceAndTarget.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
+        Me.tblSourceAndTarget.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
+        Me.tblSourceAndTarget.Controls.Add(Me.lblSource, 0, 0)
+        Me.tblSourceAndTarget.Controls.Add(Me.cboSource, 1, 0)
+        Me.tblSourceAndTarget.Controls.Add(Me.lblTargetDevice, 0, 1)
+        Me.tblSourceAndTarget.Controls.Add(Me.cdbBS, 1, 1)
+        Me.tblSourceAndTarget.Location = New System.Drawing.Point(4, 10)
+        Me.tblSourceAndTarget.Margin = New System.Windows.Forms.Padding(0)
+        Me.tblSourceAndTarget.Name = "tblSourceAndTarget"
+        Me.tblSourceAndTarget.RowCount = 2
+        Me.tblSourceAndTarget.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.tblSourceAndTarget.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.tblSourceAndTarget.Size = New System.Drawing.Size(461, 66)
+        Me.tblSourceAndTarget.TabIndex = 0
         '
         'sepSettings
         '
@@ -153,19 +153,19 @@ Partial Class frmCDDVDCopy
         Me.sepSettings.TabIndex = 1
         Me.sepSettings.Text = "Copy Options"
         '
-        'TableLayoutPanel2
+        'tblOptions
         '
-        Me.TableLayoutPanel2.ColumnCount = 1
-        Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
-        Me.TableLayoutPanel2.Controls.Add(Me.chkVerify, 0, 0)
-        Me.TableLayoutPanel2.Controls.Add(Me.chkEject, 0, 1)
-        Me.TableLayoutPanel2.Location = New System.Drawing.Point(5, 116)
-        Me.TableLayoutPanel2.Name = "TableLayoutPanel2"
-        Me.TableLayoutPanel2.RowCount = 2
-        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle)
-        Me.TableLayoutPanel2.Size = New System.Drawing.Size(454, 52)
-        Me.TableLayoutPanel2.TabIndex = 2
+        Me.tblOptions.ColumnCount = 1
+        Me.tblOptions.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
+        Me.tblOptions.Controls.Add(Me.chkVerify, 0, 0)
+        Me.tblOptions.Controls.Add(Me.chkEject, 0, 1)
+        Me.tblOptions.Location = New System.Drawing.Point(5, 116)
+        Me.tblOptions.Name = "tblOptions"
+        Me.tblOptions.RowCount = 2
+        Me.tblOptions.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.tblOptions.RowStyles.Add(New System.Windows.Forms.RowStyle)
+        Me.tblOptions.Size = New System.Drawing.Size(454, 52)
+        Me.tblOptions.TabIndex = 2
         '
         'chkVerify
         '
@@ -200,10 +200,10 @@ Partial Class frmCDDVDCopy
         Me.tabBurnTabs.ResumeLayout(False)
         Me.tabBurnOptions.ResumeLayout(False)
         Me.tabBurnProgress.ResumeLayout(False)
-        Me.TableLayoutPanel1.ResumeLayout(False)
-        Me.TableLayoutPanel1.PerformLayout()
-        Me.TableLayoutPanel2.ResumeLayout(False)
-        Me.TableLayoutPanel2.PerformLayout()
+        Me.tblSourceAndTarget.ResumeLayout(False)
+        Me.tblSourceAndTarget.PerformLayout()
+        Me.tblOptions.ResumeLayout(False)
+        Me.tblOptions.PerformLayout()
         Me.ResumeLayout(False)
 
     End Sub
@@ -211,9 +211,9 @@ Partial Class frmCDDVDCopy
     Friend WithEvents cboSource As CDBurnerXP.Controls.DeviceSelect
     Friend WithEvents lblTargetDevice As System.Windows.Forms.Label
     Friend WithEvents cdbBS As CDBurnerXP.Controls.DeviceAndSpeedSelect
-    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tblSourceAndTarget As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents sepSettings As CDBurnerXP.Controls.Separator
-    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tblOptions As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents chkVerify As System.Windows.Forms.CheckBox
     Friend WithEvents chkEject As System.Windows.Forms.CheckBox
 End Class
